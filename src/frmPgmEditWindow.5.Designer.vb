@@ -1,0 +1,51 @@
+Partial Class frmPgmEditWindow
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuFileReplace As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FindNextToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuFindNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuOpenKeywords As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ColorsToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BookSetToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk3ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk2ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk1ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk4ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk5ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk6ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk7ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk8ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk9ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pb1 As System.Windows.Forms.PictureBox
+    Friend WithEvents BookClrToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pb2 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb3 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb4 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb8 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb9 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb6 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb5 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb7 As System.Windows.Forms.PictureBox
+    Friend WithEvents mnuASCII As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TS_MenuItemClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWordWrap As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pb15 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb14 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb13 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb12 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb11 As System.Windows.Forms.PictureBox
+    Friend WithEvents pb10 As System.Windows.Forms.PictureBox
+    Friend WithEvents Bk10ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuRegExExamples As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Bk11ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk12ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Bk13ToolStripButton As System.Windows.Forms.ToolStripButton
+End Class
