@@ -465,12 +465,10 @@ L0:
     End Sub
 
     Private Sub frmPgmEditWindow_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' Activated can fire before the session tabs exist, so the file-modified check waits for
-        ' form_loaded.
         If form_loaded Then
             Form_Active = True
-
-            Call Check_File_Modified()
+            ' Each time the window is activated after loading, Check_File_Modified is called.
+            Check_File_Modified()
         End If
     End Sub
 
@@ -478,8 +476,6 @@ L0:
         If form_loaded Then
             Form_Active = False
         End If
-
-
     End Sub
 
     Private Sub MenuStrip2_ItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs)

@@ -153,25 +153,28 @@ Partial Friend Class frmPgmEditWindow
 		Select_next_rtb_in_process = False
 		
 	End Sub
-	Private Sub Panel1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Panel1.DragEnter
-		
-		' The selection is recorded on entry so that Restore_DragDrop_Selection can put it back
-		' after the drop moves the caret.
-		DragEnter_rtb_number = tab_num_sel
-		DragEnter_sel_start = Current_rtb.SelectionStart
-		DragEnter_sel_len = Current_rtb.SelectionLength
-		
-		e.Effect = System.Windows.Forms.DragDropEffects.Copy
-	End Sub
-	
-	Friend Sub Current_rtb_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
-		
-        DragEnter_rtb_number = tab_num_sel
+    ''' <summary>
+    ''' Records which tab and selection were current when a drag entered, so
+    ''' Restore_DragDrop_Selection can put that selection back after the drop. Over the panel only a
+    ''' copy is offered.
+    ''' </summary>
+    Private Sub Panel1_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
+        DragEnter_rtb_number = frmPgmEdit_RTB.tab_num_sel
         DragEnter_sel_start = Current_rtb.SelectionStart
         DragEnter_sel_len = Current_rtb.SelectionLength
-
+        e.Effect = DragDropEffects.Copy
+    End Sub
+	
+    ''' <summary>
+    ''' Same capture as the panel handler, but the text box accepts every drop effect, so text
+    ''' dragged inside it can also be moved.
+    ''' </summary>
+    Friend Sub Current_rtb_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
+        DragEnter_rtb_number = frmPgmEdit_RTB.tab_num_sel
+        DragEnter_sel_start = Current_rtb.SelectionStart
+        DragEnter_sel_len = Current_rtb.SelectionLength
         e.Effect = DragDropEffects.All
-	End Sub
+    End Sub
 	
 	Friend Sub Current_rtb_DragDrop(ByVal eventSender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
 
@@ -365,31 +368,35 @@ Partial Friend Class frmPgmEditWindow
 		End If
 	End Sub
 	
-	Private Sub Restore_DragDrop_Selection()
-		' Tab numbers start at 1, so 0 means no selection was recorded.
-		If DragEnter_rtb_number > 0 Then
-			RTB_Array(DragEnter_rtb_number).SelectionStart = DragEnter_sel_start
-			RTB_Array(DragEnter_rtb_number).SelectionLength = DragEnter_sel_len
-		End If
-	End Sub
+    ''' <summary>
+    ''' Tab numbers start at 1, so a stored tab number of 0 means no DragEnter was recorded and
+    ''' nothing is restored.
+    ''' </summary>
+    Private Sub Restore_DragDrop_Selection()
+        If DragEnter_rtb_number > 0 Then
+            frmPgmEdit_RTB.RTB_Array(DragEnter_rtb_number).SelectionStart = DragEnter_sel_start
+            frmPgmEdit_RTB.RTB_Array(DragEnter_rtb_number).SelectionLength = DragEnter_sel_len
+        End If
+    End Sub
 	
-	Friend Sub Current_rtb_MouseMove(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
-		If form_loaded Then
-			' Alt with a left-button drag starts column editing. This needs word wrap off and a
-			' fixed-width font.
-			If eventArgs.Button = System.Windows.Forms.MouseButtons.Left AndAlso My.Computer.Keyboard.AltKeyDown Then 'Alt key pressed
-				If Word_Wrap_rtb(tab_num_sel) Then
-					MsgBox("Column Edit cannot be used when View/Word Wrap Auto is Checked")
-				ElseIf FixedWidthFont Then
-					
-					Dim ptClicked As New Point(eventArgs.X, eventArgs.Y)
-					Call Process_Current_rtb_Alt_MouseMove(ptClicked, "", "MouseMove")
-				Else
-					MsgBox("The Font must be Fixed-width to enable PgmEdit's Column Edit functions")
-				End If
-			End If
-		End If
-	End Sub
+    ''' <summary>
+    ''' Column (rectangle) selection is a left-button drag with Alt held. Columns line up with
+    ''' characters only in a fixed-width font, so other fonts get a message instead.
+    ''' </summary>
+    Friend Sub Current_rtb_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+        If form_loaded Then
+            If eventArgs.Button <> System.Windows.Forms.MouseButtons.Left Then Exit Sub
+            If My.Computer.Keyboard.AltKeyDown Then
+                If FixedWidthFont Then
+                    Dim Mouse_Point As New Point(eventArgs.X, eventArgs.Y)
+                    Process_Current_rtb_Alt_MouseMove(Mouse_Point, "", "MouseMove")
+                Else
+                    MsgBox("The Font must be Fixed-width to enable PgmEdit's Column Edit functions")
+                    Exit Sub
+                End If
+            End If
+        End If
+    End Sub
 	
 	Private Sub frmPgmEditWindow_Resize(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
 		If form_loaded Then
@@ -417,10 +424,13 @@ Partial Friend Class frmPgmEditWindow
         End If
     End Sub
 
-    Private Sub frmPgmEditWindow_Move(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+    ''' <summary>
+    ''' Like the resize handler, position is saved only in the normal state, so the window reopens
+    ''' where it last sat un-maximised.
+    ''' </summary>
+    Private Sub frmPgmEditWindow_Move(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If form_loaded Then
-            If Me.WindowState <> FormWindowState.Minimized And Me.WindowState <> FormWindowState.Maximized Then
-                'save normal size
+            If Not WindowState = System.Windows.Forms.FormWindowState.Minimized And Not WindowState = System.Windows.Forms.FormWindowState.Maximized Then
                 Str_Config(151) = CStr(Me.Left)
                 Str_Config(152) = CStr(Me.Top)
             End If
@@ -446,45 +456,48 @@ Partial Friend Class frmPgmEditWindow
         VScroll_in_process = False
     End Sub
 
+    ''' <summary>
+    ''' A horizontal scroll redraws the column block when the tab is in column mode; the other
+    ''' overlays are redrawn only when Mod_Y1_ext is not zero.
+    ''' </summary>
     Friend Sub Current_rtb_HScroll(ByVal sender As Object, ByVal e As System.EventArgs)
         If form_loaded Then
-            If Mod_Y1_ext <> 0 Then
+            If Mod_Y1_ext <> 0 Then 'Only Refresh bookmarks when scrolling down past the page being shown 
                 Refresh_Bookmark_locations()
                 Refresh_Rectangle()
                 Refresh_File_LineChange_Bars(True)
             End If
 
-            If MM_Mode(tab_num_sel) Then
+            If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then
                 Paint_Column_Block("Refresh_Column")
             End If
-
         End If
     End Sub
 #End Region
 #Region "frmPgmEditWindow_FormClosing"
-    Private Sub frmPgmEditWindow_FormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
-	
-        Dim Cancel As Boolean = False
+    ''' <summary>
+    ''' When frmPgmEditWindow_Close_in_Process is already set, the save prompt and the configuration
+    ''' write are both skipped and the flag is cleared. Otherwise the user may cancel through the
+    ''' save prompt, and only a completed close writes, saves and backs up the configuration.
+    ''' </summary>
+    Private Sub frmPgmEditWindow_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+        Dim Cancel_Operation As Boolean
 
-		' When this flag is set, the save prompt and the config save are skipped. The flag is
-		' cleared once the close goes ahead.
-		If frmPgmEditWindow_Close_in_Process Then
-			Cancel = False
-		Else
-			Cancel = Me.Save_modified_files_and_Return_Cancel_Operation ' when returns, value = TRUE - cancel = Yes, FALSE - cancel = No
-		End If
-		
-		If Cancel = False Then
-			If Not Command_Line_App And Not frmPgmEditWindow_Close_in_Process Then
-				Update_Str_Config()
-				Save_Config()
-				Backup_Config_files()
-			End If
-			frmPgmEditWindow_Close_in_Process = False
-		End If
-		' True aborts the close, either after a cancelled save or a Cancel answer.
-		eventArgs.Cancel = Cancel
-
+        If frmPgmEditWindow_Close_in_Process Then
+            Cancel_Operation = False
+        Else : Cancel_Operation = Save_modified_files_and_Return_Cancel_Operation()
+        End If
+        If Not Cancel_Operation Then
+            ' Command-line runs never write the configuration.
+            If Not Command_Line_App And Not frmPgmEditWindow_Close_in_Process Then
+                Update_Str_Config()
+                Save_Config()
+                Backup_Config_files()
+            End If
+            frmPgmEditWindow_Close_in_Process = False
+        End If
+        ' Cancel the Close if there are unsaved changes.
+        eventArgs.Cancel = Cancel_Operation
     End Sub
 
     Friend Function Save_modified_files_and_Return_Cancel_Operation() As Boolean
@@ -535,26 +548,25 @@ next_i:
 
 #End Region
 #Region "Named Shortcuts"
-    Private Sub mnuEdit_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEdit.DropDownOpened
-		
-		If form_loaded Then
-			
-			If Current_rtb_InFocus Then
-				' Edit items stay enabled only while the editor has focus, so their shortcut keys
-				' do not act on it while another control is active.
-				Enable_Shortcuts()
-			Else
-				Disable_Shortcuts()
-			End If
-			
-		End If
-		
-	End Sub
-	Private Sub mnuEdit_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuView.DropDownClosed, mnuFile.DropDownClosed, mnuEdit.DropDownClosed, mnuHelp.DropDownClosed
-		If form_loaded Then
-			Current_rtb.SelectionStart = Current_rtb.SelectionStart
-		End If
-	End Sub
+    ''' <summary>
+    ''' Edit items are enabled only when the text box has focus, so they never act on a box the user
+    ''' is not working in.
+    ''' </summary>
+    Private Sub mnuEdit_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs)
+        If form_loaded Then
+            If Current_rtb_InFocus Then
+                Enable_Shortcuts()
+            Else
+                Disable_Shortcuts()
+            End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' Collapses any selection left in the box after the Edit menu closes.
+    ''' </summary>
+    Private Sub mnuEdit_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs)
+        If form_loaded Then Current_rtb.SelectionStart = Current_rtb.SelectionStart 'Deselects any selected chars
+    End Sub
 	
 	Private Sub Enable_Shortcuts()
 		
@@ -593,33 +605,34 @@ next_i:
 		
 	End Sub
 	
-	Private Sub Disable_Shortcuts()
-		
-		mnuCut.Enabled = False
-		mnuCopy.Enabled = False
-		mnuPaste.Enabled = False
-		mnuSelectAll.Enabled = False
-		mnuDate.Enabled = False
-		mnuDateTime.Enabled = False
-		MatchBracketsToolStripButton.Enabled = False
-		mnuLowerCase.Enabled = False
-		mnuUpperCase.Enabled = False
-		mnuProperCase.Enabled = False
-		mnuInvertCase.Enabled = False
-		
-		mnuDeleteToWordEnd.Enabled = False
-		mnuDeleteToLineEnd.Enabled = False
-		mnuDeleteLine.Enabled = False
-		mnuComment.Enabled = False
-		mnuCommentSeparator.Visible = False
-		mnuSelectLine.Enabled = False
-		mnuTranspose.Enabled = False
-		mnuWordWrap.Enabled = False
-		mnuInsertChar.Enabled = False
-		mnuUndo.Enabled = False
-		mnuRedo.Enabled = False
-		
-	End Sub
+    ''' <summary>
+    ''' Used when the text box does not have focus; it also disables the case-change items and the
+    ''' match-brackets button and hides the comment separator.
+    ''' </summary>
+    Private Sub Disable_Shortcuts()
+        mnuCut.Enabled = False
+        mnuCopy.Enabled = False
+        mnuPaste.Enabled = False
+        mnuSelectAll.Enabled = False
+        mnuDate.Enabled = False
+        mnuDateTime.Enabled = False
+        MatchBracketsToolStripButton.Enabled = False
+        mnuLowerCase.Enabled = False
+        mnuUpperCase.Enabled = False
+        mnuProperCase.Enabled = False
+        mnuInvertCase.Enabled = False
+        mnuDeleteToWordEnd.Enabled = False
+        mnuDeleteToLineEnd.Enabled = False
+        mnuDeleteLine.Enabled = False
+        mnuComment.Enabled = False
+        mnuCommentSeparator.Visible = False
+        mnuSelectLine.Enabled = False
+        mnuTranspose.Enabled = False
+        mnuWordWrap.Enabled = False
+        mnuInsertChar.Enabled = False
+        mnuUndo.Enabled = False
+        mnuRedo.Enabled = False
+    End Sub
 	Private Sub mnuCut_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         SelectionStart_init_Bmk = Current_rtb.SelectionStart
@@ -648,21 +661,20 @@ next_i:
 		End If
 	End Sub
 	
-	Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-		Dim paste_str_Copy As String = ""
-		If Current_rtb_InFocus Then
-			If MM_Mode(tab_num_sel) And rectW >= 2 Then
-				Copy_Columns()
-			Else
-				If Current_rtb.SelectionLength > 0 Then
-					paste_str_Copy = Current_rtb.SelectedText
-					paste_str_Copy = Replace(paste_str_Copy, vbLf, vbCrLf)
-					Clipboard.SetText(paste_str_Copy, TextDataFormat.UnicodeText)
-					Copy_Columns_Text = ""
-				End If
-			End If
-		End If
-	End Sub
+    Private Sub mnuCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim selected_txt As String = ""
+        ' Copy runs only while the text box has focus.
+        If Current_rtb_InFocus Then
+            If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) And rectW >= 2 Then
+                Copy_Columns()
+            ElseIf Current_rtb.SelectionLength > 0 Then
+                selected_txt = Current_rtb.SelectedText
+                selected_txt = Replace(selected_txt, vbLf, vbCrLf)
+                Clipboard.SetText(selected_txt, TextDataFormat.UnicodeText)
+                Copy_Columns_Text = ""
+            End If
+        End If
+    End Sub
 	
 	Private Sub mnuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 		
@@ -696,24 +708,26 @@ next_i:
 		
 	End Sub
 	
-	Private Sub mnuSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-		
-		If MM_Mode(tab_num_sel) Then Exit Sub
-		
-		If Current_rtb_InFocus Then
-            Current_rtb.SelectionStart = 0
-            Current_rtb.SelectionLength = Current_rtb.TextLength
+    ''' <summary>
+    ''' Select All is unavailable in column mode, and it acts only while the box has focus.
+    ''' </summary>
+    Private Sub mnuSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then
+            Exit Sub
         End If
-		
-	End Sub
+
+        If Current_rtb_InFocus Then
+            Current_rtb.SelectionStart = 0 : Current_rtb.SelectionLength = Current_rtb.TextLength
+        End If
+    End Sub
 	
-	Private Sub mnuDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateToolStripButton.Click, mnuDate.Click, DateToolStripMenuItem.Click
-		
-		If Current_rtb.ReadOnly Then Exit Sub
-		Dim paste_str_Date As String
-		paste_str_Date = frmOptions.Get_Date_Text(Str_Config(29))
-		Paste_str = paste_str_Date
-        If MM_Mode(tab_num_sel) Then
+    Private Sub mnuDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Current_rtb.ReadOnly Then Exit Sub
+        ' The date text comes from frmOptions.Get_Date_Text with Str_Config(29); like a paste, it
+        ' goes through the column editor in column mode and through Process_ActionName otherwise.
+        Dim date_str As String = frmOptions.Get_Date_Text(Str_Config(29))
+        Paste_str = date_str
+        If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then
             Edit_Columns("Paste_Date")
         Else
             ActionName = Action.Paste
@@ -721,23 +735,23 @@ next_i:
             SelectionStart_init_Bmk = Current_rtb.SelectionStart
             Selected_Text_KeyDown = Current_rtb.SelectedText
             Process_ActionName()
-		End If
-	End Sub
+        End If
+    End Sub
 	
-	Private Sub mnuDateTime_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimeToolStripButton.Click, mnuDateTime.Click, DateTimeToolStripMenuItem.Click
-		If Current_rtb.ReadOnly Then Exit Sub
-		Dim paste_str_DateTime As String = ""
-		Dim DateTimeFormatSpecifiers() As String = {"g", "G", "f", "F", "s"}
-		' Str_Config(70) must be 0 to 4 and picks a standard format. For example, 2 gives "f". Any
-		' other value gives the default format.
-		If In_Range(Str_Config(70), 0, 4) = False Then
-			paste_str_DateTime = Format(Now, "")
-		Else
-			paste_str_DateTime = Format(Now, DateTimeFormatSpecifiers(CInt(Str_Config(70))))
-		End If
-		
-		Paste_str = paste_str_DateTime
-		If MM_Mode(tab_num_sel) Then
+    Private Sub mnuDateTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Current_rtb.ReadOnly Then Exit Sub
+        Dim date_str As String = ""
+        ' Str_Config(70) picks one of five .NET standard formats by index. A value of 2 picks "f",
+        ' a full date with short time. A value outside 0 to 4 falls back to an empty format
+        ' string.
+        Dim formats_() As String = {"g", "G", "f", "F", "s"}
+        If Not In_Range(Str_Config(70), 0, 4) Then
+            date_str = Format(Now, "")
+        Else
+            date_str = Format(Now, formats_(CInt(Str_Config(70))))
+        End If
+        Paste_str = date_str
+        If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then
             Edit_Columns("Paste_Date")
         Else
             ActionName = Action.Paste
@@ -745,8 +759,8 @@ next_i:
             SelectionStart_init_Bmk = Current_rtb.SelectionStart
             Selected_Text_KeyDown = Current_rtb.SelectedText
             Process_ActionName()
-		End If
-	End Sub
+        End If
+    End Sub
 	
 	Private Sub mnuLowerCase_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 		If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
@@ -758,4 +772,13 @@ next_i:
 		
 	End Sub
 #End Region
+    Private Sub mnuUpperCase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Current_rtb.ReadOnly Or frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then Exit Sub
+        ' Same guards as lower case; Process_ActionName carries out the conversion from
+        ' ActionName.
+        If IsNumeric(Current_rtb.SelectedText) Then Exit Sub
+        ActionName = Action.UpperCase
+        Process_ActionName()
+    End Sub
+
 End Class

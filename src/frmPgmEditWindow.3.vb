@@ -6,24 +6,10 @@ Imports System.IO
 Partial Friend Class frmPgmEditWindow
     Inherits System.Windows.Forms.Form
 
-    Dim Last_TS_MenuItem_MouseDownName As String
-    Dim Last_TS_MenuItem_MouseUpName As String
-
-    Dim Bk_number As String
-
-    Public WithEvents mnuSave As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SaveToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents mnuLock As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuHexView As System.Windows.Forms.ToolStripMenuItem
 
 #Region "Menu Items Sub Section"
 
-    ''' <summary>
-    ''' Edit commands are refused when the box is read-only or MM_Mode is on for the selected tab. A
-    ''' selection that IsNumeric accepts, such as "42", is also left alone. Otherwise the handler
-    ''' only sets ActionName, and Process_ActionName carries out the edit.
-    ''' </summary>
-    Private Sub mnuProperCase_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuProperCase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         If IsNumeric(Current_rtb.SelectedText) Then Exit Sub
         ActionName = Action.ProperCase
@@ -140,7 +126,6 @@ Partial Friend Class frmPgmEditWindow
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         ActionName = Action.Transpose
         Process_ActionName()
-
     End Sub
     Private Sub mnuWordWrap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
@@ -286,14 +271,14 @@ ErrorHandler:
         ' Any runtime error in the method ends here, skipping the later reset of DereferenceLinks.
         MsgBox("menu_OpenFile Error: " & Err.Description)
     End Sub
-    Private Sub convertWin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ConvertWUM(0)
+    Private Sub convertWin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles convertWin.Click
+        ConvertWUM(save_formats.Win)
     End Sub
-    Private Sub convertUnix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ConvertWUM(1)
+    Private Sub convertUnix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles convertUnix.Click
+        ConvertWUM(save_formats.Unix)
     End Sub
-    Private Sub convertMac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ConvertWUM(2)
+    Private Sub convertMac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles convertMac.Click
+        ConvertWUM(save_formats.Mac)
     End Sub
     ''' <summary>
     ''' The click handlers pass 0 for Windows, 1 for Unix and 2 for Mac line endings. The file is
@@ -376,38 +361,35 @@ ErrorHandler:
         End If
 
     End Sub
-    ''' <summary>
-    ''' positions is passed to Restore_Selection_and_ScrollPosition, and the default "0 0 0 0" is
-    ''' used when none is given. The file's ticks are read through TS_MenuItem(tab_num_sel).Name
-    ''' rather than file_name, so the tab for file_name must already be the selected one.
-    ''' </summary>
     Private Sub load_file(ByVal file_name As String, Optional ByVal positions As String = "0 0 0 0")
-        If File.Exists(file_name) Then
-            My.Application.DoEvents()
-            FileDateTime_Ticks(tab_num_sel) = FileDateTime(TS_MenuItem(tab_num_sel).Name).Ticks
-            Dim fileextension As String = LCase(Path.GetExtension(file_name))
 
-            ' File_is_ASCII returns "True" or "False", or some other string that is treated as an
-            ' error message and shown in the box.
-            Dim ascii_result As String = File_is_ASCII(file_name)
-            If ascii_result <> "True" And ascii_result <> "False" Then
-                ' Each programmatic assignment of Text or Rtf in this method is wrapped in
-                ' TextChanged_Inhibit = True/False.
+        If File.Exists(file_name) Then
+
+            My.Application.DoEvents()
+
+            'have to get configured first
+            'So that we can read the file date time stamp as we save it
+            FileDateTime_Ticks(tab_num_sel) = FileDateTime(TS_MenuItem(tab_num_sel).Name).Ticks
+
+            Dim file_name_extension, File_Dirty_Read_Only As String
+            file_name_extension = LCase(System.IO.Path.GetExtension(file_name))
+            ' Returns "True" for text, "False" for binary, and any other string is an error
+            ' message, which is shown in place of the content.
+            File_Dirty_Read_Only = File_is_ASCII(file_name)
+            If File_Dirty_Read_Only <> "True" And File_Dirty_Read_Only <> "False" Then
+                ' TextChanged_Inhibit is raised around every programmatic content change here and
+                ' lowered straight after.
                 TextChanged_Inhibit = True
-                Current_rtb.Text = "Error: " & ascii_result
+                Current_rtb.Text = "Error: " & File_Dirty_Read_Only
                 TextChanged_Inhibit = False
 
-            ElseIf ascii_result = "False" Then  ' read in as Hex then convert to text
-
-                ' A file judged not ASCII is shown as a read-only hex dump and flagged in
-                ' Hex_View_rtb for this tab.
+            ElseIf File_Dirty_Read_Only = "False" Then
+                ' Binary files open read-only as a hex view.
                 Current_rtb.ReadOnly = True
                 Hex_View_rtb(tab_num_sel) = True
 
                 TextChanged_Inhibit = True
-                ' Assigning a bare RTF header with one empty paragraph clears any earlier
-                ' formatting before the hex text goes in.
-                Current_rtb.Rtf = RTF_header & "\par" & vbCrLf & "}"
+                Current_rtb.Rtf = RTF_header & "\par" & vbNewLine & "}"
                 TextChanged_Inhibit = False
 
                 TextChanged_Inhibit = True
@@ -417,88 +399,92 @@ ErrorHandler:
                 frmBookmarkSet.Add_Bookmark_Line_Text_to_ToolTip()
                 Restore_Selection_and_ScrollPosition(Current_rtb, positions, True)
 
-            Else    ' document is like text and is to be processed as text
-                ' A file that is read-only or hidden on disk opens read-only.
-                If (Rd_only(file_name) OrElse File_Hidden(file_name)) Then Current_rtb.ReadOnly = True
-                Dim AscText As String = ""
+            Else
+                ' Read-only or hidden files open read-only.
+                If Rd_only(file_name) OrElse File_Hidden(file_name) Then Current_rtb.ReadOnly = True
+                Dim file_all_text As String = ""
+
                 If Add_Color_to_Rtf Then
-                    ' When a page is loaded, all of the visible text formatting happens, but in the formatting process - large colored blocks gets updated into RTF format.
-                    '   After the blocks are set, they are read out of the RTF format so the blocks are not lost.
-                    ' When loading and reloading (tab movement), the text formatting takes a substantial amount of time that is avoided using this implementation.
                     TextChanged_Inhibit = True
                     Current_rtb.LoadFile(file_name, RichTextBoxStreamType.PlainText)
                     TextChanged_Inhibit = False
+
                     Update_Visible_Text_Color()
-                    AscText = Current_rtb.Text
-                    'Do not use RTB_Array(tab_num_sel).Text after this point until after restore_selection_and_ScrollPosition
-                    Text_to_RTF(AscText, 1)
+                    file_all_text = Current_rtb.Text
+
+                    ' RTF_string is read right after this call to build the coloured content.
+                    Text_to_RTF(file_all_text, 1)
                     TextChanged_Inhibit = True
-                    Current_rtb.Rtf = RTF_string & "\par" & vbCrLf & "}"
+                    Current_rtb.Rtf = RTF_string & "\par" & vbNewLine & "}"
                     TextChanged_Inhibit = False
+
                     frmBookmarkSet.Add_Bookmark_Line_Text_to_ToolTip()
                     Restore_Selection_and_ScrollPosition(Current_rtb, positions, True)
+
                 Else
-                    ' Encoding.Default is the system's ANSI code page.
-                    AscText = My.Computer.FileSystem.ReadAllText(file_name, System.Text.Encoding.Default)
+                    ' Encoding.Default reads with the system's ANSI code page.
+                    file_all_text = My.Computer.FileSystem.ReadAllText(file_name, Encoding.Default)
                     TextChanged_Inhibit = True
-                    Current_rtb.Rtf = RTF_header & "\par" & vbCrLf & "}"
+                    Current_rtb.Rtf = RTF_header & "\par" & vbNewLine & "}"
                     TextChanged_Inhibit = False
-                    ' Collapses CR CR LF to CR LF. For example, "a" & vbCr & vbCr & vbLf & "b"
-                    ' becomes "a" & vbCrLf & "b". Empty text skips the Replace.
-                    If AscText <> "" Then AscText = Replace(AscText, vbCr & vbCr & vbLf, vbCr & vbLf)
+
+                    If file_all_text <> "" Then
+                        ' Collapses CR CR LF into one CRLF: "a" CR CR LF "b" becomes "a" CR LF
+                        ' "b".
+                        file_all_text = Replace(file_all_text, vbCr & vbCr & vbLf, vbCrLf)
+                    End If
+
                     TextChanged_Inhibit = True
-                    Current_rtb.Text = AscText
+                    Current_rtb.Text = file_all_text
                     TextChanged_Inhibit = False
+
                     frmBookmarkSet.Add_Bookmark_Line_Text_to_ToolTip()
                     Restore_Selection_and_ScrollPosition(Current_rtb, positions, True)
                 End If
 
             End If
 
-            'Copy the current text for comparison to detect a change - the Text_Change handler will be called while loading the file
-            'and reset the text change variable - so now it's reset so the file doesn't try to save itself.
+            ' The loaded text becomes the unchanged baseline, so a fresh load counts as
+            ' unmodified.
             Spec_Text_after_Load_or_Save(tab_num_sel) = Current_rtb.Text
-            SaveToolStripButton.Enabled = False
-            mnuSave.Enabled = False
+            Me.SaveToolStripButton.Enabled = False
+            Me.mnuSave.Enabled = False
+
             Current_rtb.Focus()
         Else
-            ' A missing file only produces a message; the tab's text, baseline and Save state are
-            ' left as they were.
             MsgBox("File """ & file_name & """ not found")
         End If
     End Sub
 
-    Private Sub ArrowDown_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ArrowDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         FileListBox.Visible = Not FileListBox.Visible
     End Sub
-    Private Sub FileListBox_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' Refresh_Rectangle runs only when the list is hidden and form_loaded is True.
-        If form_loaded Then
-            If Not FileListBox.Visible Then
-                Refresh_Rectangle()
-            End If
-
+    Private Sub FileListBox_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If form_loaded AndAlso FileListBox.Visible = False Then
+            Refresh_Rectangle()
         End If
+
     End Sub
     Private Sub MenuStrip2_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
-        'Provides to hide if the mouse is clicked on one of the tabs.
-        MenuStrip2.ContextMenuStrip.Hide()
+        Me.MenuStrip2.ContextMenuStrip.Hide()
+
     End Sub
     Friend Sub TSn_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
-        Dim my_TSi As ToolStripMenuItem = CType(eventSender, ToolStripMenuItem)
-        Last_TS_MenuItem_MouseDownName = my_TSi.Name
-        ' Tabs still named "New?" get "Close window" as the first context item; saved files get
-        ' "Close".
-        If Strings.Left(my_TSi.Name, 4) = "New?" Then
+        Dim eventSender1 As ToolStripMenuItem = eventSender
+        Last_TS_MenuItem_MouseDownName = eventSender1.Name
+
+        ' Tabs for unsaved documents show "Close window" instead of "Close".
+        If Strings.Left(eventSender1.Name, 4) = "New?" Then
             MenuStrip2.ContextMenuStrip.Items(0).Text = "Close window"
         Else
             MenuStrip2.ContextMenuStrip.Items(0).Text = "Close"
         End If
-        ' Items 2 to 5 are shown only when the tab's Name is an existing file path.
-        MenuStrip2.ContextMenuStrip.Items(2).Visible = System.IO.File.Exists(my_TSi.Name)
-        MenuStrip2.ContextMenuStrip.Items(3).Visible = System.IO.File.Exists(my_TSi.Name)
-        MenuStrip2.ContextMenuStrip.Items(4).Visible = System.IO.File.Exists(my_TSi.Name)
-        MenuStrip2.ContextMenuStrip.Items(5).Visible = System.IO.File.Exists(my_TSi.Name)
+        ' Items 2 to 5 appear only when the tab name is a path to an existing file.
+        MenuStrip2.ContextMenuStrip.Items(2).Visible = File.Exists(eventSender1.Name)
+        MenuStrip2.ContextMenuStrip.Items(3).Visible = File.Exists(eventSender1.Name)
+        MenuStrip2.ContextMenuStrip.Items(4).Visible = File.Exists(eventSender1.Name)
+        MenuStrip2.ContextMenuStrip.Items(5).Visible = File.Exists(eventSender1.Name)
+
     End Sub
     Friend Sub TSn_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
         Dim my_TSi As ToolStripMenuItem = CType(eventSender, ToolStripMenuItem)

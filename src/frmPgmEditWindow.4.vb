@@ -185,17 +185,14 @@ Partial Friend Class frmPgmEditWindow
 
     End Sub
     Private Sub Zoom_100()
-        'reset zoomfactor to new font size after font change
-        Current_rtb.ZoomFactor = 2.0
-        Current_rtb.ZoomFactor = 1.0
-        LineNumbers.LineNumber_rtb.ZoomFactor = 2.0
-        LineNumbers.LineNumber_rtb.ZoomFactor = 1.0
-
-        ' Bookmark positions and their rectangle are computed again because line positions on
-        ' screen change with the zoom.
-        BookMarks.Refresh_Bookmark_locations()
-        BookMarks.Refresh_Rectangle()
-
+        ' Setting 2.0 first makes the next assignment a real change, so 1.0 takes effect even when
+        ' the control already reports 1.0.
+        Current_rtb.ZoomFactor = 2.0! : Current_rtb.ZoomFactor = 1.0!
+        LineNumber_rtb.ZoomFactor = 2.0! : LineNumber_rtb.ZoomFactor = 1.0!
+        ' Bookmark marks and the column rectangle depend on the zoom and are redrawn after it
+        ' changes.
+        Call Refresh_Bookmark_locations()
+        Call Refresh_Rectangle()
     End Sub
     Private Sub mnuWordWrapAuto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -304,19 +301,14 @@ Partial Friend Class frmPgmEditWindow
 
     End Sub
     Friend Function Ping_OK() As Boolean
-
-        ' Any exception from the ping, such as having no network, jumps to the label and gives
-        ' False.
-        On Error GoTo Ping_Err
-
-        If My.Computer.Network.Ping("www.editor-updates.example") = True Then
-            Return True
-        Else
-            Return False
-        End If
-
-Ping_Err:
-
+        ' This function pings the program's web server to see if a connection to the server exists.
+        ' If so, it returns True. If not, it returns False
+        On Error GoTo ErrHand
+        ' Ping throws when the host cannot be reached or resolved, and the handler turns that into
+        ' False. A plain False from Ping reaches Exit Function, which returns the default False.
+        If My.Computer.Network.Ping("www.editor-home.example") Then Return True
+        Exit Function
+ErrHand:
         Return False
 
     End Function
@@ -342,97 +334,70 @@ Ping_Err:
     End Sub
     Private Sub mnuPgmEditWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call Open_Web_Home()
-
     End Sub
     Private Sub mnuUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call Open_Web_Download()
-
     End Sub
     Private Sub mnuTechSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call Tech_support()
-
     End Sub
     Private Sub mnuCredits_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Call Open_Credits()
-
     End Sub
     Private Sub mnuAboutEditor_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Call About_SS()
-
     End Sub
     Friend Sub Link_Clicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs)
-
-        On Error GoTo Err_Hyperlink
-
-        ' The caret is moved to the character under the mouse before the link is opened with
-        ' Process.Start. A failure to start it is shown in a message box.
-        Dim charpoint As Point = Current_rtb.PointToClient(MousePosition)
-        Current_rtb.SelectionStart = Current_rtb.GetCharIndexFromPosition(New Point(charpoint.X, charpoint.Y))
-        System.Diagnostics.Process.Start(e.LinkText)
+        On Error GoTo ErrHand
+        ' Moves the caret to the clicked point before the link text is started through the shell.
+        ' Any failure is shown in a message box.
+        Dim p As Point = Current_rtb.PointToClient(Control.MousePosition)
+        Current_rtb.SelectionStart = Current_rtb.GetCharIndexFromPosition(New Point(p.X, p.Y))
+        Process.Start(e.LinkText)
         Exit Sub
-
-Err_Hyperlink:
-
-        MsgBox("Hyperlink Error: " & Err().Description)
+ErrHand:
+        MsgBox("Hyperlink Error: " & Err.Description)
     End Sub
     Friend Sub Current_rtb_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        ' Entering the text box hides the file list box. KeyDown depends on this, because it
-        ' swallows every key while that list is visible.
         Current_rtb_InFocus = True
         FileListBox.Visible = False
-
     End Sub
     Friend Sub Current_rtb_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Current_rtb_InFocus = False
-
     End Sub
-    Friend Sub Current_rtb_KeyPress(ByVal o As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    ''' <summary>
+    ''' In MM mode every character is swallowed, and only printable ASCII 32-126 reaches
+    ''' Edit_Columns.
+    ''' </summary>
+    Friend Sub Current_rtb_KeyPress(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        Dim key As String = e.KeyChar.ToString
 
-        'retrieves the character for the keyboard event
-        Dim StrKeyChar As String = e.KeyChar.ToString
-        Dim CharAsc As Integer
-
-        ' In column-edit mode the key is always marked handled, so the text box never inserts it
-        ' itself. Only printable ASCII characters, codes 32 to 126, are passed to Edit_Columns.
-        If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then
-
+        If MM_Mode(tab_num_sel) Then
             e.Handled = True
-            CharAsc = Asc(StrKeyChar)
-
-            If CharAsc >= 32 And CharAsc <= 126 Then
-                Call ColumnEdit_Arrows.Edit_Columns(StrKeyChar)
-            End If
-
+            Dim ascii As Integer = Asc(key)
+            If ascii >= 32 And ascii <= 126 Then Edit_Columns(key)
         End If
 
-        ' KeyDown sets KeyDown_Recorded when it has already recorded this key, so here only
-        ' characters that KeyDown left alone are added.
-        If RecordMode And KeyDown_Recorded = False Then ' To preclude recording chars produced by keyboard.vb.type char subroutine
-            ' Recording stops silently once RecordText_inx reaches the upper bound of RecordText.
-            ' Later keys are dropped.
+        ' Records only keystrokes that KeyDown did not already record. KeyDown_Recorded is reset
+        ' on every KeyDown. Recording stops without notice once RecordText is full.
+        If RecordMode And Not (KeyDown_Recorded) Then
             If RecordText_inx < UBound(RecordText) Then
                 RecordText_inx += 1
-                RecordText(RecordText_inx) = ""
-                RecordText(RecordText_inx) &= Format_Key_to_Send(StrKeyChar)
-                ' RecordText_raw keeps the typed character itself, while RecordText keeps the form
-                ' returned by Format_Key_to_Send.
-                RecordText_raw(RecordText_inx) = StrKeyChar
+                Dim RecordText_Text As String = ""
+                RecordText_Text = RecordText_Text & Format_Key_to_Send(key)
+                RecordText(RecordText_inx) = RecordText_Text
+                RecordText_raw(RecordText_inx) = key
             End If
         End If
 
     End Sub
     Friend Sub Current_rtb_KeyUp(ByVal eventSender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim key As String = e.KeyCode.ToString
 
-        Dim StrKeyChar As String = e.KeyCode.ToString
-
-        If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then
-
-            ' A Tab in column-edit mode repaints the column block only on key release, after the
-            ' column edit done on KeyDown.
-            If StrKeyChar = "Tab" Then
-                Call ColumnEdit.Paint_Column_Block("KeyUp Tab")
+        If MM_Mode(tab_num_sel) Then
+            If key = "Tab" Then
+                Call Paint_Column_Block("KeyUp Tab")
             End If
-
         End If
 
     End Sub
@@ -787,9 +752,7 @@ Err_Hyperlink:
 
     End Function
     Private Sub mnuPageSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
         Call PageSetup(PageSetupDialog1, PrintDocument1)
-
     End Sub
     Private Sub mnuPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Tab 0 has nothing to print, so preview and the toolbar button return at once.
@@ -804,13 +767,10 @@ Err_Hyperlink:
 
     End Sub
     Private Sub PrintToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If frmPgmEdit_RTB.tab_num_sel = 0 Then Exit Sub
-
-        ' The toolbar is disabled while PrintTxt runs and enabled again when it returns.
-        ToolStrip1.Enabled = False
-        PrintTxt(Current_rtb, PrintDialog1, PrintDocument1)
+        If tab_num_sel = 0 Then Exit Sub
+        ToolStrip1.Enabled = False  ' After clicking PrintToolStripButton, the printer did not work without pressing another form buttom first
+        Call PrintTxt(Current_rtb, PrintDialog1, PrintDocument1)     ' ToolStrip1.Enabled was added to force the focus to leave the PrintToolStripButton
         ToolStrip1.Enabled = True
-
     End Sub
     Private Sub SessionsToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         frmSessions.ShowDialog()
@@ -820,19 +780,19 @@ Err_Hyperlink:
         Restore_Settings()
     End Sub
     Private Sub MainMenu1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' Moving the pointer over the menus or toolbar puts focus back on the text box and hides
-        ' the file list. This happens only after the form has loaded and while it is active.
+        ' Focus moves only once form_loaded and Form_Active are both True.
         If form_loaded = True And Form_Active = True Then
             Current_rtb.Focus()
+
             FileListBox.Visible = False
 
         End If
+
     End Sub
     Private Sub ToolStrip1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If form_loaded = True And Form_Active = True Then
             Current_rtb.Focus()
             FileListBox.Visible = False
-
         End If
     End Sub
     Private Sub MenuStrip2_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -842,57 +802,43 @@ Err_Hyperlink:
         End If
     End Sub
     Friend Sub Current_rtb_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
-#If Not Mono Then
         If form_loaded = True And Form_Active = True Then
             Current_rtb.Focus()
-
         End If
-#End If
-
     End Sub
     Private Sub FileListBox_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If form_loaded = True And Form_Active = True Then
             FileListBox.Focus()
-
-        End If
-
-    End Sub
-    Friend Sub Current_rtb_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
-
-        ' Alt with a fixed-width font removes the context menu, so the mouse can be used for
-        ' column selection. In all other cases the normal menu is restored.
-        If My.Computer.Keyboard.AltKeyDown = True AndAlso FixedWidthFont = True Then
-            Current_rtb.ContextMenuStrip = Nothing
-        Else
-            Current_rtb.ContextMenuStrip = ContextMenuStrip1
-        End If
-
-        ' A mouse press counts as a move. The caret, the line count of the selection and the
-        ' 1-based line number are taken as the before-state for the text-changed and bookmark
-        ' handling.
-        ActionName = Action.Move
-        RTBox_TextChanged.SelectionStart_initial = Current_rtb.SelectionStart
-        RTBox_TextChanged.SelectionStart_init_Bmk = Current_rtb.SelectionStart
-        RTBox_TextChanged.SelectedText_Line_count_init = frmFindAll.Count_Items(Current_rtb.SelectedText, vbLf)
-        RTBox_TextChanged.Line_Num_init_Bmk_From = Current_rtb.GetLineFromCharIndex(Current_rtb.SelectionStart) + 1
-        RTBox_TextChanged.Line_Number_init_Bmk = Current_rtb.GetLineFromCharIndex(RTBox_TextChanged.SelectionStart_init_Bmk) + 1
-
-        If eventArgs.Button = System.Windows.Forms.MouseButtons.Left And eventArgs.Clicks = 1 Then
-
-            ' A single left click leaves column-edit mode and stores the click position, which is
-            ' also the centre point for later selection.
-            Call ColumnEdit.Clear_MM_Mode(True)
-
-            SelectionStart_1_Click = Current_rtb.SelectionStart
-
-            SelStart_CenterPoint = SelectionStart_1_Click
-
-        ElseIf eventArgs.Button = System.Windows.Forms.MouseButtons.Left And eventArgs.Clicks = 2 Then
-            ' A left double-click is passed to MouseClick2x. Other buttons only take the snapshots
-            ' above.
-            MouseClick2x()
-
         End If
     End Sub
+	Friend Sub Current_rtb_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+
+		' Alt-click with a fixed-width font shows no context menu; all other clicks get
+		' ContextMenuStrip1.
+		If My.Computer.Keyboard.AltKeyDown AndAlso (ColumnEdit_Arrows.FixedWidthFont) Then
+			Current_rtb.ContextMenuStrip = Nothing
+		Else
+			Current_rtb.ContextMenuStrip = ContextMenuStrip1
+		End If
+
+		' Records the selection before any edit, so RTBox_TextChanged can compare against it once
+		' the text changes.
+		PgmEdit_Globals_h.ActionName = Action.Move
+		RTBox_TextChanged.SelectionStart_initial = Current_rtb.SelectionStart
+		RTBox_TextChanged.SelectionStart_init_Bmk = Current_rtb.SelectionStart
+		RTBox_TextChanged.SelectedText_Line_count_init = frmFindAll.Count_Items(Current_rtb.SelectedText, vbLf)
+		RTBox_TextChanged.Line_Num_init_Bmk_From = Current_rtb.GetLineFromCharIndex(Current_rtb.SelectionStart) + 1
+		RTBox_TextChanged.Line_Number_init_Bmk = Current_rtb.GetLineFromCharIndex(RTBox_TextChanged.SelectionStart_init_Bmk) + 1
+
+		If eventArgs.Button = System.Windows.Forms.MouseButtons.Left And eventArgs.Clicks = 1 Then ' save 1st click information
+			Clear_MM_Mode(True)
+			SelectionStart_1_Click = Current_rtb.SelectionStart
+			SelStart_CenterPoint = SelectionStart_1_Click
+		ElseIf eventArgs.Button = System.Windows.Forms.MouseButtons.Left And eventArgs.Clicks = 2 Then ' Select the Word clicked
+
+			MouseClick2x()
+		End If
+
+	End Sub
 
 End Class

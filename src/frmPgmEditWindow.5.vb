@@ -10,96 +10,89 @@ Partial Friend Class frmPgmEditWindow
 
 #Region "Context Menu"
 
-    ''' <summary>
-    ''' Handles a double-click at the position stored in SelectionStart_1_Click, made 1-based in
-    ''' start_cursor. Outside hex view and MM mode, a valid bracket selects the whole bracketed
-    ''' span. Otherwise the word under the caret is selected. Clicks past the end of the text do
-    ''' nothing. SelStart_CenterPoint is set to the final selection start, which
-    ''' Current_rtb_SelectionChanged uses as the selection anchor.
-    ''' </summary>
-    Private Sub MouseClick2x()
-        Dim start_cursor As Integer = SelectionStart_1_Click + 1
-        If start_cursor > Current_rtb.TextLength Then
-            Exit Sub
-        End If
-        Dim wordLocal As String
-        If Not Hex_View_rtb(tab_num_sel) And Not MM_Mode(tab_num_sel) Then
-            Dim selected_char As String = ""
-            Dim match_char As String = ""
-            Dim selected_char_num As Integer = 1
-            ' Valid_Bracket_Item fills selected_char, and Get_Matching_Bracket_posn returns the
-            ' partner's 1-based position in selected_char_num, which keeps its start value of 1 if
-            ' nothing is found.
-            If Valid_Bracket_Item(start_cursor, selected_char) Then
-                Get_Matching_Bracket_posn(start_cursor, selected_char, match_char, selected_char_num)
-                ' The flag is held True only while the selection is set below, so
-                ' Current_rtb_SelectionChanged takes the line number from the clicked character
-                ' and redraws the rectangle.
-                double_click_bracket_match = True
-                If selected_char_num > start_cursor Then 'opening bracket clicked
-                    Current_rtb.SelectionStart = start_cursor - 1
-                    ' Example with text "a(b)c" and a click on "(": start_cursor=2 and the match
-                    ' is at 4, so SelectionStart=1 and SelectionLength=4-2+1=3, which selects
-                    ' "(b)".
-                    Current_rtb.SelectionLength = selected_char_num - start_cursor + Len(match_char)
-                ElseIf selected_char_num < start_cursor Then 'closing bracket clicked
-                    Current_rtb.SelectionStart = selected_char_num - 1
-                    ' Example with the same text and a click on ")": start_cursor=4 and the match
-                    ' is at 2, so SelectionStart=1 and SelectionLength=4-2+1=3, again "(b)".
-                    Current_rtb.SelectionLength = start_cursor - selected_char_num + Len(selected_char)
-                Else
-                    ' The match position equals the click position only when no partner was found,
-                    ' so just one character is selected at the existing start.
-                    Current_rtb.SelectionLength = 1 'no matching bracket
-                End If
-                double_click_bracket_match = False
-                SelStart_CenterPoint = Current_rtb.SelectionStart
-                Exit Sub
-            End If
-        End If
-        'if word is Language defined number, don't select it:
-        'e.g. HTML definition of number in a text string is &#34;, number defined by @#34@
-        Dim delim_list_dbl_ck As String = ""
-        ' HTML files use their own delimiter list, so number codes inside strings are not split
-        ' out as words.
-        If Current_Language_Type_per_Extension = "HTML" Then
-            delim_list_dbl_ck = delim_list_dbl_ck_html
-        Else
-            delim_list_dbl_ck = delim_list_dbl_ck_prog
-        End If
-        Dim start_line As String = ""
-        Dim line_start As Integer = 0
-        ' temp_line_number copies line_start while it is still 0, so the call below always passes
-        ' 1 as its third argument.
-        Dim temp_line_number As Integer = line_start
-        line_start = Current_rtb.GetFirstCharIndexOfCurrentLine
-        ' Extracts the caret's line from the full text, with line_start converted to a 1-based
-        ' position.
-        start_line = PE_Get_word.Get_Next_Line_New(Current_rtb.Text, line_start + 1, temp_line_number + 1)
-        Dim start_word As Integer = 1
-        Dim continuation As Boolean = False
-        Do
-            ' Words are scanned left to right across the line. The test below assumes start_word
-            ' ends up one past the end of the returned word.
-            wordLocal = PE_Get_word.Get_Next_Word_New(start_line, start_word, continuation, delim_list_dbl_ck)
-            ' A bare line feed marks the end of the line, so no word contained the caret.
-            If wordLocal = vbLf Then Exit Do
-            ' The caret column (1-based within the line) must lie between start_word-Len(word) and
-            ' start_word-1. The existing selection, without trailing spaces, must be no longer
-            ' than the word. Example: in line "foo bar" with the caret at column 6, the word "bar"
-            ' with start_word 8 covers columns 5 to 7, so it matches.
-            If (Current_rtb.SelectionStart - line_start + 1 >= start_word - Len(wordLocal) And Current_rtb.SelectionStart - line_start + 1 <= start_word - 1) And (Len(RTrim(Current_rtb.SelectedText)) <= Len(wordLocal)) Then
-                ' In the "foo bar" example this gives line_start+8-3-1 = line_start+4, the 0-based
-                ' index of "b".
-                Current_rtb.SelectionStart = line_start + start_word - Len(wordLocal) - 1
-                Current_rtb.SelectionLength = Len(wordLocal)
-                Exit Do
-            End If
-            ' A continuation result stops the scan after this word.
-            If continuation Then Exit Do
-        Loop
-        SelStart_CenterPoint = Current_rtb.SelectionStart
-    End Sub
+	Private Sub MouseClick2x()
+		' 1-based position of the first click; a click at or past the last character selects
+		' nothing.
+		Dim end_st_index As Integer = SelectionStart_1_Click + 1
+		If end_st_index > Current_rtb.TextLength Then
+			Exit Sub
+		End If
+		Dim cur_word, end_word As String
+		Dim curr_line As String
+		Dim char_index As Integer
+		Dim cur_word_end As Integer
+		Dim check_for_delim As Boolean
+
+		If Not Hex_View_rtb(tab_num_sel) And Not MM_Mode(tab_num_sel) Then
+			Dim st_index As Integer
+			Dim start_bkt_match, end_bkt_match As String
+			Dim end_bkt_start_st_index As Integer
+			st_index = end_st_index
+			start_bkt_match = ""
+			end_bkt_match = ""
+			end_bkt_start_st_index = 1
+			If Valid_Bracket_Item(st_index, start_bkt_match) Then
+				Get_Matching_Bracket_posn(end_st_index, start_bkt_match, end_bkt_match, end_bkt_start_st_index)
+				' This stays True while the selection is changed, so SelectionChanged reports the
+				' line of the first click and redraws the rectangle.
+				double_click_bracket_match = True
+				If end_bkt_start_st_index > end_st_index Then 'course the bracket location is after current location...
+					Current_rtb.SelectionStart = end_st_index - 1
+					' Forward match: the selection runs from the clicked bracket to the end of its
+					' partner. A click on index 10 with the partner at position 20 selects 10
+					' characters, 10 to 19.
+					Current_rtb.SelectionLength = end_bkt_start_st_index - end_st_index + Len(end_bkt_match)
+				ElseIf end_bkt_start_st_index < end_st_index Then
+					Current_rtb.SelectionStart = end_bkt_start_st_index - 1
+					Current_rtb.SelectionLength = end_st_index - end_bkt_start_st_index + Len(start_bkt_match)
+				Else
+					Current_rtb.SelectionLength = 1
+				End If
+				double_click_bracket_match = False
+				SelStart_CenterPoint = Current_rtb.SelectionStart
+				Exit Sub
+			End If
+		End If
+
+
+		cur_word = ""
+		If Current_Language_Type_per_Extension = "HTML" Then
+			cur_word = delim_list_dbl_ck_html
+		Else
+			cur_word = delim_list_dbl_ck_prog
+		End If
+
+		Dim start_line_index As Integer
+		curr_line = ""
+		start_line_index = 0
+		char_index = start_line_index
+		start_line_index = Current_rtb.GetFirstCharIndexOfCurrentLine
+		curr_line = Get_Next_Line_New(Current_rtb.Text, start_line_index + 1, char_index + 1)
+
+		cur_word_end = 1
+		check_for_delim = False
+		Do 'find the word to the left of current location ....
+			end_word = Get_Next_Word_New(curr_line, cur_word_end, check_for_delim, cur_word)
+			If end_word = vbLf Then
+				Exit Do
+			End If
+
+			' Positions here are 1-based within the line. The word spans cur_word_end -
+			' Len(end_word) to cur_word_end - 1. A selection wider than the word is left as it is.
+			If (Current_rtb.SelectionStart - start_line_index + 1 >= cur_word_end - Len(end_word)) And _
+			   (Current_rtb.SelectionStart - start_line_index + 1 <= cur_word_end - 1) And _
+				Len(RTrim(Current_rtb.SelectedText)) <= Len(end_word) Then
+				Current_rtb.SelectionStart = start_line_index + cur_word_end - Len(end_word) - 1
+				Current_rtb.SelectionLength = Len(end_word)
+				Exit Do
+			End If
+
+			If check_for_delim Then
+				Exit Do
+			End If
+		Loop
+		SelStart_CenterPoint = Current_rtb.SelectionStart
+	End Sub
 
     ''' <summary>
     ''' On a right-click, sets each context-menu item's enabled state just before the menu appears.
@@ -165,100 +158,106 @@ Partial Friend Class frmPgmEditWindow
         End If
     End Sub
 
-    ''' <summary>
-    ''' Runs on every caret or selection move. It updates the case menus, the "Ln" status field, the
-    ''' current-line marker, the line numbers and the selected line and character counts. While
-    ''' Text_Changing is set, the line and redraw work is skipped, but the counts are still updated.
-    ''' </summary>
-    Friend Sub Current_rtb_SelectionChanged(sender As System.Object, e As System.EventArgs)
-        ' Unless MM_SelectionLength_Enable is set, MM mode keeps the box from holding a normal
-        ' selection.
-        If MM_Mode(tab_num_sel) AndAlso Not MM_SelectionLength_Enable Then
-            Current_rtb.SelectionLength = 0
-        End If
-        Dim tmp_SelectionStart As Integer = Current_rtb.SelectionStart
-        Dim tmp_SelectionLength As Integer = Current_rtb.SelectionLength
-        mnuLowerCase.Enabled = Not Current_rtb.ReadOnly And tmp_SelectionLength > 0
-        mnuUpperCase.Enabled = Not Current_rtb.ReadOnly And tmp_SelectionLength > 0
-        mnuProperCase.Enabled = Not Current_rtb.ReadOnly And tmp_SelectionLength > 0
-        mnuInvertCase.Enabled = Not Current_rtb.ReadOnly And tmp_SelectionLength > 0
-        If Not Text_Changing Then
-            ' A bare caret becomes the new anchor. A selection keeps the anchor where it started,
-            ' which shows which way it grew.
-            If tmp_SelectionLength = 0 Then
-                SelStart_CenterPoint = tmp_SelectionStart
-            End If
-            Dim sel_start_line_temp As Integer = Current_rtb.GetLineFromCharIndex(Current_rtb.SelectionStart)
-            If double_click_bracket_match Then
-                Line_number = Current_rtb.GetLineFromCharIndex(SelectionStart_1_Click) + 1
-            Else
-                Dim sel_start_line_center As Integer = Current_rtb.GetLineFromCharIndex(SelStart_CenterPoint)
-                ' Ln is 1-based. With no selection it is the caret's line.
-                If tmp_SelectionLength = 0 Then
-                    Line_number = sel_start_line_temp + 1
-                ElseIf sel_start_line_center = sel_start_line_temp Then
-                    Dim str_temp = Current_rtb.SelectedText
-                    If Strings.Right(str_temp, 1) = vbLf Then 'line up selection
-                        Line_number = Current_rtb.GetLineFromCharIndex(tmp_SelectionStart + tmp_SelectionLength)
-                    Else 'line down selection
-                        Line_number = Current_rtb.GetLineFromCharIndex(tmp_SelectionStart + tmp_SelectionLength) + 1
-                    End If
-                Else
-                    ' The anchor is on a later line, so the selection grew upward and the start
-                    ' line is reported.
-                    Line_number = sel_start_line_temp + 1
-                End If
-            End If
-            sel_start_line_prev = sel_start_line_temp
-            StatusBar_Ln.Text = ("Ln " & FormatNumber2(Line_number))
-            ' The display is redrawn only when the line changes, or after a bracket double-click,
-            ' to avoid redundant work on each caret move.
-            If line_number_prev <> Line_number Or double_click_bracket_match Then
-                line_number_prev = Line_number
-                If double_click_bracket_match Then
-                    Refresh_Rectangle()
-                Else
-                    Dim First_charIndex As Integer
-                    ' For text under rtbLen_2MB the top-left hit test is used. Larger text uses
-                    ' the helper instead.
-                    If Current_rtb_TextLengthIni < rtbLen_2MB Then 'save time on smaller files
-                        First_charIndex = Current_rtb.GetCharIndexFromPosition(New Point(0, 0))
-                    Else
-                        First_charIndex = GetFirstCharIndexFromFromFirstVisibleLine(Current_rtb)
-                    End If
-                    Dim first_linenum As Integer = Current_rtb.GetLineFromCharIndex(First_charIndex)
-                    Dim point_temp_x As Point = Current_rtb.GetPositionFromCharIndex(First_charIndex)
-                    Dim point_temp_y As Integer = point_temp_x.Y
-                    ' The remainder of the first visible character's Y by the fixed font height is
-                    ' the pixel offset of a partly scrolled top line. VB Mod keeps the sign of Y.
-                    Dim diff2 As Integer = point_temp_y Mod Font_Height_SessionFixed
-                    Refresh_lblCurrLine(first_linenum, diff2)
-                    Refresh_Rectangle()
-                    If Current_rtb_TextLengthIni < rtbLen_2MB Then 'save time on smaller files
-                        LineNumbers.Update_LN_Text(False, "")
-                    Else
-                    End If
-                End If
-            Else
-                ' The rectangle is also redrawn when a selection collapses to a caret on the same
-                ' line.
-                If sel_len_prev > 0 And tmp_SelectionLength = 0 Then Refresh_Rectangle()
-            End If
-            sel_len_prev = tmp_SelectionLength
-        End If
-        StatusBar_Update_Request = True
-        If tmp_SelectionLength > 0 Then
-            ' Counts lines from the start to the last selected character, not to the end index.
-            ' Example: 5 characters within one line give 1 line.
-            Dim tot_lines As Integer = Current_rtb.GetLineFromCharIndex(tmp_SelectionStart + tmp_SelectionLength - 1) - Current_rtb.GetLineFromCharIndex(tmp_SelectionStart) + 1
-            StatusBar_Lines.Text = (FormatNumber2(tot_lines) & " Line" & s_null(tot_lines))
-            StatusBar_Chars.Text = (FormatNumber2(tmp_SelectionLength) & " Char" & s_null(tmp_SelectionLength))
-        Else
-            StatusBar_Lines.Text = ""
-            StatusBar_Chars.Text = ""
-        End If
-        Current_rtb.Focus()
-    End Sub
+	Friend Sub Current_rtb_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+
+		If MM_Mode(tab_num_sel) Then
+			' In MM mode, any selection is collapsed unless MM_SelectionLength_Enable allows it.
+			If Not MM_SelectionLength_Enable Then
+				Current_rtb.SelectionLength = 0
+			End If
+		End If
+
+		Dim sel_start, sel_len As Integer
+		Dim sel_st_line As Integer
+		sel_start = Current_rtb.SelectionStart
+		sel_len = Current_rtb.SelectionLength
+		mnuLowerCase.Enabled = (Not Current_rtb.ReadOnly) And sel_len > 0
+		mnuUpperCase.Enabled = (Not Current_rtb.ReadOnly) And sel_len > 0
+		mnuProperCase.Enabled = (Not Current_rtb.ReadOnly) And sel_len > 0
+		mnuInvertCase.Enabled = (Not Current_rtb.ReadOnly) And sel_len > 0
+
+		If Not Text_Changing Then
+			If sel_len = 0 Then
+				SelStart_CenterPoint = sel_start
+			End If
+			sel_st_line = Current_rtb.GetLineFromCharIndex(Current_rtb.SelectionStart)
+			If double_click_bracket_match Then
+				Line_number = Current_rtb.GetLineFromCharIndex(SelectionStart_1_Click) + 1
+			Else
+				Dim sel_start_chk As Integer
+				sel_start_chk = Current_rtb.GetLineFromCharIndex(SelStart_CenterPoint)
+				If sel_len = 0 Then
+					Line_number = sel_st_line + 1
+				ElseIf sel_start_chk = sel_st_line Then
+					Dim sellength_Str As String
+					sellength_Str = Current_rtb.SelectedText
+					If Microsoft.VisualBasic.Right(sellength_Str, 1) = vbLf Then
+						Line_number = Current_rtb.GetLineFromCharIndex(sel_start + sel_len)
+					Else
+						Line_number = Current_rtb.GetLineFromCharIndex(sel_start + sel_len) + 1
+					End If
+				Else
+					Line_number = sel_st_line + 1
+				End If
+			End If
+
+			sel_start_line_prev = sel_st_line
+			StatusBar_Ln.Text = "Ln " & FormatNumber2(Line_number)
+			If line_number_prev <> Line_number Or double_click_bracket_match Then
+				line_number_prev = Line_number
+
+				If double_click_bracket_match Then
+					Refresh_Rectangle()
+				Else
+					Dim char_index_currentline As Integer
+
+					' Texts of rtbLen_2MB or more use FirstVisibleLine instead of
+					' GetCharIndexFromPosition and skip the line-number text update.
+					If Current_rtb_TextLengthIni < rtbLen_2MB Then
+						char_index_currentline = Current_rtb.GetCharIndexFromPosition(New Point(0, 0))
+					Else
+						char_index_currentline = FirstVisibleLine.GetFirstCharIndexFromFromFirstVisibleLine(Current_rtb)
+					End If
+					Dim lineNumber As Integer = Current_rtb.GetLineFromCharIndex(char_index_currentline)
+					Dim point_at_char_index As Point = Current_rtb.GetPositionFromCharIndex(char_index_currentline)
+					Dim CurX_1 As Integer = point_at_char_index.Y
+					' Pixel offset of the top visible line inside one line height. For example, Y
+					' = 37 with height 16 gives 5.
+					Dim CurX_0 As Integer = CurX_1 Mod Font_Height_SessionFixed
+					Refresh_lblCurrLine(lineNumber, CurX_0)
+					Refresh_Rectangle()
+
+
+					If Current_rtb_TextLengthIni < rtbLen_2MB Then
+						Update_LN_Text(False, "")
+					End If
+				End If
+			Else
+				If sel_len_prev > 0 And sel_len = 0 Then
+					Refresh_Rectangle()
+				End If
+			End If
+			sel_len_prev = sel_len
+		End If
+
+
+		StatusBar_Update_Request = True
+		If sel_len > 0 Then
+			Dim selLines As Integer
+			' Subtracting 1 keeps a selection that ends just after a line feed from counting the
+			' next line. Two whole lines with their line feeds count as 2.
+			selLines = Current_rtb.GetLineFromCharIndex(sel_start + sel_len - 1) - Current_rtb.GetLineFromCharIndex(sel_start) + 1
+			StatusBar_Lines.Text = FormatNumber2(selLines) & " Line" & s_null(selLines)
+			StatusBar_Chars.Text = FormatNumber2(sel_len) & " Char" & s_null(sel_len)
+
+		Else
+			StatusBar_Lines.Text = ""
+			StatusBar_Chars.Text = ""
+		End If
+
+		Current_rtb.Focus()
+
+	End Sub
 
     ''' <summary>
     ''' Converts a character position on the caret's line into a display column with tabs expanded
@@ -288,47 +287,37 @@ Partial Friend Class frmPgmEditWindow
         Get_corrected_col_number = current_col_number
     End Function
 
-    Private Sub mnuRecent_Click(sender As Object, e As EventArgs)
-        Dim file_name As String
-        ' Menu text is built as the number, two spaces and the path in mnuFile_DropDown. Dropping
-        ' the first three characters of "3  C:\a.txt" leaves "C:\a.txt".
-        file_name = Mid(sender.ToString, 4)
-        FileLoad(file_name)
-    End Sub
+	Private Sub mnuRecent_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+		' Recent items show as "n  path" (one digit and two spaces), so the path starts at
+		' character 4. For example, "3  C:\a.txt" gives "C:\a.txt".
+		Dim file_name As String = Mid(sender.ToString, 4)
+		FileLoad(file_name, True)
+	End Sub
 
-    ''' <summary>
-    ''' Opens file_name in a new tab, or switches to its existing tab. When re_ld_query is True, it
-    ''' asks whether to reload the existing tab. Any answer other than "yes" leaves the tab as it
-    ''' is.
-    ''' </summary>
-    Private Sub FileLoad(file_name As String, Optional re_ld_query As Boolean = True)
-        ' Returns 0 when no tab holds the file. The value is only used when the file already
-        ' exists in a tab.
-        Dim tab_num As Integer = Get_RtbTab_Number(file_name)
-        If TabFileName_Exists(file_name) Then
-            Move_Tab_and_Select_if_Needed(tab_num, False)
-            If mnuHexView.Checked Then
-                Process_HexView_Click()
-            End If
-            If re_ld_query Then
-                Dim response_reload As String = ReLoad_Query(file_name)
-                If response_reload = "yes" Then
-                    ' The tag is set to the bare number with no space, so Tag_Loaded returns ""
-                    ' for this tab afterwards.
-                    TS_MenuItem(tab_num).Tag = CStr(tab_num)
-                    Move_Tab_and_Select_if_Needed(tab_num, True)
-                Else
-                    Exit Sub
-                End If
-            End If
-        Else
-            ' A new file is placed in a new tab, and slot tab_num_UB is selected after the current
-            ' box is deselected.
-            Create_Tab(file_name)
-            DeSelect_Current_RTB()
-            Select_Next_RTB(tab_num_UB, False, "0 0 0 0")
-        End If
-    End Sub
+	Private Sub FileLoad(ByVal file_name As String, Optional ByVal re_ld_query As Boolean = True)
+		Dim tab_num_exists As Integer = Get_RtbTab_Number(file_name)
+		If TabFileName_Exists(file_name) Then
+			Move_Tab_and_Select_if_Needed(tab_num_exists, False)
+			' A file that is already open leaves hex view before it is shown or reloaded.
+			If mnuHexView.Checked Then
+				Process_HexView_Click()
+			End If
+			If re_ld_query Then
+				Dim relod_reply As String = ReLoad_Query(file_name)
+				If relod_reply = "yes" Then
+					' Setting the tag to the bare tab number removes the text after the space, so
+					' Tag_Loaded returns "" for this tab.
+					TS_MenuItem(tab_num_exists).Tag = CStr(tab_num_exists)
+					Move_Tab_and_Select_if_Needed(tab_num_exists, True)
+				End If
+			End If
+		Else
+			' A new tab is created at tab_num_UB and then selected.
+			Create_Tab(file_name)
+			DeSelect_Current_RTB()
+			Select_Next_RTB(tab_num_UB, False, "0 0 0 0")
+		End If
+	End Sub
 
     ''' <summary>
     ''' Clears the stored recent-document slots. The menu items are rebuilt from these slots the
@@ -468,88 +457,92 @@ Partial Friend Class frmPgmEditWindow
         Return False
     End Function
 
-    Private Function ReLoad_Query(file_path As String) As String
-        Dim response As MsgBoxResult
-        ' OkCancel (1) Or AbortRetryIgnore (2) gives style 3, the Yes/No/Cancel buttons, matching
-        ' the results tested below.
-        response = MsgBox(" " & file_path & " is already loaded." & vbCrLf & " Reload this file?     CAUTION : Any changes will be lost", MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, "Reload ?")
-        If response = MsgBoxResult.Yes Then 'Yes=6
-            ' On Yes, MM mode, lock and word wrap are reset on the selected tab, which FileLoad
-            ' has just switched to.
-            Clear_MM_Mode(False)
-            mnuLock.Checked = False
-            File_Locked(tab_num_sel) = False
-            mnuWordWrapAuto.Checked = False
-            Word_Wrap_rtb(tab_num_sel) = False
-            Return "yes"
-        ElseIf response = MsgBoxResult.No Then 'No=7
-            Return "no"
-        ElseIf response = MsgBoxResult.Cancel Then 'Cancel=2
-            Return "cancel"
-        Else
-            ' Closing the box any other way returns "", which FileLoad treats the same as no.
-            Return ""
-        End If
-    End Function
+	Private Function ReLoad_Query(ByVal file_path As String) As String
 
-    ''' <summary>
-    ''' Refreshes the File menu as it opens. It sets the enabled states for the current tab and
-    ''' disables the line-ending item matching its File_Format. It also prunes recent paths that no
-    ''' longer exist and shows one mnuRecentN item per filled slot.
-    ''' </summary>
-    Private Sub mnuFile_DropDown(sender As Object, e As EventArgs)
-        Dim tabs_available As Boolean = tab_num_sel > 0
-        mnuSaveAs.Enabled = tabs_available
-        mnuSaveAll.Enabled = tabs_available
-        mnuClose.Enabled = tabs_available
-        mnuCloseAll.Enabled = tabs_available
-        If form_loaded Then mnuConvert.Enabled = tabs_available AndAlso File.Exists(TS_MenuItem(tab_num_sel).Name) AndAlso Not Current_rtb.ReadOnly
-        ' Item names pair format 0 with Win, 1 with Unix and 2 with Mac, so only conversions to a
-        ' different format are offered.
-        convertWin.Enabled = File_Format(tab_num_sel) <> 0
-        convertUnix.Enabled = File_Format(tab_num_sel) <> 1
-        convertMac.Enabled = File_Format(tab_num_sel) <> 2
-        mnuPrintPreview.Enabled = tabs_available
-        mnuPrint.Enabled = tabs_available
-        Dim file_name As String = TS_MenuItem(tab_num_sel).Name
-        mnuOpenWith.Enabled = File.Exists(file_name)
-        mnuExplorer.Enabled = File.Exists(file_name)
-        mnuLock.Enabled = File.Exists(file_name)
-        Dim i As Integer
-        For i = Recent_Doc_Start To 110
-            ' Slots whose file is gone are emptied before Flush_Empty_Docs is called with the
-            ' first slot.
-            If Not File.Exists(Str_Config(i)) Then Str_Config(i) = ""
-        Next
-        Flush_Empty_Docs(Recent_Doc_Start)
-        Dim rMenuName As String = ""
-        Dim rMenuNum As String = ""
-        For Each rMenuItem As ToolStripItem In mnuFile.DropDownItems
-            rMenuName = rMenuItem.Name
-            rMenuNum = Mid(rMenuName, 10)
-            If Strings.Left(rMenuName, 9) = "mnuRecent" Then
-                ' mnuRecentN uses slot Recent_Doc_Start+N-1. Example: mnuRecent3 reads
-                ' Recent_Doc_Start+2. Items with empty slots are hidden.
-                If Str_Config(Recent_Doc_Start + CInt(rMenuNum) - 1) <> "" Then
-                    rMenuItem.Visible = True
-                    rMenuItem.Text = rMenuNum & "  " & Str_Config(Recent_Doc_Start + CInt(rMenuNum) - 1)
-                Else
-                    rMenuItem.Visible = False
-                End If
-            End If
-        Next rMenuItem
-        Dim rdoc_files_stored As Boolean = False
-        For i = Recent_Doc_Start To 110
-            If Str_Config(i) <> "" Then
-                rdoc_files_stored = True
-            End If
-        Next
-        mnuClearRecentFiles.Enabled = rdoc_files_stored
-    End Sub
+		Dim reload_reply As Integer
+		' OkCancel (1) Or AbortRetryIgnore (2) gives 3, the same value as YesNoCancel, so the
+		' reply can be Yes, No or Cancel.
+		reload_reply = MsgBox(" " & file_path & " is already loaded." & vbCrLf & " Reload this file?     CAUTION : Any changes will be lost", MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, "Reload ?")
 
-    Private Sub mnuSearch_DropDown(sender As System.Object, e As System.EventArgs)
-        If form_loaded Then mnuMatchBrackets.Enabled = Not Hex_View_rtb(tab_num_sel) And Not MM_Mode(tab_num_sel)
-    End Sub
+		If reload_reply = vbYes Then
+			Clear_MM_Mode(False)
+			mnuLock.Checked = False
+			File_Locked(tab_num_sel) = False
+			mnuWordWrapAuto.Checked = False
+			Word_Wrap_rtb(tab_num_sel) = False
+			Return "yes"
+		ElseIf reload_reply = vbNo Then
+			Return "no"
+		ElseIf reload_reply = vbCancel Then
+			Return "cancel"
+		Else
+			Return ""
+		End If
+
+	End Function
+
+	Private Sub mnuFile_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFile.DropDownOpening
+		' True when any tab is selected.
+		Dim former_tab_number As Boolean = tab_num_sel > 0
+		mnuSaveAs.Enabled = former_tab_number
+		mnuSaveAll.Enabled = former_tab_number
+		mnuClose.Enabled = former_tab_number
+		mnuCloseAll.Enabled = former_tab_number
+		If form_loaded Then mnuConvert.Enabled = former_tab_number AndAlso IO.File.Exists(TS_MenuItem(tab_num_sel).Name) AndAlso Not Current_rtb.ReadOnly
+
+		convertWin.Enabled = (File_Format(tab_num_sel) <> FileFormat.DOS)
+		convertUnix.Enabled = (File_Format(tab_num_sel) <> FileFormat.UNIX)
+		convertMac.Enabled = (File_Format(tab_num_sel) <> FileFormat.MAC)
+
+		mnuPrintPreview.Enabled = former_tab_number
+		mnuPrint.Enabled = former_tab_number
+
+		Dim file_name As String = TS_MenuItem(tab_num_sel).Name
+		mnuOpenWith.Enabled = System.IO.File.Exists(file_name)
+		mnuExplorer.Enabled = System.IO.File.Exists(file_name)
+		mnuLock.Enabled = System.IO.File.Exists(file_name)
+
+		Dim i As Integer
+		For i = Recent_Doc_Start To 110
+			' Files that no longer exist are blanked before the menu is numbered from the list.
+			If Not System.IO.File.Exists(Str_Config(i)) Then
+				Str_Config(i) = ""
+			End If
+		Next
+		Flush_Empty_Docs(Recent_Doc_Start)
+
+		Dim t, n As String
+		t = ""
+		n = ""
+		Dim menuitem As ToolStripItem
+		For Each menuitem In mnuFile.DropDownItems
+			t = menuitem.Name
+			n = Mid(t, 10)
+			If Microsoft.VisualBasic.Left(t, 9) = "mnuRecent" Then
+				' Item mnuRecentN maps to slot Recent_Doc_Start + N - 1, so mnuRecent3 reads
+				' Recent_Doc_Start + 2. Every item whose name starts with "mnuRecent" must end in
+				' a number, or CInt fails.
+				If Str_Config(Recent_Doc_Start + CInt(n) - 1) <> "" Then
+					menuitem.Visible = True
+					menuitem.Text = n & "  " & Str_Config(Recent_Doc_Start + CInt(n) - 1)
+				Else
+					menuitem.Visible = False
+				End If
+			End If
+		Next
+
+		Dim found_one As Boolean = False
+		For i = Recent_Doc_Start To 110
+			If Str_Config(i) <> "" Then ' if any exists, we opt to let the user see disabled ClearRecent menu item (no opening the menu if nothing is there)
+				found_one = True
+			End If
+		Next
+		mnuClearRecentFiles.Enabled = found_one
+	End Sub
+
+	Private Sub mnuSearch_DropDown(ByVal sender As Object, ByVal e As System.EventArgs)
+		If form_loaded Then mnuMatchBrackets.Enabled = Not Hex_View_rtb(tab_num_sel) And Not MM_Mode(tab_num_sel)
+	End Sub
 
     Private Sub mnuView_DropDown(sender As System.Object, e As System.EventArgs)
         If form_loaded Then
@@ -561,17 +554,15 @@ Partial Friend Class frmPgmEditWindow
         End If
     End Sub
 
-    Private Sub mnuTools_DropDown(sender As System.Object, e As System.EventArgs)
-        If form_loaded Then
-            ' Sorting needs something other than line feeds and surrounding spaces, and an
-            ' editable tab.
-            mnuSortLines.Enabled = tab_num_sel > 0 AndAlso
-                                    Current_rtb.Text <> "" AndAlso
-                                    Trim(Replace(Current_rtb.Text, vbLf, "")) <> "" AndAlso
-                                    Not Current_rtb.ReadOnly
-            mnuTrim.Enabled = tab_num_sel > 0 AndAlso Current_rtb.Text <> "" AndAlso Not Current_rtb.ReadOnly
-        End If
-    End Sub
+	Private Sub mnuTools_DropDown(ByVal sender As Object, ByVal e As System.EventArgs)
+
+		If form_loaded Then
+			' Sort is enabled only if the text holds more than line feeds and spaces.
+			mnuSortLines.Enabled = (tab_num_sel > 0) AndAlso Current_rtb.Text <> "" AndAlso Trim(Replace(Current_rtb.Text, vbLf, "")) <> "" AndAlso Not Current_rtb.ReadOnly
+			mnuTrim.Enabled = (tab_num_sel > 0) AndAlso Current_rtb.Text <> "" AndAlso Not Current_rtb.ReadOnly
+		End If
+
+	End Sub
 
     ''' <summary>
     ''' Rebuilds the recent-macro items from slots 161 to 170, after emptying slots whose file is no

@@ -183,14 +183,17 @@ Partial Friend Class frmPgmEditWindow
     End Sub
 
     Private Sub Zoom_100()
-        ' Setting 2.0 first makes the next assignment a real change, so 1.0 takes effect even when
-        ' the control already reports 1.0.
-        Current_rtb.ZoomFactor = 2.0! : Current_rtb.ZoomFactor = 1.0!
-        LineNumber_rtb.ZoomFactor = 2.0! : LineNumber_rtb.ZoomFactor = 1.0!
-        ' Bookmark marks and the column rectangle depend on the zoom and are redrawn after it
-        ' changes.
-        Call Refresh_Bookmark_locations()
-        Call Refresh_Rectangle()
+        'reset zoomfactor to new font size after font change
+        Current_rtb.ZoomFactor = 2.0
+        Current_rtb.ZoomFactor = 1.0
+        LineNumbers.LineNumber_rtb.ZoomFactor = 2.0
+        LineNumbers.LineNumber_rtb.ZoomFactor = 1.0
+
+        ' Bookmark positions and their rectangle are computed again because line positions on
+        ' screen change with the zoom.
+        BookMarks.Refresh_Bookmark_locations()
+        BookMarks.Refresh_Rectangle()
+
     End Sub
 
     Private Sub mnuWordWrapAuto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuWordWrapAuto.Click
@@ -301,14 +304,19 @@ Partial Friend Class frmPgmEditWindow
     End Sub
 
     Friend Function Ping_OK() As Boolean
-        ' This function pings the program's web server to see if a connection to the server exists.
-        ' If so, it returns True. If not, it returns False
-        On Error GoTo ErrHand
-        ' Ping throws when the host cannot be reached or resolved, and the handler turns that into
-        ' False. A plain False from Ping reaches Exit Function, which returns the default False.
-        If My.Computer.Network.Ping("www.editor-home.example") Then Return True
-        Exit Function
-ErrHand:
+
+        ' Any exception from the ping, such as having no network, jumps to the label and gives
+        ' False.
+        On Error GoTo Ping_Err
+
+        If My.Computer.Network.Ping("www.editor-updates.example") = True Then
+            Return True
+        Else
+            Return False
+        End If
+
+Ping_Err:
+
         Return False
 
     End Function
@@ -333,39 +341,52 @@ ErrHand:
     End Sub
     Private Sub mnuPgmEditWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call Open_Web_Home()
+
     End Sub
     Private Sub mnuUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call Open_Web_Download()
+
     End Sub
     Private Sub mnuTechSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call Tech_support()
+
     End Sub
     Private Sub mnuCredits_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Call Open_Credits()
+
     End Sub
 
     Private Sub mnuAboutEditor_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Call About_SS()
+
     End Sub
 
     Friend Sub Link_Clicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs)
-        On Error GoTo ErrHand
-        ' Moves the caret to the clicked point before the link text is started through the shell.
-        ' Any failure is shown in a message box.
-        Dim p As Point = Current_rtb.PointToClient(Control.MousePosition)
-        Current_rtb.SelectionStart = Current_rtb.GetCharIndexFromPosition(New Point(p.X, p.Y))
-        Process.Start(e.LinkText)
+
+        On Error GoTo Err_Hyperlink
+
+        ' The caret is moved to the character under the mouse before the link is opened with
+        ' Process.Start. A failure to start it is shown in a message box.
+        Dim charpoint As Point = Current_rtb.PointToClient(MousePosition)
+        Current_rtb.SelectionStart = Current_rtb.GetCharIndexFromPosition(New Point(charpoint.X, charpoint.Y))
+        System.Diagnostics.Process.Start(e.LinkText)
         Exit Sub
-ErrHand:
-        MsgBox("Hyperlink Error: " & Err.Description)
+
+Err_Hyperlink:
+
+        MsgBox("Hyperlink Error: " & Err().Description)
     End Sub
     Friend Sub Current_rtb_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        ' Entering the text box hides the file list box. KeyDown depends on this, because it
+        ' swallows every key while that list is visible.
         Current_rtb_InFocus = True
         FileListBox.Visible = False
+
     End Sub
 
     Friend Sub Current_rtb_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Current_rtb_InFocus = False
+
     End Sub
 #End Region
 
@@ -376,28 +397,37 @@ ErrHand:
     Private Alt_KeyDown As Boolean
     Friend NumLock_On As Boolean
     Friend KeyDown_Recorded As Boolean
-    ''' <summary>
-    ''' In MM mode every character is swallowed, and only printable ASCII 32-126 reaches
-    ''' Edit_Columns.
-    ''' </summary>
-    Friend Sub Current_rtb_KeyPress(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim key As String = e.KeyChar.ToString
+    Friend Sub Current_rtb_KeyPress(ByVal o As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
-        If MM_Mode(tab_num_sel) Then
+        'retrieves the character for the keyboard event
+        Dim StrKeyChar As String = e.KeyChar.ToString
+        Dim CharAsc As Integer
+
+        ' In column-edit mode the key is always marked handled, so the text box never inserts it
+        ' itself. Only printable ASCII characters, codes 32 to 126, are passed to Edit_Columns.
+        If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then
+
             e.Handled = True
-            Dim ascii As Integer = Asc(key)
-            If ascii >= 32 And ascii <= 126 Then Edit_Columns(key)
+            CharAsc = Asc(StrKeyChar)
+
+            If CharAsc >= 32 And CharAsc <= 126 Then
+                Call ColumnEdit_Arrows.Edit_Columns(StrKeyChar)
+            End If
+
         End If
 
-        ' Records only keystrokes that KeyDown did not already record. KeyDown_Recorded is reset
-        ' on every KeyDown. Recording stops without notice once RecordText is full.
-        If RecordMode And Not (KeyDown_Recorded) Then
+        ' KeyDown sets KeyDown_Recorded when it has already recorded this key, so here only
+        ' characters that KeyDown left alone are added.
+        If RecordMode And KeyDown_Recorded = False Then ' To preclude recording chars produced by keyboard.vb.type char subroutine
+            ' Recording stops silently once RecordText_inx reaches the upper bound of RecordText.
+            ' Later keys are dropped.
             If RecordText_inx < UBound(RecordText) Then
                 RecordText_inx += 1
-                Dim RecordText_Text As String = ""
-                RecordText_Text = RecordText_Text & Format_Key_to_Send(key)
-                RecordText(RecordText_inx) = RecordText_Text
-                RecordText_raw(RecordText_inx) = key
+                RecordText(RecordText_inx) = ""
+                RecordText(RecordText_inx) &= Format_Key_to_Send(StrKeyChar)
+                ' RecordText_raw keeps the typed character itself, while RecordText keeps the form
+                ' returned by Format_Key_to_Send.
+                RecordText_raw(RecordText_inx) = StrKeyChar
             End If
         End If
 
@@ -405,12 +435,17 @@ ErrHand:
 
 
     Friend Sub Current_rtb_KeyUp(ByVal eventSender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim key As String = e.KeyCode.ToString
 
-        If MM_Mode(tab_num_sel) Then
-            If key = "Tab" Then
-                Call Paint_Column_Block("KeyUp Tab")
+        Dim StrKeyChar As String = e.KeyCode.ToString
+
+        If frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then
+
+            ' A Tab in column-edit mode repaints the column block only on key release, after the
+            ' column edit done on KeyDown.
+            If StrKeyChar = "Tab" Then
+                Call ColumnEdit.Paint_Column_Block("KeyUp Tab")
             End If
+
         End If
 
     End Sub
@@ -693,7 +728,9 @@ ErrHand:
     End Function
 
     Private Sub mnuPageSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
         Call PageSetup(PageSetupDialog1, PrintDocument1)
+
     End Sub
     Private Sub mnuPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrintPreview.Click
         If tab_num_sel = 0 Then Exit Sub
@@ -704,10 +741,13 @@ ErrHand:
     End Sub
 
     Private Sub PrintToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If tab_num_sel = 0 Then Exit Sub
-        ToolStrip1.Enabled = False  ' After clicking PrintToolStripButton, the printer did not work without pressing another form buttom first
-        Call PrintTxt(Current_rtb, PrintDialog1, PrintDocument1)     ' ToolStrip1.Enabled was added to force the focus to leave the PrintToolStripButton
+        If frmPgmEdit_RTB.tab_num_sel = 0 Then Exit Sub
+
+        ' The toolbar is disabled while PrintTxt runs and enabled again when it returns.
+        ToolStrip1.Enabled = False
+        PrintTxt(Current_rtb, PrintDialog1, PrintDocument1)
         ToolStrip1.Enabled = True
+
     End Sub
 
     Private Sub SessionsToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSessions.Click, SessionsToolStripButton.Click
@@ -723,20 +763,20 @@ ErrHand:
     End Sub
 
     Private Sub MainMenu1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' Focus moves only once form_loaded and Form_Active are both True.
+        ' Moving the pointer over the menus or toolbar puts focus back on the text box and hides
+        ' the file list. This happens only after the form has loaded and while it is active.
         If form_loaded = True And Form_Active = True Then
             Current_rtb.Focus()
-
             FileListBox.Visible = False
 
         End If
-
     End Sub
 
     Private Sub ToolStrip1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If form_loaded = True And Form_Active = True Then
             Current_rtb.Focus()
             FileListBox.Visible = False
+
         End If
     End Sub
 
@@ -749,15 +789,21 @@ ErrHand:
     End Sub
 
     Friend Sub Current_rtb_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+#If Not Mono Then
         If form_loaded = True And Form_Active = True Then
             Current_rtb.Focus()
+
         End If
+#End If
+
     End Sub
 
     Private Sub FileListBox_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If form_loaded = True And Form_Active = True Then
             FileListBox.Focus()
+
         End If
+
     End Sub
 #End Region
 

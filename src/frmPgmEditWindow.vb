@@ -635,10 +635,12 @@ Frm_Load_Err:
 
 
     Private Sub frmPgmEditWindow_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Activated can fire before the session tabs exist, so the file-modified check waits for
+        ' form_loaded.
         If form_loaded Then
             Form_Active = True
-            ' Each time the window is activated after loading, Check_File_Modified is called.
-            Check_File_Modified()
+
+            Call Check_File_Modified()
         End If
     End Sub
 
@@ -646,6 +648,8 @@ Frm_Load_Err:
         If form_loaded Then
             Form_Active = False
         End If
+
+
     End Sub
 
 #End Region        'TalneRixWindow_Form_Stuff

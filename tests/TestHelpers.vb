@@ -1,0 +1,19 @@
+Imports System.Threading
+
+Friend Module TestHelpers
+    ' Windows Forms wants a single-threaded apartment; the console runner's threads are MTA.
+    Friend Sub RunSta(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    body()
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+End Module
