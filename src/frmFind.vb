@@ -167,7 +167,7 @@ Friend Class frmFind
                     ' Cutting the text at the selection end keeps later searches from running past
                     ' the selection. search_sel_start, set below from the unchanged selection
                     ' start, bounds the beginning.
-                    rtb_text = Left(.Current_rtb.Text, pos)
+                    rtb_text = VB.Left(.Current_rtb.Text, pos)
                 Else
                     rtb_text = .Current_rtb.Text
                 End If

@@ -385,7 +385,7 @@ Partial Friend Class frmPgmEditWindow
     ''' After a resize the bookmark markers, rectangle, change bars and line numbers are
     ''' recalculated for the new visible area.
     ''' </summary>
-    Private Sub frmPgmEditWindow_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmPgmEditWindow_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
         If form_loaded Then
             ' Size is saved to configuration only in the normal window state, so minimising or
             ' maximising never overwrites the restore size.
@@ -411,7 +411,7 @@ Partial Friend Class frmPgmEditWindow
         End If
     End Sub
 
-    Private Sub frmPgmEditWindow_Move(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmPgmEditWindow_Move(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Move
         If form_loaded Then
             If Me.WindowState <> FormWindowState.Minimized And Me.WindowState <> FormWindowState.Maximized Then
                 'save normal size
@@ -453,7 +453,7 @@ Partial Friend Class frmPgmEditWindow
 
         End If
     End Sub
-    Private Sub frmPgmEditWindow_FormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmPgmEditWindow_FormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 	
         Dim Cancel As Boolean = False
 
@@ -606,7 +606,7 @@ Partial Friend Class frmPgmEditWindow
 		mnuRedo.Enabled = False
 		
 	End Sub
-    Private Sub mnuCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCut.Click, CutToolStripButton.Click, CutToolStripMenuItem.Click
         ' Records where the cut starts so bookmarks can be adjusted afterwards.
         SelectionStart_init_Bmk = Current_rtb.SelectionStart
         Dim selected_txt As String = ""
@@ -634,7 +634,7 @@ Partial Friend Class frmPgmEditWindow
         End If
 
     End Sub
-	Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopy.Click, CopyToolStripButton.Click, CopyToolStripMenuItem.Click
 		Dim paste_str_Copy As String = ""
 		If Current_rtb_InFocus Then
 			If MM_Mode(tab_num_sel) And rectW >= 2 Then
@@ -649,7 +649,7 @@ Partial Friend Class frmPgmEditWindow
 			End If
 		End If
 	End Sub
-    Private Sub mnuPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPaste.Click, PasteToolStripButton.Click, PasteToolStripMenuItem.Click
         If Current_rtb.ReadOnly Then Exit Sub
         If Not Clipboard.ContainsText Then Exit Sub
         ' The paste is ignored while Process_ActionName is still running from an earlier action.
@@ -681,7 +681,7 @@ Partial Friend Class frmPgmEditWindow
 
     End Sub
 
-	Private Sub mnuSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub mnuSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSelectAll.Click, SelectAllToolStripMenuItem.Click
 		
 		If MM_Mode(tab_num_sel) Then Exit Sub
 		
@@ -730,7 +730,12 @@ Partial Friend Class frmPgmEditWindow
             Process_ActionName()
 		End If
 	End Sub
-    Private Sub mnuLowerCase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	' True when the setting is a whole number from low_val to high_val.
+	Private Function In_Range(ByVal setting As String, ByVal low_val As Integer, ByVal high_val As Integer) As Boolean
+		Dim n As Integer
+		Return Integer.TryParse(setting, n) AndAlso n >= low_val AndAlso n <= high_val
+	End Function
+    Private Sub mnuLowerCase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLowerCase.Click, LowerCaseToolStripMenuItem.Click
         If Current_rtb.ReadOnly Or frmPgmEdit_RTB.MM_Mode(frmPgmEdit_RTB.tab_num_sel) Then Exit Sub
         ' A selection that IsNumeric accepts, such as "42", is left unchanged; read-only boxes and
         ' column mode are also excluded.

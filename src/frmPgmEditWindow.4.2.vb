@@ -15,7 +15,7 @@ Partial Friend Class frmPgmEditWindow
     Friend WithEvents mnuLock As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHexView As System.Windows.Forms.ToolStripMenuItem
 
-    Private Sub mnuUpperCase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuUpperCase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUpperCase.Click, UpperCaseToolStripMenuItem.Click
         ' Editing actions do nothing on a read-only box or while the tab is in MM_Mode.
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         ' A numeric selection is left unchanged. IsNumeric also accepts forms such as "1e5", so
@@ -30,7 +30,7 @@ Partial Friend Class frmPgmEditWindow
     ''' selection that IsNumeric accepts, such as "42", is also left alone. Otherwise the handler
     ''' only sets ActionName, and Process_ActionName carries out the edit.
     ''' </summary>
-    Private Sub mnuProperCase_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuProperCase_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuProperCase.Click, ProperCaseToolStripMenuItem.Click
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         If IsNumeric(Current_rtb.SelectedText) Then Exit Sub
         ActionName = Action.ProperCase
@@ -44,19 +44,19 @@ Partial Friend Class frmPgmEditWindow
         Process_ActionName()
     End Sub
 
-    Private Sub mnuDeleteToWordEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteEndWordToolStripMenuItem.Click
+    Private Sub mnuDeleteToWordEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteEndWordToolStripMenuItem.Click, mnuDeleteToWordEnd.Click
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         ActionName = Action.DeleteToWordEnd
         Process_ActionName()
     End Sub
 
-    Private Sub mnuDeleteToLineEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteEndLineToolStripMenuItem.Click
+    Private Sub mnuDeleteToLineEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteEndLineToolStripMenuItem.Click, mnuDeleteToLineEnd.Click
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         ActionName = Action.DeleteToLineEnd
         Process_ActionName()
     End Sub
 
-    Private Sub mnuDeleteLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteLineToolStripMenuItem.Click
+    Private Sub mnuDeleteLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteLineToolStripMenuItem.Click, mnuDeleteLine.Click
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         ' The caret start is stored before Process_ActionName runs.
         SelectionStart_init_Bmk = Current_rtb.SelectionStart
@@ -64,7 +64,7 @@ Partial Friend Class frmPgmEditWindow
         Process_ActionName()
     End Sub
 
-    Private Sub mnuComment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommentToolStripMenuItem.Click
+    Private Sub mnuComment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommentToolStripMenuItem.Click, mnuComment.Click
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         ActionName = Action.Comment
         Process_ActionName()
@@ -112,7 +112,7 @@ Partial Friend Class frmPgmEditWindow
         End If
     End Sub
 
-    Private Sub mnuTranspose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuTranspose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTranspose.Click, TransposeToolStripMenuItem.Click
         If Current_rtb.ReadOnly Or MM_Mode(tab_num_sel) Then Exit Sub
         ActionName = Action.Transpose
         Process_ActionName()
@@ -135,7 +135,7 @@ Partial Friend Class frmPgmEditWindow
 
     End Sub
 
-    Private Sub mnuUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnDoToolStripMenuItem.Click
+    Private Sub mnuUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnDoToolStripMenuItem.Click, mnuUndo.Click, UnDoToolStripButton.Click
         ActionName = Action.UnDo
         SelectionStart_init_Bmk = Current_rtb.SelectionStart
         Dim text_before As String = Current_rtb.Text
@@ -153,7 +153,7 @@ Partial Friend Class frmPgmEditWindow
         Current_rtb.SelectionLength = 0
     End Sub
 
-    Private Sub mnuRedo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReDoToolStripMenuItem.Click
+    Private Sub mnuRedo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReDoToolStripMenuItem.Click, mnuRedo.Click, ReDoToolStripButton.Click
         ActionName = Action.ReDo
         SelectionStart_init_Bmk = Current_rtb.SelectionStart
         Dim text_before As String = Current_rtb.Text
@@ -168,7 +168,7 @@ Partial Friend Class frmPgmEditWindow
         If MM_Mode(tab_num_sel) Then Paint_Column_Block("Refresh_Column")
     End Sub
 
-    Private Sub mnuNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNew.Click, NewToolStripButton.Click
         Create_New()
     End Sub
     Friend Sub Create_New()
@@ -185,7 +185,7 @@ Partial Friend Class frmPgmEditWindow
         mnuSave.Enabled = False
         Current_rtb.Focus()
     End Sub
-    Private Sub mnuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpen.Click, OpenToolStripButton.Click
         menu_OpenFile(CommonDialog1Open)
     End Sub
 
@@ -259,15 +259,15 @@ L0:
 
     End Sub
 
-    Private Sub convertWin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub convertWin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles convertWin.Click
         ConvertWUM(0)
     End Sub
 
-    Private Sub convertUnix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub convertUnix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles convertUnix.Click
         ConvertWUM(1)
     End Sub
 
-    Private Sub convertMac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub convertMac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles convertMac.Click
         ConvertWUM(2)
     End Sub
 
@@ -428,10 +428,10 @@ L0:
             MsgBox("File """ & file_name & """ not found")
         End If
     End Sub
-    Private Sub ArrowDown_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ArrowDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox_ArrowDown.Click
         FileListBox.Visible = Not FileListBox.Visible
     End Sub
-    Private Sub FileListBox_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FileListBox_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FileListBox.VisibleChanged
         ' Refresh_Rectangle runs only when the list is hidden and form_loaded is True.
         If form_loaded Then
             If Not FileListBox.Visible Then
@@ -441,7 +441,7 @@ L0:
         End If
     End Sub
 
-    Private Sub MenuStrip2_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub MenuStrip2_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles MenuStrip2.MouseUp
         'Provides to hide if the mouse is clicked on one of the tabs.
         MenuStrip2.ContextMenuStrip.Hide()
     End Sub
@@ -553,7 +553,7 @@ Bk14ToolStripButton.MouseDown, Bk15ToolStripButton.MouseDown
         If Not IsNumeric(Bk_number_local) Then Bk_number_local = CStr(Asc(Bk_number_local) - 55)
         GoToBookmark(Bk_number_local)
     End Sub
-    Private Sub lblCloseRTB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCloseRTB.Click
+    Private Sub lblCloseRTB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCloseRTB.Click, mnuClose.Click
         Dim save_option_in As Boolean = False
         CloseRTBox(tab_num_sel, "Close File", save_option_in)
     End Sub

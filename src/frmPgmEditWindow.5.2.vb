@@ -134,7 +134,7 @@ Partial Friend Class frmPgmEditWindow
 
     End Sub
 
-    Private Sub mnuCloseAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuCloseAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCloseAll.Click
         '==================================================
         'close all tabs - including the currently selected tab
         'make currently selected tab the last to be closed
@@ -156,7 +156,7 @@ Partial Friend Class frmPgmEditWindow
 
     End Sub
 
-    Private Sub mnuSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSave.Click, SaveToolStripButton.Click
         FileSave(tab_num_sel)
     End Sub
 
@@ -196,7 +196,7 @@ FileSaveHandler:
     '===================================================================
     'Save All modified files
     '===================================================================
-    Private Sub mnuSaveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSaveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveAll.Click, SaveAllToolStripButton.Click
         Dim status_cancel As Boolean
 
         FileSaveAll(status_cancel)
@@ -271,7 +271,7 @@ FileSaveAllHandler:
 
     End Sub
 
-    Private Sub mnuSaveAs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuSaveAs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSaveAs.Click
         FileSaveAs(tab_num_sel)
     End Sub
 
@@ -454,7 +454,7 @@ FileSaveAsHandler:
     End Sub
 
 
-    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         Me.Close()
     End Sub
 
@@ -541,7 +541,7 @@ FileSaveAsHandler:
         Open_ASCII_Table()
     End Sub
 
-    Private Sub mnuCalculator_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuCalculator_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCalculator.Click
         On Error GoTo CalcError
         Process.Start("calc.exe")
         Exit Sub
@@ -549,7 +549,7 @@ FileSaveAsHandler:
 CalcError:
         MsgBox("""calc.exe"" not found")
     End Sub
-    Private Sub mnuNotepad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuNotepad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNotepad.Click
 
         On Error GoTo NotepadError
         Process.Start("notepad.exe")
@@ -560,7 +560,7 @@ NotepadError:
 
     End Sub
 
-    Private Sub mnuW3schools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuW3schools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuW3schools.Click
         Process.Start("https://www.w3schools.com/")
 
     End Sub

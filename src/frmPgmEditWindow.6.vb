@@ -23,7 +23,7 @@ Partial Friend Class frmPgmEditWindow
         '   would (should be) the same as the tab name.
 
         Dim caption As String = ""
-        Dim caption_end As String = "  -  ProgramEdit " & PgmEdit_Portable & "5.1"
+        Dim caption_end As String = "  -  ProgramEdit " & PgmEdit_Portable & "5.1.2"
 
         '  Form Caption
 
@@ -320,7 +320,7 @@ Ping_Err:
         Return False
 
     End Function
-    Private Sub mnuPgmEditHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HelpToolStripButton.Click
+    Private Sub mnuPgmEditHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HelpToolStripButton.Click, mnuPgmEditHelp.Click
         Call Open_Help("Help_PE.html")
     End Sub
 
@@ -339,24 +339,24 @@ Ping_Err:
     Private Sub mnuShortcutKeys_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShortcutKeys.Click
         Call Open_CustomizeShortcuts_Help()
     End Sub
-    Private Sub mnuPgmEditWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPgmEditWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPgmEditWeb.Click
         Call Open_Web_Home()
 
     End Sub
-    Private Sub mnuUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUpdates.Click
         Call Open_Web_Download()
 
     End Sub
-    Private Sub mnuTechSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuTechSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTechSupport.Click
         Call Tech_support()
 
     End Sub
-    Private Sub mnuCredits_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuCredits_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCredits.Click
         Call Open_Credits()
 
     End Sub
 
-    Private Sub mnuAboutEditor_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuAboutEditor_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAboutEditor.Click
         Call About_SS()
 
     End Sub
@@ -727,20 +727,20 @@ Err_Hyperlink:
         Return ""
     End Function
 
-    Private Sub mnuPageSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPageSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPageSetup.Click, PageSetupToolStripButton.Click
 
         Call PageSetup(PageSetupDialog1, PrintDocument1)
 
     End Sub
-    Private Sub mnuPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrintPreview.Click
+    Private Sub mnuPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrintPreview.Click, PrintPreviewToolStripButton.Click
         If tab_num_sel = 0 Then Exit Sub
         Call PrintPreview(Current_rtb, PrintPreviewDialog1, PrintDialog1, PrintDocument1)
     End Sub
-    Private Sub mnuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrint.Click
         Call PrintTxt(Current_rtb, PrintDialog1, PrintDocument1)
     End Sub
 
-    Private Sub PrintToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PrintToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripButton.Click
         If frmPgmEdit_RTB.tab_num_sel = 0 Then Exit Sub
 
         ' The toolbar is disabled while PrintTxt runs and enabled again when it returns.
@@ -757,12 +757,16 @@ Err_Hyperlink:
 
     End Sub
 
+    Private Sub mnuDebug_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDebug.Click
+        frmDebug.Show()
+    End Sub
+
     Private Sub mnuRestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRestore.Click
 
         Call Restore_Settings()
     End Sub
 
-    Private Sub MainMenu1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MainMenu1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MainMenu1.MouseEnter
         ' Moving the pointer over the menus or toolbar puts focus back on the text box and hides
         ' the file list. This happens only after the form has loaded and while it is active.
         If form_loaded = True And Form_Active = True Then
@@ -772,7 +776,7 @@ Err_Hyperlink:
         End If
     End Sub
 
-    Private Sub ToolStrip1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStrip1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStrip1.MouseEnter
         If form_loaded = True And Form_Active = True Then
             Current_rtb.Focus()
             FileListBox.Visible = False
@@ -781,7 +785,7 @@ Err_Hyperlink:
     End Sub
 
 
-    Private Sub MenuStrip2_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuStrip2_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuStrip2.MouseEnter
         If form_loaded = True And Form_Active = True Then
             Current_rtb.Focus()
 
@@ -798,7 +802,7 @@ Err_Hyperlink:
 
     End Sub
 
-    Private Sub FileListBox_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FileListBox_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileListBox.MouseEnter
         If form_loaded = True And Form_Active = True Then
             FileListBox.Focus()
 

@@ -176,7 +176,7 @@ Partial Friend Class frmPgmEditWindow
 		End If
 	End Sub
 
-	Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+	Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
 
 		If form_loaded Then
 			CommentToolStripMenuItem.Enabled = Not Current_rtb.ReadOnly And Not MM_Mode(tab_num_sel) And Current_Language_Name <> "none"
@@ -190,7 +190,7 @@ Partial Friend Class frmPgmEditWindow
 	End Sub
 
 
-	Private Sub ContextMenuStrip2_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+	Private Sub ContextMenuStrip2_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip2.Opening
 
 		If form_loaded Then
 			Dim tab_menu_index As Integer = Get_RtbTab_Number(Last_TS_MenuItem_MouseDownName)
@@ -328,7 +328,7 @@ Partial Friend Class frmPgmEditWindow
 
 	End Function
 
-    Private Sub mnuRecent_Click(sender As Object, e As EventArgs)
+    Private Sub mnuRecent_Click(sender As Object, e As EventArgs) Handles mnuRecent1.Click, mnuRecent2.Click, mnuRecent3.Click, mnuRecent4.Click, mnuRecent5.Click, mnuRecent6.Click, mnuRecent7.Click, mnuRecent8.Click, mnuRecent9.Click
         Dim file_name As String
         ' Menu text is built as the number, two spaces and the path in mnuFile_DropDown. Dropping
         ' the first three characters of "3  C:\a.txt" leaves "C:\a.txt".
@@ -531,7 +531,7 @@ Partial Friend Class frmPgmEditWindow
     ''' disables the line-ending item matching its File_Format. It also prunes recent paths that no
     ''' longer exist and shows one mnuRecentN item per filled slot.
     ''' </summary>
-    Private Sub mnuFile_DropDown(sender As Object, e As EventArgs)
+    Private Sub mnuFile_DropDown(sender As Object, e As EventArgs) Handles mnuFile.DropDownOpening
         Dim tabs_available As Boolean = tab_num_sel > 0
         mnuSaveAs.Enabled = tabs_available
         mnuSaveAll.Enabled = tabs_available
@@ -581,7 +581,7 @@ Partial Friend Class frmPgmEditWindow
         mnuClearRecentFiles.Enabled = rdoc_files_stored
     End Sub
 
-    Private Sub mnuSearch_DropDown(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuSearch_DropDown(sender As System.Object, e As System.EventArgs) Handles mnuSearch.DropDownOpening
         If form_loaded Then mnuMatchBrackets.Enabled = Not Hex_View_rtb(tab_num_sel) And Not MM_Mode(tab_num_sel)
     End Sub
 
@@ -593,7 +593,7 @@ Partial Friend Class frmPgmEditWindow
 			mnuHexView.Enabled = (tab_num_sel > 0) AndAlso System.IO.File.Exists(file_name) AndAlso File_is_ASCII(file_name) = "True" AndAlso Current_rtb.TextLength > 0
 		End If
 	End Sub
-    Private Sub mnuTools_DropDown(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuTools_DropDown(sender As System.Object, e As System.EventArgs) Handles mnuTools.DropDownOpening
         If form_loaded Then
             ' Sorting needs something other than line feeds and surrounding spaces, and an
             ' editable tab.
@@ -668,7 +668,7 @@ Partial Friend Class frmPgmEditWindow
 	End Sub
 
 
-	Private Sub FileListBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub FileListBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileListBox.SelectedIndexChanged
 		If form_loaded Then
 
 			If FileListBox.SelectedItem Is Nothing Then

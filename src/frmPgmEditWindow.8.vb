@@ -24,7 +24,7 @@ Partial Friend Class frmPgmEditWindow
 
     '============================================================================================================================================================================
     '============================================================================================================================================================================
-    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
 
         ' Any runtime error ends the current tick without a message, and the next tick starts
         ' again from the top.
@@ -393,7 +393,7 @@ err_label:
 
     '============================================================================================================================================================================
     '============================================================================================================================================================================
-    Private Sub HighLightToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HighLightToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HighLightToolStripButton.Click, mnuHighlight.Click
         Dim ResultInt As Integer = frmHighlight.ShowDialog()
 
         If ResultInt = DialogResult.Cancel Then
@@ -431,13 +431,13 @@ err_label:
 
     '=====================================================================================================================================================
     '=====================================================================================================================================================
-    Private Sub FindToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FindToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindToolStripButton.Click, mnuFind.Click
         Dim ResultInt As Integer = frmFind.ShowDialog()
     End Sub
 
     '=====================================================================================================================================================
     '=====================================================================================================================================================
-    Private Sub ReplaceToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReplaceToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReplaceToolStripButton.Click, mnuReplace.Click
         Dim ResultInt As Integer = frmReplace.ShowDialog()
     End Sub
 
@@ -450,14 +450,14 @@ err_label:
 
     '=====================================================================================================================================================
     '=====================================================================================================================================================
-    Private Sub FileFindToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FileFindToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileFindToolStripButton.Click, mnuFileFind.Click
         Dim ResultInt As Integer = frmFileFind.ShowDialog()
 
     End Sub
 
     '=====================================================================================================================================================
     '=====================================================================================================================================================
-    Private Sub FileReplaceToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileReplace.Click
+    Private Sub FileReplaceToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileReplace.Click, FileReplaceToolStripButton.Click
         Dim ResultInt As Integer = frmFileReplace.ShowDialog()
 
     End Sub
@@ -591,7 +591,7 @@ err_label:
     Dim Spell_Dialog_Result As Integer
     Dim Spell_StartInx As Integer
 
-    Private Sub spelling_EndOfText(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub spelling_EndOfText(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpellChecker.EndOfText
         ' Setting DialogResult on the modal suggestion form closes it.
         SpellChecker.SuggestionForm.DialogResult = Windows.Forms.DialogResult.Cancel
 
@@ -618,7 +618,7 @@ err_label:
 
     End Sub
 
-    Private Sub SpellChecker_DeletedWord(ByVal sender As Object, ByVal e As SpellingEventArgs)
+    Private Sub SpellChecker_DeletedWord(ByVal sender As Object, ByVal e As SpellingEventArgs) Handles SpellChecker.DeletedWord
         Dim TextIndex As Integer = e.TextIndex + Spell_StartInx
         Dim Length As Integer = e.Word.Length
         Current_rtb.Select(TextIndex, Length)
@@ -628,7 +628,7 @@ err_label:
 
     End Sub
 
-    Private Sub SpellChecker_ReplacedWord(ByVal sender As Object, ByVal e As ReplaceWordEventArgs)
+    Private Sub SpellChecker_ReplacedWord(ByVal sender As Object, ByVal e As ReplaceWordEventArgs) Handles SpellChecker.ReplacedWord
         Dim TextIndex As Integer = e.TextIndex + Spell_StartInx
         Dim Length As Integer = e.Word.Length
         Current_rtb.Select(TextIndex, Length)

@@ -120,10 +120,10 @@ Partial Friend Class frmPgmEditWindow
 #End Region
 
 	''' <summary>
-	''' Reference fields start as Nothing. RTB_AccessOrder_List and Current_rtb must be assigned
-	''' before any member is called on them.
+	''' Reference fields start as Nothing. Current_rtb must be assigned before any member is
+	''' called on it; RTB_AccessOrder_List starts empty, as Create_Tab appends to it from the first tab.
 	''' </summary>
-	Friend RTB_AccessOrder_List As StringBuilder
+	Friend RTB_AccessOrder_List As New StringBuilder
 
 	Friend Line_number As Integer
 	''' <summary>

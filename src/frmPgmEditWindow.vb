@@ -80,7 +80,7 @@ Partial Friend Class frmPgmEditWindow
     ''' line. When another instance is already running, it passes the file on through the
     ''' registry and closes this new window instead.
     ''' </summary>
-    Private Sub frmPgmEditWindow_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmPgmEditWindow_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' Any runtime error in the rest of the load, such as a failed CInt or CBool on a
         ' config entry, jumps to the label below. That label exits silently, so every setup
         ' step after the failing one is skipped.
@@ -634,7 +634,7 @@ Frm_Load_Err:
     End Sub
 
 
-    Private Sub frmPgmEditWindow_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPgmEditWindow_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' Activated can fire before the session tabs exist, so the file-modified check waits for
         ' form_loaded.
         If form_loaded Then
@@ -644,7 +644,7 @@ Frm_Load_Err:
         End If
     End Sub
 
-    Private Sub frmPgmEditWindow_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPgmEditWindow_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         If form_loaded Then
             Form_Active = False
         End If
@@ -658,7 +658,7 @@ Frm_Load_Err:
     'if click of existing RTB # - make it current (needed right after a recent FILE add
     'Tag holds RTB_Number
 
-    Private Sub MenuStrip2_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+    Private Sub MenuStrip2_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles MenuStrip2.ItemClicked
         ' The clicked item's Tag starts with the tab number and may be followed by a blank and
         ' more text. For example, "3 x" gives 3 and "7" gives 7.
         Dim Tag_value As String

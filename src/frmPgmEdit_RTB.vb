@@ -4,6 +4,7 @@ Module frmPgmEdit_RTB
     Public PE_Array_UB As Integer = 100000
 
     Public Word_Wrap_rtb() As Boolean
+    Public Hex_View_rtb() As Boolean
     Public First_Paste_Full_SelectedRtf() As Boolean
     Public Paste_char_count() As Integer
     Public File_Locked() As Boolean

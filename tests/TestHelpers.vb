@@ -2,7 +2,7 @@ Imports System.Threading
 
 Friend Module TestHelpers
     ' Windows Forms wants a single-threaded apartment; the console runner's threads are MTA.
-    Friend Sub RunSta(ByVal body As Action)
+    Friend Sub RunSta(ByVal body As System.Action)
         Dim failure As Exception = Nothing
         Dim t As New Thread(Sub()
                                 Try

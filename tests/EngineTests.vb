@@ -1,0 +1,428 @@
+' Edit engine (issue 4): every action through RTBox_TextChanged.Process_ActionName on the main
+' window's own tab box, each edit one step of the box's Undo history, the change bars and
+' bookmarks that follow the lines, and the position helpers.
+Public Class EngineTests
+
+    ' Mono's RichTextBox undo (6.8) does not restore the text of a replaced span: the tests check
+    ' there that an edit is one Undo step, and the restored text only on .NET Framework.
+    Private Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
+    ' Shows the main window of this (STA) thread, opens a new tab and puts text in it as a load
+    ' does (no edit, empty undo history), with the given selection.
+    Private Shared Function Box(ByVal text As String, ByVal sel_start As Integer, ByVal sel_len As Integer) As RichTextBox
+        Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+        f.Show()
+        f.Create_New()
+        Highlight_Active(tab_num_sel) = False
+        Add_Color_to_Rtf = False
+        TabSize = 4 : TabExpand = True
+        Str_Config(78) = "10"
+        f.TextChanged_Inhibit = True
+        f.Current_rtb.Text = text
+        f.TextChanged_Inhibit = False
+        f.Current_rtb.ClearUndo()
+        f.Current_rtb.Select(sel_start, sel_len)
+        Return f.Current_rtb
+    End Function
+
+    ' Path A: the handler sets the action and calls the engine.
+    Private Shared Sub Run(ByVal what As Action)
+        ActionName = what
+        Process_ActionName()
+    End Sub
+
+    ' The edit is one Undo step back to before, and Redo gives after again.
+    Private Shared Sub UndoRedo(ByVal rtb As RichTextBox, ByVal before As String, ByVal after As String)
+        Assert.Equal(after, rtb.Text)
+        Assert.True(rtb.CanUndo)
+        rtb.Undo()
+        Assert.False(rtb.CanUndo)
+        Assert.True(rtb.CanRedo)
+        If OnMono Then Exit Sub
+        Assert.Equal(before, rtb.Text)
+        rtb.Redo()
+        Assert.Equal(after, rtb.Text)
+    End Sub
+
+    Private Shared Function Bars() As Integer()
+        Return Enumerable.Range(0, 10).Select(Function(i) LineChange_LnNum(tab_num_sel, i)).ToArray()
+    End Function
+
+    ' Change bars on the given 1-based lines, most recent first.
+    Private Shared Sub SetBars(ByVal ParamArray lines() As Integer)
+        Clear_File_LineChange_Array(tab_num_sel)
+        For i As Integer = 0 To lines.Length - 1
+            LineChange_LnNum(tab_num_sel, i) = lines(i)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Case_changes_rewrite_the_selection_and_keep_it()
+        RunSta(Sub()
+                   Dim cases = {Tuple.Create(Action.UpperCase, "HELLO WORLD 1"), Tuple.Create(Action.LowerCase, "hello world 1"),
+                                Tuple.Create(Action.ProperCase, "Hello World 1"), Tuple.Create(Action.InvertCase, "hELLO World 1")}
+                   For Each c In cases
+                       Dim rtb = Box("x Hello wORLD 1" & vbLf & "y", 2, 13)
+                       Run(c.Item1)
+                       Assert.Equal("x " & c.Item2 & vbLf & "y", rtb.Text)
+                       Assert.Equal(2, rtb.SelectionStart)
+                       Assert.Equal(13, rtb.SelectionLength)
+                       UndoRedo(rtb, "x Hello wORLD 1" & vbLf & "y", "x " & c.Item2 & vbLf & "y")
+                       Assert.Equal(Action.None, ActionName)
+                   Next
+                   ' Nothing selected: nothing to change.
+                   Dim r2 = Box("abc", 1, 0)
+                   Run(Action.UpperCase)
+                   Assert.Equal("abc", r2.Text)
+                   Assert.False(r2.CanUndo)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Delete_to_word_end_and_line_end_stop_at_the_line_feed()
+        RunSta(Sub()
+                   Dim rtb = Box("say hello(world)" & vbLf & "next", 5, 0)
+                   Run(Action.DeleteToWordEnd)
+                   UndoRedo(rtb, "say hello(world)" & vbLf & "next", "say h(world)" & vbLf & "next")
+                   ' At a delimiter the delimiter alone goes; at the line feed nothing.
+                   rtb = Box("a (b)" & vbLf & "c", 1, 0)
+                   Run(Action.DeleteToWordEnd)
+                   Assert.Equal("a(b)" & vbLf & "c", rtb.Text)
+                   rtb = Box("ab" & vbLf & "c", 2, 0)
+                   Run(Action.DeleteToWordEnd)
+                   Assert.Equal("ab" & vbLf & "c", rtb.Text)
+
+                   rtb = Box("one two" & vbLf & "three", 3, 0)
+                   Run(Action.DeleteToLineEnd)
+                   UndoRedo(rtb, "one two" & vbLf & "three", "one" & vbLf & "three")
+                   rtb = Box("one" & vbLf & "last", 5, 0)
+                   Run(Action.DeleteToLineEnd)
+                   Assert.Equal("one" & vbLf & "l", rtb.Text)
+                   Assert.Equal(5, rtb.SelectionStart)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Delete_line_removes_it_and_moves_the_lines_below_up()
+        RunSta(Sub()
+                   Dim rtb = Box("l1" & vbLf & "l2" & vbLf & "l3" & vbLf & "l4", 4, 0)
+                   SetBars(4)
+                   SelectionStart_init_Bmk = rtb.SelectionStart
+                   Run(Action.DeleteLine)
+                   Assert.Equal(3, rtb.SelectionStart)
+                   ' The bar of line 4 is now on line 3, the edited line 2 has its bar.
+                   Assert.Equal({2, 3}, Bars().Take(2).ToArray())
+                   UndoRedo(rtb, "l1" & vbLf & "l2" & vbLf & "l3" & vbLf & "l4", "l1" & vbLf & "l3" & vbLf & "l4")
+                   ' The last line has no line feed: its text goes, the line stays.
+                   rtb = Box("l1" & vbLf & "l2", 4, 0)
+                   Run(Action.DeleteLine)
+                   Assert.Equal("l1" & vbLf, rtb.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Transpose_swaps_the_two_characters_after_the_caret()
+        RunSta(Sub()
+                   Dim rtb = Box("abcd", 1, 0)
+                   Run(Action.Transpose)
+                   Assert.Equal(1, rtb.SelectionStart)
+                   UndoRedo(rtb, "abcd", "acbd")
+                   ' Not across a line feed, not past the end.
+                   rtb = Box("ab" & vbLf & "c", 1, 0)
+                   Run(Action.Transpose)
+                   Assert.Equal("ab" & vbLf & "c", rtb.Text)
+                   rtb = Box("ab", 1, 0)
+                   Run(Action.Transpose)
+                   Assert.Equal("ab", rtb.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Comment_toggles_the_languages_marker_on_the_selected_lines()
+        RunSta(Sub()
+                   If Lang_Info_Array Is Nothing Then InitializeLanguage_Info_Array()
+                   Dim vb As Integer = Array.FindIndex(Lang_Info_Array, Function(l) l.Lname = "VB")
+                   Dim bat As Integer = Array.FindIndex(Lang_Info_Array, Function(l) l.Lname = "Batch")
+                   Dim html As Integer = Array.FindIndex(Lang_Info_Array, Function(l) l.Lname = "HTML")
+                   Dim text As String = "a = 1" & vbLf & "  b" & vbLf & "c"
+                   ' The selection ends just after line 2's line feed: lines 1 and 2.
+                   Dim rtb = Box(text, 2, 8)
+                   CL_inx = vb
+                   Run(Action.Comment)
+                   Dim done As String = "'a = 1" & vbLf & "'  b" & vbLf & "c"
+                   Assert.Equal(done, rtb.Text)
+                   Assert.Equal(0, rtb.SelectionStart)
+                   Assert.Equal(11, rtb.SelectionLength)
+                   Run(Action.Comment)
+                   Assert.Equal(text, rtb.Text)
+                   rtb = Box(text, 0, 0)
+                   Run(Action.Comment)
+                   UndoRedo(rtb, text, "'a = 1" & vbLf & "  b" & vbLf & "c")
+
+                   CL_inx = bat
+                   rtb = Box("echo" & vbLf & "x", 1, 0)
+                   Run(Action.Comment)
+                   Assert.Equal("Rem echo" & vbLf & "x", rtb.Text)
+                   CL_inx = html
+                   rtb = Box("<b>" & vbLf & "<i>", 0, 5)
+                   Run(Action.Comment)
+                   Assert.Equal("<!--<b>-->" & vbLf & "<!--<i>-->", rtb.Text)
+                   Run(Action.Comment)
+                   Assert.Equal("<b>" & vbLf & "<i>", rtb.Text)
+                   CL_inx = 0
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Tab_right_indents_to_the_next_stop_or_each_selected_line()
+        RunSta(Sub()
+                   Dim rtb = Box("ab" & vbLf & "c", 1, 0)
+                   Run(Action.TabRight)
+                   Assert.Equal(4, rtb.SelectionStart)
+                   UndoRedo(rtb, "ab" & vbLf & "c", "a   b" & vbLf & "c")
+                   rtb = Box(vbTab & "x", 1, 0)
+                   TabExpand = False
+                   Run(Action.TabRight)
+                   Assert.Equal(vbTab & vbTab & "x", rtb.Text)
+                   ' Several lines: each one, then the lines are selected.
+                   rtb = Box("ab" & vbLf & "cd" & vbLf & "ef", 1, 3)
+                   TabExpand = True
+                   Run(Action.TabRight)
+                   Assert.Equal(0, rtb.SelectionStart)
+                   Assert.Equal(13, rtb.SelectionLength)
+                   UndoRedo(rtb, "ab" & vbLf & "cd" & vbLf & "ef", "    ab" & vbLf & "    cd" & vbLf & "ef")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Tab_left_takes_one_indent_back_to_the_previous_stop()
+        RunSta(Sub()
+                   Dim rtb = Box("      x" & vbLf & "y", 7, 0)
+                   Run(Action.TabLeft)
+                   Assert.Equal(5, rtb.SelectionStart)
+                   UndoRedo(rtb, "      x" & vbLf & "y", "    x" & vbLf & "y")
+                   rtb = Box(vbTab & "a" & vbLf & "  b" & vbLf & "c", 0, 6)
+                   Run(Action.TabLeft)
+                   Assert.Equal("a" & vbLf & "b" & vbLf & "c", rtb.Text)
+                   Assert.Equal(3, rtb.SelectionLength)
+                   ' No indent: no edit.
+                   rtb = Box("x", 0, 0)
+                   Run(Action.TabLeft)
+                   Assert.False(rtb.CanUndo)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TabTextLeft_removes_blanks_back_to_the_previous_stop_only()
+        TabSize = 4
+        Dim col As Integer = 6, removed As Integer = 0
+        ' "ab", a tab to column 5, two spaces: the spaces go, the tab stays.
+        Assert.Equal("ab" & vbTab & "x" & vbLf, TabTextLeft("ab" & vbTab & "  x" & vbLf, col, removed))
+        Assert.Equal(2, removed)
+        Assert.Equal(4, col)
+        ' At a stop the tab before it goes.
+        col = 4
+        Assert.Equal("abx", TabTextLeft("ab" & vbTab & "x", col, removed))
+        Assert.Equal(1, removed)
+        ' No blank before col, or col at column 1: unchanged.
+        col = 2
+        Assert.Equal("ab", TabTextLeft("ab", col, removed))
+        Assert.Equal(0, removed)
+        col = 1
+        Assert.Equal(" a", TabTextLeft(" a", col, removed))
+        Assert.Equal(0, removed)
+    End Sub
+
+    <Fact>
+    Public Sub Paste_replaces_the_selection_and_shifts_later_bars_and_bookmarks()
+        RunSta(Sub()
+                   Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+                   Dim rtb = Box("a1" & vbLf & "a2" & vbLf & "a3", 1, 1)
+                   Dim name As String = TS_MenuItem(tab_num_sel).Name
+                   Str_Config(51) = name & TRFP_delim & "3" & TRFP_delim & "0 0 0 0" & TRFP_delim
+                   f.Panel2.Controls("pb1").Visible = True
+                   SetBars(3)
+                   SelectionStart_init_Bmk = 1
+                   Paste_str = "x" & vbLf & "y"
+                   Run(Action.Paste)
+                   Assert.Equal(4, rtb.SelectionStart)
+                   Assert.Equal(0, rtb.SelectionLength)
+                   Assert.Equal(4, Get_Bookmark_Line_number(1))
+                   Assert.Equal({1, 4}, Bars().Take(2).ToArray())
+                   UndoRedo(rtb, "a1" & vbLf & "a2" & vbLf & "a3", "ax" & vbLf & "y" & vbLf & "a2" & vbLf & "a3")
+                   Str_Config(51) = ""
+                   ' An empty Paste_str deletes the selection.
+                   rtb = Box("abc", 1, 1)
+                   Paste_str = ""
+                   Run(Action.Paste)
+                   Assert.Equal("ac", rtb.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Replace_writes_the_replacement_and_leaves_the_caret_at_the_match()
+        RunSta(Sub()
+                   Dim rtb = Box("one two" & vbLf & "two", 4, 3)
+                   SetBars(2)
+                   Search_Common.RE_Replace_str = "2" & vbLf & "2"
+                   Sel_Start_init_Replace = 4
+                   Run(Action.Replace_text)
+                   Assert.Equal(4, rtb.SelectionStart)
+                   Assert.Equal({1, 3}, Bars().Take(2).ToArray())
+                   UndoRedo(rtb, "one two" & vbLf & "two", "one 2" & vbLf & "2" & vbLf & "two")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Word_wrap_refills_between_the_margins()
+        RunSta(Sub()
+                   Str_Config(19) = "3" : Str_Config(22) = "12"
+                   Dim rtb = Box("aaa bbb  ccc" & vbLf & "ddd" & vbLf & vbLf & "eee" & vbLf & "z", 0, 22)
+                   Selected_Text_KeyDown = rtb.SelectedText
+                   Run(Action.WordWrap)
+                   Dim wrapped As String = "  aaa bbb" & vbLf & "  ccc ddd" & vbLf & vbLf & "  eee" & vbLf
+                   Assert.Equal(0, rtb.SelectionStart)
+                   Assert.Equal(wrapped.Length, rtb.SelectionLength)
+                   UndoRedo(rtb, "aaa bbb  ccc" & vbLf & "ddd" & vbLf & vbLf & "eee" & vbLf & "z", wrapped & "z")
+                   ' No selection: the caret line.
+                   Str_Config(19) = "1" : Str_Config(22) = "5"
+                   rtb = Box("x" & vbLf & "ab cd ef", 3, 0)
+                   Selected_Text_KeyDown = ""
+                   Run(Action.WordWrap)
+                   Assert.Equal("x" & vbLf & "ab cd" & vbLf & "ef", rtb.Text)
+                   Str_Config(19) = "1" : Str_Config(22) = "80"
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Enter_indents_the_new_line_and_moves_the_lines_below()
+        RunSta(Sub()
+                   Dim rtb = Box("    ab" & vbLf & "c", 6, 0)
+                   SetBars(2)
+                   ' What KeyDown and the box do for Return with auto-indent on.
+                   ActionName = Action.Enter
+                   SelectionStart_init_Bmk = 6
+                   Selected_Text_KeyDown = ""
+                   Leading_Whitespace = "    "
+                   rtb.SelectedText = vbLf
+                   Assert.Equal("    ab" & vbLf & "    " & vbLf & "c", rtb.Text)
+                   Assert.Equal(11, rtb.SelectionStart)
+                   Assert.Equal({1, 3}, Bars().Take(2).ToArray())
+                   Assert.Equal(Action.None, ActionName)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Backspace_cut_and_typing_over_lines_move_the_bars_up()
+        RunSta(Sub()
+                   ' Backspace at the start of line 2 joins it to line 1.
+                   Dim rtb = Box("a" & vbLf & "b" & vbLf & "c", 2, 0)
+                   SetBars(3)
+                   ActionName = Action.Typing : SubActionName = SubAction.Backspace
+                   SelectionStart_init_Bmk = 2 : Line_delta_Keydown = 1 : Selected_Text_KeyDown = ""
+                   rtb.Select(1, 1) : rtb.SelectedText = ""
+                   Assert.Equal({1, 2}, Bars().Take(2).ToArray())
+                   ' Cut of two lines, as mnuCut_Click does it.
+                   rtb = Box("a" & vbLf & "b" & vbLf & "c" & vbLf & "d", 0, 4)
+                   SetBars(4)
+                   ActionName = Action.Cut : SelectionStart_init_Bmk = 0
+                   Selected_Text_KeyDown = rtb.SelectedText : Line_delta_Keydown = 2
+                   rtb.SelectedText = ""
+                   Assert.Equal({1, 2}, Bars().Take(2).ToArray())
+                   ' A character typed over a selection that held a line feed.
+                   rtb = Box("ab" & vbLf & "cd" & vbLf & "e", 1, 3)
+                   SetBars(3)
+                   ActionName = Action.Typing : SubActionName = SubAction.None
+                   SelectionStart_init_Bmk = 1 : Selected_Text_KeyDown = rtb.SelectedText
+                   rtb.SelectedText = "X"
+                   Assert.Equal({1, 2}, Bars().Take(2).ToArray())
+                   ' An arrow key leaves Typing with no change: the next change is no edit of it.
+                   Assert.Equal(Action.None, ActionName)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Read_only_and_column_mode_refuse_and_the_state_is_reset()
+        RunSta(Sub()
+                   Dim rtb = Box("abc", 0, 3)
+                   rtb.ReadOnly = True
+                   SubActionName = SubAction.Delete
+                   Run(Action.UpperCase)
+                   Assert.Equal("abc", rtb.Text)
+                   Assert.Equal(Action.None, ActionName)
+                   Assert.Equal(SubAction.None, SubActionName)
+                   Assert.False(Process_ActionName_in_Process)
+                   rtb.ReadOnly = False
+                   MM_Mode(tab_num_sel) = True
+                   Run(Action.TabRight)
+                   Assert.Equal("abc", rtb.Text)
+                   MM_Mode(tab_num_sel) = False
+                   ' While the engine runs, a second call does nothing.
+                   Process_ActionName_in_Process = True
+                   ActionName = Action.UpperCase
+                   Process_ActionName()
+                   Assert.Equal("abc", rtb.Text)
+                   Process_ActionName_in_Process = False
+                   ActionName = Action.None
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Highlighted_text_is_rewritten_through_Process_Mono_HL()
+        RunSta(Sub()
+                   Dim rtb = Box("find me" & vbLf & "x", 0, 7)
+                   Highlight_Active(tab_num_sel) = True
+                   Text_DropDownArray_HL(tab_num_sel) = "ME"
+                   Option_RegEx = False : Option_AllWords = False : Option_MatchCase = False
+                   Run(Action.UpperCase)
+                   Highlight_Active(tab_num_sel) = False
+                   Assert.Equal("FIND ME" & vbLf & "x", rtb.Text)
+                   Assert.Equal(7, rtb.SelectionLength)
+                   Assert.True(rtb.CanUndo)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Positions_round_trip_and_bad_strings_go_to_the_top()
+        RunSta(Sub()
+                   Dim rtb = Box("0123456789" & vbLf & "abc", 3, 4)
+                   Dim p As String = Get_Current_Positions(rtb)
+                   Dim parts() As String = p.Split(" "c)
+                   Assert.Equal(4, parts.Length)
+                   Assert.Equal("3", parts(0))
+                   Assert.Equal("4", parts(1))
+                   rtb.Select(0, 0)
+                   Restore_Selection_and_ScrollPosition(rtb, p, True)
+                   Assert.Equal(3, rtb.SelectionStart)
+                   Assert.Equal(4, rtb.SelectionLength)
+                   ' Kept within the text; malformed means "0 0 0 0".
+                   Restore_Selection_and_ScrollPosition(rtb, "12 50 0 0", True)
+                   Assert.Equal(12, rtb.SelectionStart)
+                   Assert.Equal(2, rtb.SelectionLength)
+                   Restore_Selection_and_ScrollPosition(rtb, "7 x 0 0", True)
+                   Assert.Equal(0, rtb.SelectionStart)
+                   Assert.Equal(0, rtb.SelectionLength)
+                   Restore_Selection_and_ScrollPosition(rtb, "", True)
+                   Assert.Equal(0, rtb.SelectionStart)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Bookmark_restore_goes_to_its_line_plus_the_offset_kept_in_the_line()
+        RunSta(Sub()
+                   Dim rtb = Box("l1" & vbLf & "line2" & vbLf & "l3", 0, 0)
+                   Dim name As String = TS_MenuItem(tab_num_sel).Name
+                   Str_Config(52) = name & TRFP_delim & "2" & TRFP_delim & "3 1 0 0" & TRFP_delim
+                   Restore_Selection_and_ScrollPosition_Bookmark(rtb, Get_Bookmark_Positions(2), 2)
+                   Assert.Equal(6, rtb.SelectionStart)
+                   Assert.Equal(1, rtb.SelectionLength)
+                   ' An offset past the line end stops at the line end; "" is offset 0.
+                   Restore_Selection_and_ScrollPosition_Bookmark(rtb, "40 0 0 0", 2)
+                   Assert.Equal(8, rtb.SelectionStart)
+                   Restore_Selection_and_ScrollPosition_Bookmark(rtb, "", 2)
+                   Assert.Equal(3, rtb.SelectionStart)
+                   Str_Config(52) = ""
+               End Sub)
+    End Sub
+
+End Class

@@ -1,0 +1,288 @@
+Imports System.Reflection
+Imports System.Text
+
+' Files and tabs (issue 10): open, save, Save All, Convert, backups, binary files and the recent
+' list, through the main window's own handlers.
+Public Class FilesTests
+
+    Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "FilesTests_" & Guid.NewGuid().ToString("N"))
+
+    ' Shows the main window of this (STA) thread, which runs its Load.
+    Private Shared Function Main() As frmPgmEditWindow
+        Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+        f.Show()
+        Return f
+    End Function
+
+    ' Calls a Private member of the main window; its exception comes out as is.
+    Private Shared Function Run(ByVal f As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Try
+            Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Private Shared Function NewFile(ByVal name As String, ByVal bytes() As Byte) As String
+        Directory.CreateDirectory(Dir)
+        Dim p As String = Path.Combine(Dir, name)
+        If File.Exists(p) Then File.SetAttributes(p, FileAttributes.Normal)
+        File.WriteAllBytes(p, bytes)
+        Return p
+    End Function
+
+    Private Shared Function NewFile(ByVal name As String, ByVal text As String, ByVal enc As Encoding) As String
+        Dim bom() As Byte = If(enc Is Nothing, New Byte() {}, enc.GetPreamble())
+        Dim body() As Byte = If(enc, Encoding.ASCII).GetBytes(text)
+        Return NewFile(name, bom.Concat(body).ToArray())
+    End Function
+
+    ' Opens the file the way File > 1 2 3 ... does, and returns its tab.
+    Private Shared Function Open(ByVal f As frmPgmEditWindow, ByVal p As String) As Integer
+        f.mnuRecent1.Text = "1  " & p
+        Run(f, "mnuRecent_Click", f.mnuRecent1, EventArgs.Empty)
+        Return tab_num_sel
+    End Function
+
+    ' Changes a tab's text as an edit would (the line-change bars are left out).
+    Private Shared Sub Edit(ByVal tab As Integer, ByVal text As String)
+        Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+        f.TextChanged_Inhibit = True
+        RTB_Array(tab).Text = text
+        f.TextChanged_Inhibit = False
+    End Sub
+
+    <Fact>
+    Public Sub Open_tells_format_encoding_binary_and_read_only()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim t As Integer = Open(f, NewFile("crlf.txt", "a" & vbCrLf & "b" & vbCrLf, Nothing))
+                   Assert.Equal(0, File_Format(t))
+                   Assert.Equal(0, File_UTF(t))
+                   Assert.Equal("Windows", f.StatusBar_Win.Text)
+                   Assert.Equal("ANSI", f.StatusBar_UTF.Text)
+
+                   t = Open(f, NewFile("lf.txt", "a" & vbLf & "b", Nothing))
+                   Assert.Equal(1, File_Format(t))
+                   Assert.Equal("Unix", f.StatusBar_Win.Text)
+
+                   t = Open(f, NewFile("bom.txt", "é" & vbCrLf & "x", New UTF8Encoding(True)))
+                   Assert.Equal(0, File_Format(t))
+                   Assert.Equal(1, File_UTF(t))
+                   Assert.Equal("UTF-8", f.StatusBar_UTF.Text)
+                   Assert.StartsWith("é", RTB_Array(t).Text)
+                   Assert.False(RTB_Array(t).ReadOnly)
+
+                   Dim bin As String = NewFile("small.bin", New Byte() {&H41, 0, &HFF, 10})
+                   t = Open(f, bin)
+                   Assert.True(Hex_View_rtb(t))
+                   Assert.True(RTB_Array(t).ReadOnly)
+                   Assert.Equal(4, File_Format(t))
+                   Assert.Equal("Binary file", f.StatusBar_Win.Text)
+                   Assert.StartsWith("41 00 FF 0A", RTB_Array(t).Text)
+                   Assert.True(f.mnuHexView.Checked)
+
+                   Dim ro As String = NewFile("ro.txt", "read only" & vbCrLf, Nothing)
+                   File.SetAttributes(ro, FileAttributes.ReadOnly)
+                   t = Open(f, ro)
+                   Assert.True(RTB_Array(t).ReadOnly)
+                   Assert.Contains("Read-only", f.Text)
+                   File.SetAttributes(ro, FileAttributes.Normal)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Save_and_Save_All_keep_line_ends_and_encoding()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim lf As String = NewFile("save_lf.txt", "a" & vbLf & "b" & vbLf, Nothing)
+                   Dim t1 As Integer = Open(f, lf)
+                   Edit(t1, "x" & vbLf & "y" & vbLf)
+                   Run(f, "mnuSave_Click", f.mnuSave, EventArgs.Empty)
+                   Assert.Equal("x" & vbLf & "y" & vbLf, File.ReadAllText(lf, Encoding.ASCII))
+                   Assert.Equal(RTB_Array(t1).Text, Spec_Text_after_Load_or_Save(t1))
+
+                   ' UTF-16 LE with CR LF, and UTF-8 with a BOM and Mac CR: both come back as loaded.
+                   Dim u16 As String = NewFile("save_u16.txt", "ä" & vbCrLf & "b", Encoding.Unicode)
+                   Dim mac As String = NewFile("save_mac.txt", "c" & vbCr & "d", New UTF8Encoding(True))
+                   Dim t2 As Integer = Open(f, u16)
+                   Dim t3 As Integer = Open(f, mac)
+                   Assert.Equal(2, File_Format(t3))
+                   Edit(t2, "ä" & vbLf & "b2")
+                   Edit(t3, "c" & vbLf & "d3" & vbLf)
+                   Edit(t1, "z" & vbLf)
+                   Run(f, "mnuSaveAll_Click", Nothing, EventArgs.Empty)
+
+                   Assert.Equal(New Byte() {&HFF, &HFE}.Concat(Encoding.Unicode.GetBytes("ä" & vbCrLf & "b2")).ToArray(), File.ReadAllBytes(u16))
+                   Assert.Equal(New Byte() {&HEF, &HBB, &HBF}.Concat(Encoding.UTF8.GetBytes("c" & vbCr & "d3" & vbCr)).ToArray(), File.ReadAllBytes(mac))
+                   Assert.Equal("z" & vbLf, File.ReadAllText(lf, Encoding.ASCII))
+                   For Each t In {t1, t2, t3}
+                       Assert.Equal(RTB_Array(t).Text, Spec_Text_after_Load_or_Save(t))
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Convert_rewrites_the_line_ends()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim p As String = NewFile("conv.txt", "a" & vbCrLf & "b" & vbCrLf, Nothing)
+                   Dim t As Integer = Open(f, p)
+                   Run(f, "convertUnix_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal("a" & vbLf & "b" & vbLf, File.ReadAllText(p))
+                   Assert.Equal(1, File_Format(t))
+                   Assert.Equal("Unix", f.StatusBar_Win.Text)
+                   Run(f, "convertMac_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal("a" & vbCr & "b" & vbCr, File.ReadAllText(p))
+                   Assert.Equal("Mac", f.StatusBar_Win.Text)
+                   Run(f, "convertWin_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal("a" & vbCrLf & "b" & vbCrLf, File.ReadAllText(p))
+                   Assert.Equal(0, File_Format(t))
+                   Assert.Equal(FileDateTime(p).Ticks, FileDateTime_Ticks(t))
+                   Assert.Equal(RTB_Array(t).Text, Spec_Text_after_Load_or_Save(t))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Save_writes_a_backup_of_the_old_file()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Str_Config(74) = "2"
+                   Str_Config(75) = "1"
+                   Str_Config(Cfg_Num_TimeStamped_Backups) = "2"
+                   Dim p As String = NewFile("bk.txt", "v0" & vbCrLf, Nothing)
+                   Dim t As Integer = Open(f, p)
+                   For i = 1 To 3
+                       Edit(t, "v" & i & vbLf)
+                       Run(f, "FileSave", t)
+                   Next
+                   ' Two kept: the content before the last save first.
+                   Assert.Equal("v2" & vbCrLf, File.ReadAllText(p & ".bak1"))
+                   Assert.Equal("v1" & vbCrLf, File.ReadAllText(p & ".bak2"))
+                   Assert.False(File.Exists(p & ".bak3"))
+                   Assert.Equal("v3" & vbCrLf, File.ReadAllText(p))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Backup_settings_first_save_only_off_and_backup_folder()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Str_Config(Cfg_Num_TimeStamped_Backups) = "5"
+                   ' 1: the first save of the tab only, in App_root\BackupFiles (75 = 0), a folder made on demand.
+                   Str_Config(74) = "1"
+                   Str_Config(75) = "0"
+                   Dim p As String = NewFile("once_" & Guid.NewGuid().ToString("N") & ".txt", "old" & vbCrLf, Nothing)
+                   Dim t As Integer = Open(f, p)
+                   Edit(t, "new" & vbLf)
+                   Run(f, "FileSave", t)
+                   Edit(t, "newer" & vbLf)
+                   Run(f, "FileSave", t)
+                   Dim bak As String = App_root & "\BackupFiles\" & Path.GetFileName(p)
+                   Assert.Equal("old" & vbCrLf, File.ReadAllText(bak & ".bak1"))
+                   Assert.False(File.Exists(bak & ".bak2"))
+                   Assert.False(File.Exists(p & ".bak1"))
+                   ' 0: no backup.
+                   Str_Config(74) = "0"
+                   Str_Config(75) = "1"
+                   Dim q As String = NewFile("off.txt", "old" & vbCrLf, Nothing)
+                   t = Open(f, q)
+                   Edit(t, "new" & vbLf)
+                   Run(f, "FileSave", t)
+                   Assert.False(File.Exists(q & ".bak1"))
+                   File.Delete(bak & ".bak1")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Binary_file_or_hex_view_is_never_written_by_Save()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim bytes() As Byte = {1, 0, 2, 3}
+                   Dim p As String = NewFile("keep.bin", bytes)
+                   Dim t As Integer = Open(f, p)
+                   Dim ex = Assert.ThrowsAny(Of Exception)(Sub() Run(f, "File_Save_based_on_format", t, p, File_Format(t)))
+                   Assert.Contains("Hex view", ex.Message)
+                   Assert.Equal(bytes, File.ReadAllBytes(p))
+                   ' A text file switched to View > Hexadecimal is refused the same way.
+                   Dim q As String = NewFile("hex.txt", "abc" & vbCrLf, Nothing)
+                   t = Open(f, q)
+                   Run(f, "Process_HexView_Click")
+                   Assert.True(Hex_View_rtb(t))
+                   Assert.ThrowsAny(Of Exception)(Sub() Run(f, "File_Save_based_on_format", t, q, 0))
+                   Assert.Equal("abc" & vbCrLf, File.ReadAllText(q))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Recent_files_newest_first_without_duplicates_or_gaps()
+        RunSta(Sub()
+                   Dim f = Main()
+                   For i = 101 To 110
+                       Str_Config(i) = ""
+                   Next
+                   Dim a As String = NewFile("ra.txt", "a", Nothing)
+                   Dim b As String = NewFile("rb.txt", "b", Nothing)
+                   Dim c As String = NewFile("rc.txt", "c", Nothing)
+                   For Each p In {a, b, c}
+                       Open(f, p)
+                   Next
+                   Assert.Equal({c, b, a}, {Str_Config(101), Str_Config(102), Str_Config(103)})
+                   ' The same file, case aside, moves to the front and is not listed twice.
+                   Add_Recent_Doc(UCase(a), 101)
+                   Assert.Equal({UCase(a), c, b, ""}, {Str_Config(101), Str_Config(102), Str_Config(103), Str_Config(104)})
+                   ' A file gone from disk drops out when the File menu opens; the rest close up.
+                   File.Delete(c)
+                   Run(f, "mnuFile_DropDown", f.mnuFile, EventArgs.Empty)
+                   Assert.Equal({UCase(a), b, ""}, {Str_Config(101), Str_Config(102), Str_Config(103)})
+                   Assert.Equal("2  " & b, f.mnuRecent2.Text)
+                   Assert.False(f.mnuRecent3.Visible)
+                   ' An empty slot is filled before the oldest entry is dropped; the 11th name drops the oldest.
+                   Str_Config(102) = ""
+                   Add_Recent_Doc("n1", 101)
+                   Assert.Equal({"n1", UCase(a), ""}, {Str_Config(101), Str_Config(102), Str_Config(103)})
+                   For i = 2 To 10
+                       Add_Recent_Doc("n" & i, 101)
+                   Next
+                   Assert.Equal("n10", Str_Config(101))
+                   Assert.Equal("n1", Str_Config(110))
+                   Add_Recent_Doc("n11", 101)
+                   Assert.Equal("n2", Str_Config(110))
+                   Assert.DoesNotContain(UCase(a), Enumerable.Range(101, 10).Select(Function(i) Str_Config(i)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub File_is_ASCII_rules()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim cases = {
+                       ({"empty", "", "0", "True", "0"}),
+                       ({"nul", "a" & Chr(0) & "b", "0", "False", "4"}),
+                       ({"mixed", "a" & vbCrLf & "b" & vbLf, "0", "True", "3"}),
+                       ({"crcrlf", "a" & vbCr & vbCrLf & "b" & vbCrLf, "0", "True", "0"}),
+                       ({"cr", "a" & vbCr & "b", "0", "True", "2"}),
+                       ({"oneline", "abc", "0", "True", "0"}),
+                       ({"u16be", "a" & vbLf & "b", "3", "True", "1"})}
+                   For Each c In cases
+                       Dim enc As Encoding = If(c(2) = "3", Encoding.BigEndianUnicode, Nothing)
+                       Dim p As String = NewFile(c(0) & ".rule", c(1), enc)
+                       Assert.Equal(c(3), File_is_ASCII(p))
+                       Assert.Equal(CInt(c(4)), File_Format(tab_num_sel))
+                       Assert.Equal(If(c(3) = "False", 4, CInt(c(2))), File_UTF(tab_num_sel))
+                   Next
+                   ' Unreadable: the reason comes back instead of True or False.
+                   Dim msg As String = File_is_ASCII(Path.Combine(Dir, "missing.rule"))
+                   Assert.NotEqual("True", msg)
+                   Assert.NotEqual("False", msg)
+                   Assert.False(Rd_only(Path.Combine(Dir, "missing.rule")))
+                   Assert.False(File_Hidden(Path.Combine(Dir, "missing.rule")))
+                   Dim h As String = NewFile("plain.rule", "x", Nothing)
+                   Assert.False(Rd_only(h))
+                   File.SetAttributes(h, FileAttributes.ReadOnly)
+                   Assert.True(Rd_only(h))
+                   File.SetAttributes(h, FileAttributes.Normal)
+               End Sub)
+    End Sub
+
+End Class

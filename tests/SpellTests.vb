@@ -1,0 +1,165 @@
+Imports NetSpell.SpellChecker
+
+' Tools > Spell Check through the main window's own handlers, and the rules it rests on:
+' the dictionary list of SpellCk, the word scanning and the suggestions.
+Public Class SpellTests
+
+    ' A tiny dictionary folder of its own: <temp>\dic\en-US.dic.
+    Private Shared Function Make_Dic_Folder(ByVal ParamArray words As String()) As String
+        Dim root As String = Path.Combine(Path.GetTempPath(), "spelltest_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(root, "dic"))
+        File.WriteAllLines(Path.Combine(root, "dic", "en-US.dic"), words)
+        Return root
+    End Function
+
+    Private Shared Function Button(ByVal f As Form, ByVal name As String) As Button
+        Return CType(f.Controls.Find(name, True)(0), Button)
+    End Function
+
+    ' Starts this thread's main window as the program does, in a folder of its own; Timer1's
+    ' second tick runs Session_Initial_Load, which makes the first tab and sets up the checker.
+    Private Shared Function Start_Window(ByVal root As String) As frmPgmEditWindow
+        App_root = root
+        Dim w As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+        w.Show()
+        Dim give_up As Date = Now.AddSeconds(20)
+        Do While w.SpellChecker.Dictionary Is Nothing AndAlso Now < give_up
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return w
+    End Function
+
+    ' Mono's RichTextBox undo (6.8) does not restore the text of a replaced span (as EngineTests).
+    Private Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
+    ' The text of the tab as a load puts it (no edit, empty undo history), caret at caret.
+    Private Shared Function Load_Text(ByVal w As frmPgmEditWindow, ByVal text As String, ByVal caret As Integer) As RichTextBox
+        w.TextChanged_Inhibit = True
+        w.Current_rtb.Text = text
+        w.TextChanged_Inhibit = False
+        w.Current_rtb.ClearUndo()
+        w.Current_rtb.Select(caret, 0)
+        Return w.Current_rtb
+    End Function
+
+    <Fact>
+    Public Sub Spell_Check_stops_on_each_misspelt_word_and_edits_the_text()
+        Dim saved As String = App_root
+        RunSta(
+            Sub()
+                Dim w = Start_Window(Make_Dic_Folder("this", "is", "a", "simple", "sample", "text", "the"))
+                Assert.True(Spell_Enable)
+                Dim rtb As RichTextBox = Load_Text(w, "Thiss is a smple text.", 0)
+
+                Dim seen As New List(Of String)
+                Dim steps As Action(Of Form) =
+                    Sub(f As Form)
+                        ' 1st stop: "Thiss", Replace with the first suggestion "This".
+                        seen.Add(w.SpellChecker.CurrentWord)
+                        Assert.Contains("This", w.SpellChecker.Suggestions)
+                        Button(f, "ButtonReplace").PerformClick()
+                        ' 2nd stop: "smple", Replace with the chosen "simple".
+                        seen.Add(w.SpellChecker.CurrentWord)
+                        Assert.Contains("simple", w.SpellChecker.Suggestions)
+                        CType(f.Controls.Find("lstSuggestions", True)(0), ListBox).SelectedItem = "simple"
+                        Button(f, "ButtonReplace").PerformClick()
+                    End Sub
+                Dim shown As EventHandler = Sub(s As Object, e As EventArgs) steps(CType(s, Form))
+                AddHandler w.SpellChecker.SuggestionForm.Shown, shown
+                Try
+                    w.mnuSpellCheck.PerformClick()
+                Finally
+                    RemoveHandler w.SpellChecker.SuggestionForm.Shown, shown
+                End Try
+
+                Assert.Equal(New String() {"Thiss", "smple"}, seen.ToArray)
+                Assert.Equal("This is a simple text.", rtb.Text)
+                ' The end of the text closed the form.
+                Assert.False(w.SpellChecker.SuggestionForm.Visible)
+                ' Each Replace is an edit in the editor's Undo history (one step each on .NET;
+                ' Mono 6.8 joins them into one and does not restore the text).
+                Assert.True(rtb.CanUndo)
+                w.UnDoToolStripMenuItem.PerformClick()
+                If Not OnMono Then
+                    Assert.Equal("This is a smple text.", rtb.Text)
+                    w.UnDoToolStripMenuItem.PerformClick()
+                    Assert.Equal("Thiss is a smple text.", rtb.Text)
+                End If
+
+                ' Delete takes the word alone out; from the caret on, with the caret after "This".
+                Load_Text(w, "This is a smple text.", 4)
+                steps = Sub(f As Form) Button(f, "ButtonDelete").PerformClick()
+                AddHandler w.SpellChecker.SuggestionForm.Shown, shown
+                Try
+                    w.mnuSpellCheck.PerformClick()
+                Finally
+                    RemoveHandler w.SpellChecker.SuggestionForm.Shown, shown
+                End Try
+                Assert.Equal("This is a  text.", rtb.Text)
+                w.Close()
+            End Sub)
+        App_root = saved
+    End Sub
+
+    <Fact>
+    Public Sub Dic_file_Array_lists_the_dic_names_sorted_or_none()
+        Dim saved As String = App_root
+        Try
+            App_root = Make_Dic_Folder("word")
+            File.WriteAllText(Path.Combine(App_root, "dic", "de-DE.dic"), "Wort")
+            File.WriteAllText(Path.Combine(App_root, "dic", "readme.txt"), "")
+            ' Sorted without regard to case, so the saved index keeps its file.
+            Assert.Equal(New String() {"de-DE.dic", "en-US.dic"}, Dic_file_Array())
+            App_root = Path.Combine(App_root, "missing")
+            Assert.Empty(Dic_file_Array())
+        Finally
+            App_root = saved
+        End Try
+    End Sub
+
+    ' The program's own checker on a dictionary of a few words.
+    Private Shared Function Checker(ByVal text As String, ByVal ParamArray words As String()) As Spelling
+        Dim sp = TalneRix.My.MyProject.Forms.frmPgmEditWindow.SpellChecker
+        Dim dic As New NetSpell.SpellChecker.Dictionary.WordDictionary(Nothing)
+        dic.DictionaryFolder = Path.Combine(Make_Dic_Folder(words), "dic")
+        dic.DictionaryFile = "en-US.dic"
+        sp.Dictionary = dic
+        sp.Text = text
+        sp.SpellCheck()
+        Return sp
+    End Function
+
+    <Fact>
+    Public Sub Words_skip_names_and_numbers_and_keep_inner_apostrophes()
+        RunSta(
+            Sub()
+                ' "x2y" and "var_name" are skipped; outer quotes are not part of the word.
+                Dim sp = Checker("don't x2y var_name 'quoted' 42 Smiths's word-teh", "don't", "quoted", "word")
+                Assert.Equal("Smiths's", sp.CurrentWord)
+                Assert.Equal(31, sp.CurrentIndex)
+                ' A hyphen splits words.
+                sp.IgnoreWord()
+                Assert.Equal("teh", sp.CurrentWord)
+                Assert.Equal(45, sp.CurrentIndex)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Suggestions_come_nearest_first_in_the_words_case()
+        RunSta(
+            Sub()
+                Dim sp = Checker("Teh", "tea", "ten", "the", "tech", "zebra")
+                ' A swap of neighbours is one edit and shares every letter: first.
+                Assert.Equal("The", sp.Suggestions(0))
+                Assert.DoesNotContain("Zebra", sp.Suggestions)
+                sp.Text = "TEH"
+                sp.SpellCheck()
+                Assert.Equal(New String() {"THE", "TECH", "TEA", "TEN"}, sp.Suggestions.ToArray)
+                sp.Text = "qqqqqq"
+                sp.SpellCheck()
+                Assert.Empty(sp.Suggestions)
+            End Sub)
+    End Sub
+
+End Class
