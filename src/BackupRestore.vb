@@ -52,7 +52,9 @@ Module BackupRestore
             Dim iRet As Integer = MsgBox(msg, MsgBoxStyle.OkCancel, "Restore Settings")
             If iRet = MsgBoxResult.Ok Then
                 FileCopy(restored_setting_file, PE_Config_File_PathName)
-                Process.Start(ExePath & "\" & ExeName, "-s")
+                ' Path.Combine joins with the system's separator: under Mono a "\" in the started
+                ' path leaves the new copy without its folder, so it cannot find its libraries.
+                Process.Start(Path.Combine(ExePath, ExeName), "-s")
                 ' Raised before Close so it is already set while the form is closing.
                 frmPgmEditWindow_Close_in_Process = True
                 .Close()

@@ -120,7 +120,8 @@ Module RTBox_TextChanged
             If rtb.ReadOnly OrElse MM_Mode(tab_num_sel) Then Exit Sub
 
             Dim sel_start As Integer = rtb.SelectionStart
-            Dim sel_len As Integer = rtb.SelectionLength
+            ' (Mono counts each line feed of a selection twice in SelectionLength.)
+            Dim sel_len As Integer = Len(rtb.SelectedText)
             Dim d As Integer = 0          ' lines added (removed if negative)
             Dim new_text As String
             Text_Changing = True
@@ -503,7 +504,7 @@ Module RTBox_TextChanged
     ''' </summary>
     Friend Function Get_Current_Positions(ByVal rtb As RichTextBox) As String
         Dim first_visible As Integer = rtb.GetCharIndexFromPosition(New Point(0, 0))
-        Return CStr(rtb.SelectionStart) & " " & CStr(rtb.SelectionLength) & " " & CStr(first_visible) & " 0"
+        Return CStr(rtb.SelectionStart) & " " & CStr(Len(rtb.SelectedText)) & " " & CStr(first_visible) & " 0"
     End Function
 
     ' The four numbers of a positions string; a malformed string gives "0 0 0 0".

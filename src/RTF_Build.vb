@@ -78,14 +78,11 @@ Module RTF_Build
 
     ''' <summary>
     ''' font_size is in half-points (the \fs value). Tab stops are set every TabSize character
-    ''' cells, as column edit counts them; RichEdit keeps 32 stops.
+    ''' cells, as column edit counts them; RichEdit keeps 32 stops. The program is not DPI aware,
+    ''' so Windows gives it 96 DPI: 15 twips per pixel.
     ''' </summary>
     Friend Sub Assign_RTF_header(ByVal font_name As String, ByVal font_size As Integer)
-        Dim dpi As Single
-        Using g As Graphics = Graphics.FromHwnd(IntPtr.Zero)
-            dpi = g.DpiX
-        End Using
-        Dim tab_twips As Integer = CInt(TabSize * Font_Width_SessionFixed * 1440 / dpi)
+        Dim tab_twips As Integer = TabSize * Font_Width_SessionFixed * 15
         Dim tab_stops As New StringBuilder
         For k As Integer = 1 To 32
             tab_stops.Append("\tx" & CStr(k * tab_twips))
@@ -265,20 +262,25 @@ Module RTF_Build
 
     ''' <summary>
     ''' Colours the lines shown in Current_rtb in place, so a large file shows coloured before the
-    ''' whole text is converted. The line feed after the last shown line is left out of the range.
+    ''' whole text is converted. Each line goes in on its own, without its line feed: Mono's
+    ''' RichTextBox misplaces the lines of a fragment that holds line breaks.
     ''' </summary>
     Friend Sub Update_Visible_Text_Color()
         With frmPgmEditWindow
             Dim rtb As RichTextBox = .Current_rtb
             Dim first_line As Integer = rtb.GetLineFromCharIndex(rtb.GetCharIndexFromPosition(New Point(0, 0)))
             Dim last_line As Integer = rtb.GetLineFromCharIndex(rtb.GetCharIndexFromPosition(New Point(0, rtb.ClientSize.Height - 1)))
-            Dim first_char As Integer = rtb.GetFirstCharIndexFromLine(first_line)
-            Dim end_char As Integer = rtb.GetFirstCharIndexFromLine(last_line + 1) - 1
-            If end_char < 0 Then end_char = rtb.TextLength
             .TextChanged_Inhibit = True
-            rtb.Select(first_char, end_char - first_char)
-            Text_to_RTF(rtb.SelectedText, 1)
-            rtb.SelectedRtf = RTF_string & "}"
+            For line As Integer = first_line To last_line
+                Dim line_start As Integer = rtb.GetFirstCharIndexFromLine(line)
+                Dim line_end As Integer = rtb.GetFirstCharIndexFromLine(line + 1) - 1
+                If line_end < 0 Then line_end = rtb.TextLength
+                If line_end > line_start Then
+                    rtb.Select(line_start, line_end - line_start)
+                    Text_to_RTF(rtb.SelectedText, 1)
+                    rtb.SelectedRtf = RTF_string & "}"
+                End If
+            Next
             .TextChanged_Inhibit = False
             rtb.Update()
         End With

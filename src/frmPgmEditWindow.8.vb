@@ -362,12 +362,11 @@ err_label:
         End If
 
     End Sub
-    Private r_non_whitespace As Regex
-    Dim len_line_Max As Integer
+    Private r_non_whitespace As New Regex("\S")
+    Dim len_line_Max As Integer = 80
     ''' <summary>
     ''' Returns the first line holding a non-whitespace match, without LF, cut to len_line_Max
-    ''' characters and right-trimmed. Returns "" if nothing matches. r_non_whitespace must be set
-    ''' before this is called.
+    ''' characters and right-trimmed. Returns "" if nothing matches.
     ''' </summary>
     Friend Function Get_First_non_blank_line() As String
         Dim term_str As String

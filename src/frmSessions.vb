@@ -200,11 +200,14 @@ Session_Err:
 
 		File_Current_Session()
 		FileCopy(Sessions_Path() & "\" & Session_name & "\PgmEdit_Config.txt", PE_Config_File_PathName)
-		Process.Start(ExePath & "\" & ExeName, "-s")
+		' Path.Combine: under Mono a "\" in the path of the started program leaves it without its
+		' own folder, where it finds NetSpell.SpellChecker.dll.
+		Process.Start(Path.Combine(ExePath, ExeName), "-s")
 		' Set before Close, so closing saves nothing over the config just put in place.
 		frmPgmEditWindow_Close_in_Process = True
 		Me.Close()
-		frmPgmEditWindow.Close()
+		' The main window closes once this dialog has ended, from its own message loop.
+		frmPgmEditWindow.BeginInvoke(New MethodInvoker(AddressOf frmPgmEditWindow.Close))
 		Exit Sub
 
 Session_Err:

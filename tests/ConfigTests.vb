@@ -3,7 +3,8 @@ Imports System.Text
 ' Start-up and settings (issue 5): SS_Main, the config file, the tab lists and the config backups.
 Public Class ConfigTests
 
-    ' Runs body on an STA thread with App_root pointing at a new empty folder, given to body.
+    ' Runs body on an STA thread with App_root pointing at a new empty folder, given to body; the
+    ' tab counters it may set go back to those of a fresh start.
     Private Shared Sub InTempRoot(ByVal body As Action(Of String))
         Dim root As String = Path.Combine(Path.GetTempPath(), "ConfigTests_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(root)
@@ -15,6 +16,7 @@ Public Class ConfigTests
                    End Sub)
         Finally
             App_root = old_root
+            tab_num_UB = 0 : tab_num_sel = 0 : Initial_Load_Tab_Count = 0
         End Try
     End Sub
 

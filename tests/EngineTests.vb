@@ -4,14 +4,27 @@
 Public Class EngineTests
 
     ' Mono's RichTextBox undo (6.8) does not restore the text of a replaced span: the tests check
-    ' there that an edit is one Undo step, and the restored text only on .NET Framework.
+    ' there that an edit is one Undo step, and the restored text only on .NET Framework. Mono's
+    ' SelectionLength also counts a line feed twice, so selections are checked by SelectedText.
     Private Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
 
-    ' Shows the main window of this (STA) thread, opens a new tab and puts text in it as a load
-    ' does (no edit, empty undo history), with the given selection.
+    ' Shows the main window of this (STA) thread as FilesTests does (its timer restores the
+    ' session; the runner's arguments, taken for a command-line file, are dropped), opens a new
+    ' tab and puts text in it as a load does (no edit, empty undo history), with the selection.
     Private Shared Function Box(ByVal text As String, ByVal sel_start As Integer, ByVal sel_len As Integer) As RichTextBox
         Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
-        f.Show()
+        Dim loaded As Reflection.FieldInfo = f.GetType().GetField("form_loaded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If Not f.Visible Then
+            tab_num_sel = 0
+            tab_num_UB = 0
+            f.Show()
+            Command_Line_App = False
+            Dim until As Date = Now.AddSeconds(20)
+            Do Until CBool(loaded.GetValue(f)) OrElse Now > until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+        End If
         f.Create_New()
         Highlight_Active(tab_num_sel) = False
         Add_Color_to_Rtf = False
@@ -152,19 +165,20 @@ Public Class EngineTests
                    Dim done As String = "'a = 1" & vbLf & "'  b" & vbLf & "c"
                    Assert.Equal(done, rtb.Text)
                    Assert.Equal(0, rtb.SelectionStart)
-                   Assert.Equal(11, rtb.SelectionLength)
+                   Assert.Equal("'a = 1" & vbLf & "'  b", rtb.SelectedText)
                    Run(Action.Comment)
                    Assert.Equal(text, rtb.Text)
                    rtb = Box(text, 0, 0)
+                   CL_inx = vb
                    Run(Action.Comment)
                    UndoRedo(rtb, text, "'a = 1" & vbLf & "  b" & vbLf & "c")
 
-                   CL_inx = bat
                    rtb = Box("echo" & vbLf & "x", 1, 0)
+                   CL_inx = bat
                    Run(Action.Comment)
                    Assert.Equal("Rem echo" & vbLf & "x", rtb.Text)
-                   CL_inx = html
                    rtb = Box("<b>" & vbLf & "<i>", 0, 5)
+                   CL_inx = html
                    Run(Action.Comment)
                    Assert.Equal("<!--<b>-->" & vbLf & "<!--<i>-->", rtb.Text)
                    Run(Action.Comment)
@@ -189,7 +203,7 @@ Public Class EngineTests
                    TabExpand = True
                    Run(Action.TabRight)
                    Assert.Equal(0, rtb.SelectionStart)
-                   Assert.Equal(13, rtb.SelectionLength)
+                   Assert.Equal("    ab" & vbLf & "    cd", rtb.SelectedText)
                    UndoRedo(rtb, "ab" & vbLf & "cd" & vbLf & "ef", "    ab" & vbLf & "    cd" & vbLf & "ef")
                End Sub)
     End Sub
@@ -204,7 +218,7 @@ Public Class EngineTests
                    rtb = Box(vbTab & "a" & vbLf & "  b" & vbLf & "c", 0, 6)
                    Run(Action.TabLeft)
                    Assert.Equal("a" & vbLf & "b" & vbLf & "c", rtb.Text)
-                   Assert.Equal(3, rtb.SelectionLength)
+                   Assert.Equal("a" & vbLf & "b", rtb.SelectedText)
                    ' No indent: no edit.
                    rtb = Box("x", 0, 0)
                    Run(Action.TabLeft)
@@ -276,17 +290,17 @@ Public Class EngineTests
     <Fact>
     Public Sub Word_wrap_refills_between_the_margins()
         RunSta(Sub()
-                   Str_Config(19) = "3" : Str_Config(22) = "12"
                    Dim rtb = Box("aaa bbb  ccc" & vbLf & "ddd" & vbLf & vbLf & "eee" & vbLf & "z", 0, 22)
+                   Str_Config(19) = "3" : Str_Config(22) = "12"
                    Selected_Text_KeyDown = rtb.SelectedText
                    Run(Action.WordWrap)
                    Dim wrapped As String = "  aaa bbb" & vbLf & "  ccc ddd" & vbLf & vbLf & "  eee" & vbLf
                    Assert.Equal(0, rtb.SelectionStart)
-                   Assert.Equal(wrapped.Length, rtb.SelectionLength)
+                   Assert.Equal(wrapped, rtb.SelectedText)
                    UndoRedo(rtb, "aaa bbb  ccc" & vbLf & "ddd" & vbLf & vbLf & "eee" & vbLf & "z", wrapped & "z")
                    ' No selection: the caret line.
-                   Str_Config(19) = "1" : Str_Config(22) = "5"
                    rtb = Box("x" & vbLf & "ab cd ef", 3, 0)
+                   Str_Config(19) = "1" : Str_Config(22) = "5"
                    Selected_Text_KeyDown = ""
                    Run(Action.WordWrap)
                    Assert.Equal("x" & vbLf & "ab cd" & vbLf & "ef", rtb.Text)
@@ -338,6 +352,23 @@ Public Class EngineTests
                    Assert.Equal({1, 2}, Bars().Take(2).ToArray())
                    ' An arrow key leaves Typing with no change: the next change is no edit of it.
                    Assert.Equal(Action.None, ActionName)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_text_drop_moves_the_bars_between_its_two_lines_once()
+        RunSta(Sub()
+                   Dim rtb = Box("a" & vbLf & "b" & vbLf & "c" & vbLf & "d" & vbLf & "e", 0, 2)
+                   SetBars(3)
+                   ' MouseDown on the selected line 1, the drop at line 4.
+                   ActionName = Action.Move : SelectionStart_init_Bmk = 0
+                   Line_Num_init_Bmk_From = 1 : SelectedText_Line_count_init = 1 : Line_Num_init_Bmk_To = 4
+                   ' The box takes the text out, then puts it in: the bars shift once.
+                   rtb.SelectedText = ""
+                   Assert.Equal(0, Line_Num_init_Bmk_To)
+                   rtb.Select(4, 0)
+                   rtb.SelectedText = "a" & vbLf
+                   Assert.Equal({1, 2}, Bars().Take(2).ToArray())
                End Sub)
     End Sub
 

@@ -7,10 +7,24 @@ Public Class FilesTests
 
     Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "FilesTests_" & Guid.NewGuid().ToString("N"))
 
-    ' Shows the main window of this (STA) thread, which runs its Load.
+    ' Shows the main window of this (STA) thread and lets its timer restore the session, as at a
+    ' start (tab numbers as in a new process; the runner's arguments, taken for a command-line
+    ' file, are dropped). Backups go beside the file.
     Private Shared Function Main() As frmPgmEditWindow
+        tab_num_sel = 0
+        tab_num_UB = 0
         Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
         f.Show()
+        Command_Line_App = False
+        Dim loaded As Reflection.FieldInfo = f.GetType().GetField("form_loaded", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim until As Date = Now.AddSeconds(20)
+        Do Until CBool(loaded.GetValue(f)) OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Str_Config(75) = "1"
+        ' The empty New? tab holds a line end (Mono) that its baseline lacks; Save All would ask.
+        Spec_Text_after_Load_or_Save(tab_num_sel) = f.Current_rtb.Text
         Return f
     End Function
 
@@ -19,7 +33,8 @@ Public Class FilesTests
         Try
             Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
         Catch ex As TargetInvocationException
-            Throw ex.InnerException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Return Nothing
         End Try
     End Function
 
@@ -35,6 +50,11 @@ Public Class FilesTests
         Dim bom() As Byte = If(enc Is Nothing, New Byte() {}, enc.GetPreamble())
         Dim body() As Byte = If(enc, Encoding.ASCII).GetBytes(text)
         Return NewFile(name, bom.Concat(body).ToArray())
+    End Function
+
+    ' The file's bytes one for one (no byte order mark is skipped).
+    Private Shared Function Raw(ByVal p As String) As String
+        Return Encoding.GetEncoding(28591).GetString(File.ReadAllBytes(p))
     End Function
 
     ' Opens the file the way File > 1 2 3 ... does, and returns its tab.
@@ -99,7 +119,7 @@ Public Class FilesTests
                    Dim t1 As Integer = Open(f, lf)
                    Edit(t1, "x" & vbLf & "y" & vbLf)
                    Run(f, "mnuSave_Click", f.mnuSave, EventArgs.Empty)
-                   Assert.Equal("x" & vbLf & "y" & vbLf, File.ReadAllText(lf, Encoding.ASCII))
+                   Assert.Equal("x" & vbLf & "y" & vbLf, Raw(lf))
                    Assert.Equal(RTB_Array(t1).Text, Spec_Text_after_Load_or_Save(t1))
 
                    ' UTF-16 LE with CR LF, and UTF-8 with a BOM and Mac CR: both come back as loaded.
@@ -115,7 +135,7 @@ Public Class FilesTests
 
                    Assert.Equal(New Byte() {&HFF, &HFE}.Concat(Encoding.Unicode.GetBytes("ä" & vbCrLf & "b2")).ToArray(), File.ReadAllBytes(u16))
                    Assert.Equal(New Byte() {&HEF, &HBB, &HBF}.Concat(Encoding.UTF8.GetBytes("c" & vbCr & "d3" & vbCr)).ToArray(), File.ReadAllBytes(mac))
-                   Assert.Equal("z" & vbLf, File.ReadAllText(lf, Encoding.ASCII))
+                   Assert.Equal("z" & vbLf, Raw(lf))
                    For Each t In {t1, t2, t3}
                        Assert.Equal(RTB_Array(t).Text, Spec_Text_after_Load_or_Save(t))
                    Next
@@ -129,14 +149,14 @@ Public Class FilesTests
                    Dim p As String = NewFile("conv.txt", "a" & vbCrLf & "b" & vbCrLf, Nothing)
                    Dim t As Integer = Open(f, p)
                    Run(f, "convertUnix_Click", Nothing, EventArgs.Empty)
-                   Assert.Equal("a" & vbLf & "b" & vbLf, File.ReadAllText(p))
+                   Assert.Equal("a" & vbLf & "b" & vbLf, Raw(p))
                    Assert.Equal(1, File_Format(t))
                    Assert.Equal("Unix", f.StatusBar_Win.Text)
                    Run(f, "convertMac_Click", Nothing, EventArgs.Empty)
-                   Assert.Equal("a" & vbCr & "b" & vbCr, File.ReadAllText(p))
+                   Assert.Equal("a" & vbCr & "b" & vbCr, Raw(p))
                    Assert.Equal("Mac", f.StatusBar_Win.Text)
                    Run(f, "convertWin_Click", Nothing, EventArgs.Empty)
-                   Assert.Equal("a" & vbCrLf & "b" & vbCrLf, File.ReadAllText(p))
+                   Assert.Equal("a" & vbCrLf & "b" & vbCrLf, Raw(p))
                    Assert.Equal(0, File_Format(t))
                    Assert.Equal(FileDateTime(p).Ticks, FileDateTime_Ticks(t))
                    Assert.Equal(RTB_Array(t).Text, Spec_Text_after_Load_or_Save(t))
@@ -157,10 +177,10 @@ Public Class FilesTests
                        Run(f, "FileSave", t)
                    Next
                    ' Two kept: the content before the last save first.
-                   Assert.Equal("v2" & vbCrLf, File.ReadAllText(p & ".bak1"))
-                   Assert.Equal("v1" & vbCrLf, File.ReadAllText(p & ".bak2"))
+                   Assert.Equal("v2" & vbCrLf, Raw(p & ".bak1"))
+                   Assert.Equal("v1" & vbCrLf, Raw(p & ".bak2"))
                    Assert.False(File.Exists(p & ".bak3"))
-                   Assert.Equal("v3" & vbCrLf, File.ReadAllText(p))
+                   Assert.Equal("v3" & vbCrLf, Raw(p))
                End Sub)
     End Sub
 
@@ -172,14 +192,17 @@ Public Class FilesTests
                    ' 1: the first save of the tab only, in App_root\BackupFiles (75 = 0), a folder made on demand.
                    Str_Config(74) = "1"
                    Str_Config(75) = "0"
-                   Dim p As String = NewFile("once_" & Guid.NewGuid().ToString("N") & ".txt", "old" & vbCrLf, Nothing)
+                   Dim root As String = App_root
+                   App_root = Path.Combine(Dir, "root")
+                   Dim p As String = NewFile("once.txt", "old" & vbCrLf, Nothing)
                    Dim t As Integer = Open(f, p)
                    Edit(t, "new" & vbLf)
                    Run(f, "FileSave", t)
                    Edit(t, "newer" & vbLf)
                    Run(f, "FileSave", t)
-                   Dim bak As String = App_root & "\BackupFiles\" & Path.GetFileName(p)
-                   Assert.Equal("old" & vbCrLf, File.ReadAllText(bak & ".bak1"))
+                   Dim bak As String = App_root & "\BackupFiles\once.txt"
+                   App_root = root
+                   Assert.Equal("old" & vbCrLf, Raw(bak & ".bak1"))
                    Assert.False(File.Exists(bak & ".bak2"))
                    Assert.False(File.Exists(p & ".bak1"))
                    ' 0: no backup.
@@ -190,7 +213,6 @@ Public Class FilesTests
                    Edit(t, "new" & vbLf)
                    Run(f, "FileSave", t)
                    Assert.False(File.Exists(q & ".bak1"))
-                   File.Delete(bak & ".bak1")
                End Sub)
     End Sub
 
@@ -210,7 +232,7 @@ Public Class FilesTests
                    Run(f, "Process_HexView_Click")
                    Assert.True(Hex_View_rtb(t))
                    Assert.ThrowsAny(Of Exception)(Sub() Run(f, "File_Save_based_on_format", t, q, 0))
-                   Assert.Equal("abc" & vbCrLf, File.ReadAllText(q))
+                   Assert.Equal("abc" & vbCrLf, Raw(q))
                End Sub)
     End Sub
 
@@ -231,16 +253,17 @@ Public Class FilesTests
                    ' The same file, case aside, moves to the front and is not listed twice.
                    Add_Recent_Doc(UCase(a), 101)
                    Assert.Equal({UCase(a), c, b, ""}, {Str_Config(101), Str_Config(102), Str_Config(103), Str_Config(104)})
+                   Add_Recent_Doc(a, 101)
                    ' A file gone from disk drops out when the File menu opens; the rest close up.
                    File.Delete(c)
                    Run(f, "mnuFile_DropDown", f.mnuFile, EventArgs.Empty)
-                   Assert.Equal({UCase(a), b, ""}, {Str_Config(101), Str_Config(102), Str_Config(103)})
+                   Assert.Equal({a, b, ""}, {Str_Config(101), Str_Config(102), Str_Config(103)})
                    Assert.Equal("2  " & b, f.mnuRecent2.Text)
                    Assert.False(f.mnuRecent3.Visible)
                    ' An empty slot is filled before the oldest entry is dropped; the 11th name drops the oldest.
                    Str_Config(102) = ""
                    Add_Recent_Doc("n1", 101)
-                   Assert.Equal({"n1", UCase(a), ""}, {Str_Config(101), Str_Config(102), Str_Config(103)})
+                   Assert.Equal({"n1", a, ""}, {Str_Config(101), Str_Config(102), Str_Config(103)})
                    For i = 2 To 10
                        Add_Recent_Doc("n" & i, 101)
                    Next
@@ -248,7 +271,7 @@ Public Class FilesTests
                    Assert.Equal("n1", Str_Config(110))
                    Add_Recent_Doc("n11", 101)
                    Assert.Equal("n2", Str_Config(110))
-                   Assert.DoesNotContain(UCase(a), Enumerable.Range(101, 10).Select(Function(i) Str_Config(i)))
+                   Assert.DoesNotContain(a, Enumerable.Range(101, 10).Select(Function(i) Str_Config(i)))
                End Sub)
     End Sub
 

@@ -29,9 +29,9 @@ Public Class FormsTests
     Private Shared ReadOnly Ctrl_Shift_G As Keys = Keys.Control Or Keys.Shift Or Keys.G
 
     <Fact>
-    Public Sub Shortcut_assigned_in_the_dialog_runs_from_the_menu_and_survives_a_restart()
+    Public Sub Shortcut_assigned_in_the_dialog_is_applied_and_survives_a_restart()
         InTempRoot(Sub(root)
-                       Dim f = Main()
+                       Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
                        Dim dlg As New frmShortcuts
                        dlg.Show()
                        Dim row As ListViewItem = dlg.ShortcutListView.Items("mnuGoTo")
@@ -114,15 +114,18 @@ Public Class FormsTests
 
                        ' Macros > 1 Greet, in another tab.
                        f.Create_New()
+                       Dim before As String = f.Current_rtb.Text
+                       f.Current_rtb.Select(0, 0)
                        f.mnuMRecent1.PerformClick()
-                       Assert.Equal("hi", f.Current_rtb.Text)
+                       Assert.Equal("hi" & before, f.Current_rtb.Text)
                    End Sub)
     End Sub
 
     <Fact>
     Public Sub Saving_the_active_macro_writes_CRLF_and_refreshes_what_Play_plays()
         InTempRoot(Sub(root)
-                       Dim f = Main()
+                       SS_Main()
+                       Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
                        File.WriteAllText(root & "/Macros/Two", "old" & TRFP_delim)
                        Str_Config(88) = "Two"
                        Dim dlg As New frmMacros

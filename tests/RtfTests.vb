@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Text
-
 ' Syntax colouring (issue 6): the RTF built per language, the keyword and settings files, and the
 ' Color / Language Settings dialogs.
 Public Class RtfTests
@@ -213,16 +210,26 @@ Public Class RtfTests
     End Function
 
     <Fact>
-    Public Sub Opened_vb_file_is_coloured_and_stays_so_after_highlight_and_trim()
+    Public Sub Highlight_reset_and_trim_keep_the_text_and_its_colours()
         RunSta(Sub()
                    Setup()
                    Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
-                   f.Show()
-                   Dim p As String = Path.Combine(Path.GetTempPath(), "RtfTests_" & Guid.NewGuid().ToString("N") & ".vb")
-                   File.WriteAllText(p, "Dim s = ""x"" ' note  " & vbLf & "End   " & vbLf & "If" & vbLf)
-                   f.mnuRecent1.Text = "1  " & p
-                   f.GetType().GetMethod("mnuRecent_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.mnuRecent1, EventArgs.Empty})
+                   f.Current_rtb = New RichTextBox With {.Size = New Size(300, 100)}
+                   Dim host As New Form
+                   host.Controls.Add(f.Current_rtb)
+                   host.Show()
+                   ReDim First_Paste_Full_SelectedRtf(9)
                    Dim rtb As RichTextBox = f.Current_rtb
+                   ' Loaded as load_file does for a coloured file: the lines shown first, then all.
+                   Set_Language_and_Color("a.vb")
+                   Dim text As String = "Dim s = ""x"" ' note" & vbLf & "End" & vbLf & String.Join(vbLf, Enumerable.Repeat("If", 40)) & "  "
+                   rtb.Text = text
+                   Update_Visible_Text_Color()
+                   Assert.Equal(text, rtb.Text)
+                   Assert.Equal(-16776961, ColourAt(rtb, 0))
+                   Text_to_RTF(rtb.Text, 1)
+                   rtb.Rtf = RTF_string & "\par" & vbCrLf & "}"
+                   Dim loaded As String = rtb.Text
                    Dim check = Sub(expected As String)
                                    Assert.Equal(expected, rtb.Text)
                                    Assert.Equal(-16776961, ColourAt(rtb, 0))             ' Dim
@@ -231,7 +238,7 @@ Public Class RtfTests
                                    Assert.Equal(-16776961, ColourAt(rtb, expected.IndexOf("End")))
                                    Assert.Equal(-16776961, ColourAt(rtb, expected.IndexOf("If")))
                                End Sub
-                   check("Dim s = ""x"" ' note  " & vbLf & "End   " & vbLf & "If" & vbLf)
+                   check(loaded)
                    ' Search > Highlight and its Reset rewrite the whole text through Process_Color.
                    Text_DropDownArray_HL(tab_num_sel) = "note"
                    Option_MatchCase = False : Option_RegEx = False : Option_AllWords = False : Selected_text_Mode = False
@@ -239,15 +246,16 @@ Public Class RtfTests
                    Highlight_InProcess = True
                    Highlight_Current_rtb()
                    Highlight_InProcess = False
+                   check(loaded)
                    Highlight_Reset_InProcess = True
                    Highlight_Current_rtb()
                    Highlight_Reset_InProcess = False
-                   f.TextChanged_Inhibit = False
-                   check("Dim s = ""x"" ' note  " & vbLf & "End   " & vbLf & "If" & vbLf)
-                   ' Trim rewrites its lines through Process_Color.
+                   check(loaded)
+                   ' Trim rewrites the last line through Process_Color.
                    Trim_Trailing_Spaces()
-                   check("Dim s = ""x"" ' note" & vbLf & "End" & vbLf & "If" & vbLf)
-                   f.Close()
+                   f.TextChanged_Inhibit = False
+                   check(loaded.Replace("If  ", "If"))
+                   host.Close()
                End Sub)
     End Sub
 

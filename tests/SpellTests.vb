@@ -16,12 +16,17 @@ Public Class SpellTests
         Return CType(f.Controls.Find(name, True)(0), Button)
     End Function
 
-    ' Starts this thread's main window as the program does, in a folder of its own; Timer1's
-    ' second tick runs Session_Initial_Load, which makes the first tab and sets up the checker.
+    ' Starts this thread's main window as the program does, in a folder of its own (tab numbers
+    ' as in a new process; the runner's arguments, taken for a command-line file, are dropped);
+    ' Timer1's second tick runs Session_Initial_Load, which makes the first tab and sets up the
+    ' checker.
     Private Shared Function Start_Window(ByVal root As String) As frmPgmEditWindow
         App_root = root
+        tab_num_sel = 0
+        tab_num_UB = 0
         Dim w As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
         w.Show()
+        Command_Line_App = False
         Dim give_up As Date = Now.AddSeconds(20)
         Do While w.SpellChecker.Dictionary Is Nothing AndAlso Now < give_up
             Application.DoEvents()
@@ -43,63 +48,77 @@ Public Class SpellTests
         Return w.Current_rtb
     End Function
 
+    ' Clicks Tools > Spell Check; once its dialog is up, steps does there what the user does.
+    Private Shared Sub Spell_Check(ByVal w As frmPgmEditWindow, ByVal steps As System.Action(Of Form))
+        Dim f As Form = w.SpellChecker.SuggestionForm
+        Dim failure As Exception = Nothing
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               If Not f.Visible Then Exit Sub
+                               t.Stop()
+                               Try
+                                   steps(f)
+                               Catch ex As Exception
+                                   failure = ex
+                                   f.DialogResult = DialogResult.Cancel
+                               End Try
+                           End Sub
+        t.Start()
+        w.mnuSpellCheck.PerformClick()
+        t.Dispose()
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
     <Fact>
     Public Sub Spell_Check_stops_on_each_misspelt_word_and_edits_the_text()
         Dim saved As String = App_root
-        RunSta(
-            Sub()
-                Dim w = Start_Window(Make_Dic_Folder("this", "is", "a", "simple", "sample", "text", "the"))
-                Assert.True(Spell_Enable)
-                Dim rtb As RichTextBox = Load_Text(w, "Thiss is a smple text.", 0)
-
-                Dim seen As New List(Of String)
-                Dim steps As Action(Of Form) =
-                    Sub(f As Form)
-                        ' 1st stop: "Thiss", Replace with the first suggestion "This".
-                        seen.Add(w.SpellChecker.CurrentWord)
-                        Assert.Contains("This", w.SpellChecker.Suggestions)
-                        Button(f, "ButtonReplace").PerformClick()
-                        ' 2nd stop: "smple", Replace with the chosen "simple".
-                        seen.Add(w.SpellChecker.CurrentWord)
-                        Assert.Contains("simple", w.SpellChecker.Suggestions)
-                        CType(f.Controls.Find("lstSuggestions", True)(0), ListBox).SelectedItem = "simple"
-                        Button(f, "ButtonReplace").PerformClick()
-                    End Sub
-                Dim shown As EventHandler = Sub(s As Object, e As EventArgs) steps(CType(s, Form))
-                AddHandler w.SpellChecker.SuggestionForm.Shown, shown
-                Try
-                    w.mnuSpellCheck.PerformClick()
-                Finally
-                    RemoveHandler w.SpellChecker.SuggestionForm.Shown, shown
-                End Try
-
-                Assert.Equal(New String() {"Thiss", "smple"}, seen.ToArray)
-                Assert.Equal("This is a simple text.", rtb.Text)
-                ' The end of the text closed the form.
-                Assert.False(w.SpellChecker.SuggestionForm.Visible)
-                ' Each Replace is an edit in the editor's Undo history (one step each on .NET;
-                ' Mono 6.8 joins them into one and does not restore the text).
-                Assert.True(rtb.CanUndo)
-                w.UnDoToolStripMenuItem.PerformClick()
-                If Not OnMono Then
-                    Assert.Equal("This is a smple text.", rtb.Text)
+        Try
+            RunSta(
+                Sub()
+                    Dim w = Start_Window(Make_Dic_Folder("this", "is", "a", "simple", "sample", "text", "the"))
+                    Assert.True(Spell_Enable)
+                    Dim rtb As RichTextBox = Load_Text(w, "Thiss is a smple text.", 0)
+                    Dim seen As New List(Of String)
+                    Spell_Check(w,
+                        Sub(f As Form)
+                            ' 1st stop: "Thiss"; Replace takes the first suggestion, "This".
+                            seen.Add(w.SpellChecker.CurrentWord)
+                            Assert.Contains("This", w.SpellChecker.Suggestions)
+                            Button(f, "ButtonReplace").PerformClick()
+                            ' 2nd stop: "smple"; "simple" chosen in the list.
+                            seen.Add(w.SpellChecker.CurrentWord)
+                            Assert.Contains("simple", w.SpellChecker.Suggestions)
+                            CType(f.Controls.Find("lstSuggestions", True)(0), ListBox).SelectedItem = "simple"
+                            Button(f, "ButtonReplace").PerformClick()
+                        End Sub)
+                    Assert.Equal(New String() {"Thiss", "smple"}, seen.ToArray)
+                    Assert.Equal("This is a simple text.", rtb.Text)
+                    ' The end of the text closed the form.
+                    Assert.False(w.SpellChecker.SuggestionForm.Visible)
+                    ' Each Replace is an edit in the editor's Undo history (one step each on .NET;
+                    ' Mono 6.8 joins them into one and does not restore the text).
+                    Assert.True(rtb.CanUndo)
                     w.UnDoToolStripMenuItem.PerformClick()
-                    Assert.Equal("Thiss is a smple text.", rtb.Text)
-                End If
+                    If Not OnMono Then
+                        Assert.Equal("This is a smple text.", rtb.Text)
+                        w.UnDoToolStripMenuItem.PerformClick()
+                        Assert.Equal("Thiss is a smple text.", rtb.Text)
+                    End If
 
-                ' Delete takes the word alone out; from the caret on, with the caret after "This".
-                Load_Text(w, "This is a smple text.", 4)
-                steps = Sub(f As Form) Button(f, "ButtonDelete").PerformClick()
-                AddHandler w.SpellChecker.SuggestionForm.Shown, shown
-                Try
-                    w.mnuSpellCheck.PerformClick()
-                Finally
-                    RemoveHandler w.SpellChecker.SuggestionForm.Shown, shown
-                End Try
-                Assert.Equal("This is a  text.", rtb.Text)
-                w.Close()
-            End Sub)
-        App_root = saved
+                    ' From the caret on (after "This"); Ignore passes "Thiss", Delete takes "smple" alone out.
+                    rtb = Load_Text(w, "This Thiss is a smple text.", 4)
+                    Spell_Check(w,
+                        Sub(f As Form)
+                            Button(f, "ButtonIgnore").PerformClick()
+                            Assert.Equal("smple", w.SpellChecker.CurrentWord)
+                            Button(f, "ButtonDelete").PerformClick()
+                        End Sub)
+                    Assert.Equal("This Thiss is a  text.", rtb.Text)
+                    Assert.False(w.SpellChecker.SuggestionForm.Visible)
+                End Sub)
+        Finally
+            App_root = saved
+        End Try
     End Sub
 
     <Fact>
@@ -107,10 +126,11 @@ Public Class SpellTests
         Dim saved As String = App_root
         Try
             App_root = Make_Dic_Folder("word")
+            File.WriteAllText(Path.Combine(App_root, "dic", "FR-FR.dic"), "mot")
             File.WriteAllText(Path.Combine(App_root, "dic", "de-DE.dic"), "Wort")
             File.WriteAllText(Path.Combine(App_root, "dic", "readme.txt"), "")
             ' Sorted without regard to case, so the saved index keeps its file.
-            Assert.Equal(New String() {"de-DE.dic", "en-US.dic"}, Dic_file_Array())
+            Assert.Equal(New String() {"de-DE.dic", "en-US.dic", "FR-FR.dic"}, Dic_file_Array())
             App_root = Path.Combine(App_root, "missing")
             Assert.Empty(Dic_file_Array())
         Finally

@@ -39,7 +39,6 @@ Namespace Global.NetSpell.SpellChecker.Forms
             rtbLine.Text = text.Substring(line_start, line_end - line_start)
             rtbLine.Select(e.TextIndex - line_start, e.Word.Length)
             rtbLine.SelectionColor = Color.Red
-            rtbLine.SelectionFont = New Font(rtbLine.Font, FontStyle.Bold)
             rtbLine.Select(0, 0)
 
             lstSuggestions.Items.Clear()
