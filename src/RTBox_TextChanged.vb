@@ -101,6 +101,8 @@ Module RTBox_TextChanged
                         Line_Num_init_Bmk_To = 0
                     End If
             End Select
+            If Add_Color_to_Rtf AndAlso ActionName = Action.Typing Then Color_Caret_Line(0)
+            If Add_Color_to_Rtf AndAlso ActionName = Action.Enter Then Color_Caret_Line(1)
             If d <> 0 Then
                 ' The changed span starts at the caret before or after the change, whichever is
                 ' first (Backspace joins at the caret after it).
@@ -558,6 +560,13 @@ Module RTBox_TextChanged
     ''' Replaces length chars at start by new_text in syntax colour, as one SelectedRtf replacement.
     ''' </summary>
     Friend Sub Process_Color(ByVal new_text As String, ByVal start As Integer, ByVal length As Integer)
+        If Lines_one_by_one(new_text, start, length) Then
+            Put_Lines(new_text, start, length, Function(line As String)
+                                                   Text_to_RTF(line, 1)
+                                                   Return RTF_string & "}"
+                                               End Function)
+            Exit Sub
+        End If
         Text_to_RTF(new_text, 1)
         With frmPgmEditWindow.Current_rtb
             .SelectionStart = start
@@ -571,11 +580,66 @@ Module RTBox_TextChanged
     ''' replacement.
     ''' </summary>
     Friend Sub Process_Mono_HL(ByVal new_text As String, ByVal start As Integer, ByVal length As Integer)
+        If Lines_one_by_one(new_text, start, length) Then
+            Put_Lines(new_text, start, length, Function(line As String) RTF_header & HighLight_Mono(line) & "}")
+            Exit Sub
+        End If
         Dim body As String = HighLight_Mono(new_text)
         With frmPgmEditWindow.Current_rtb
             .SelectionStart = start
             .SelectionLength = length
             .SelectedRtf = RTF_header & body & "}"
+        End With
+    End Sub
+
+    ' Mono's RichTextBox drops or moves line feeds when a SelectedRtf holding several lines goes in
+    ' before more text. There the text goes in plain and each line is then formatted on its own.
+    Private ReadOnly On_Mono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
+    Private Function Lines_one_by_one(ByVal new_text As String, ByVal start As Integer, ByVal length As Integer) As Boolean
+        Return On_Mono AndAlso new_text.Contains(vbLf) AndAlso start + length < frmPgmEditWindow.Current_rtb.TextLength
+    End Function
+
+    Private Sub Put_Lines(ByVal new_text As String, ByVal start As Integer, ByVal length As Integer, ByVal line_rtf As Func(Of String, String))
+        With frmPgmEditWindow.Current_rtb
+            .SelectionStart = start
+            .SelectionLength = length
+            .SelectedText = new_text
+            Dim pos As Integer = start
+            For Each line As String In new_text.Split(ChrW(10))
+                If line <> "" Then
+                    .SelectionStart = pos
+                    .SelectionLength = line.Length
+                    .SelectedRtf = line_rtf(line)
+                End If
+                pos += line.Length + 1
+            Next
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Typed text takes the colour beside it: the caret line (and, after Enter, the line it
+    ''' ended) is coloured again, caret kept.
+    ''' </summary>
+    Private Sub Color_Caret_Line(ByVal lines_before As Integer)
+        With frmPgmEditWindow
+            Dim rtb As RichTextBox = .Current_rtb
+            Dim caret As Integer = rtb.SelectionStart
+            Dim caret_line As Integer = rtb.GetLineFromCharIndex(caret)
+            .TextChanged_Inhibit = True
+            Text_Changing = True
+            For line_no As Integer = Math.Max(0, caret_line - lines_before) To caret_line
+                Dim line_start As Integer = rtb.GetFirstCharIndexFromLine(line_no)
+                Dim line_end As Integer = rtb.GetFirstCharIndexFromLine(line_no + 1) - 1
+                If line_end < 0 Then line_end = rtb.TextLength
+                If line_end > line_start Then
+                    rtb.Select(line_start, line_end - line_start)
+                    Process_Color(rtb.SelectedText, line_start, line_end - line_start)
+                End If
+            Next
+            rtb.Select(caret, 0)
+            Text_Changing = False
+            .TextChanged_Inhibit = False
         End With
     End Sub
 

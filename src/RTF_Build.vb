@@ -24,9 +24,14 @@ Module RTF_Build
     Friend Current_Language_Type_per_Extension As String = "none"
     ''' <summary>
     ''' The open start of an RTF document (font, colour table, tab stops, font size), ending with a
-    ''' space. Callers append a body and "\par" &amp; vbCrLf &amp; "}".
+    ''' space. Callers append a body and RTF_end.
     ''' </summary>
     Friend RTF_header As String = ""
+    ''' <summary>
+    ''' Closes a whole document. RichEdit takes a final \par as the end of the document; Mono's
+    ''' RichTextBox makes it one more line feed, so there the document just closes.
+    ''' </summary>
+    Friend ReadOnly RTF_end As String = If(Type.GetType("Mono.Runtime") Is Nothing, "\par" & vbCrLf & "}", "}")
     ''' <summary>
     ''' RTF_header plus a body, left open; written by Generate_Minimal_RTF and Text_to_RTF.
     ''' </summary>

@@ -4,7 +4,7 @@
 ''' </summary>
 Module SubCommon
 
-    Private Const PE_Version As String = "5.1.2"
+    Friend Const PE_Version As String = "5.1.2"
     Private Const Web_Site As String = "https://www.editor-home.example"
     Private Const Web_Updates As String = "https://www.editor-updates.example"
     Private Const Web_RE_Reference As String = "https://learn.microsoft.com/dotnet/standard/base-types/regular-expression-language-quick-reference"
@@ -127,11 +127,16 @@ Module SubCommon
     ''' <summary>
     ''' Hands a file or web address to the system's opener (browser).
     ''' </summary>
-    Private Sub Open_with_System(ByVal target As String)
+    Friend Sub Open_with_System(ByVal target As String)
         Try
             Process.Start(New ProcessStartInfo(target) With {.UseShellExecute = True})
         Catch ex As Exception
-            MsgBox("Cannot open """ & target & """" & vbCrLf & ex.Message)
+            ' Mono hands neither files nor web addresses to the desktop's opener: call it directly.
+            Try
+                Process.Start("xdg-open", """" & target & """")
+            Catch
+                MsgBox("Cannot open """ & target & """" & vbCrLf & ex.Message)
+            End Try
         End Try
     End Sub
 

@@ -52,7 +52,6 @@ Module SubMain
     Friend Const Cfg_Num_Cfg_Backups As Integer = 76
     Friend Const Cfg_Num_TimeStamped_Backups As Integer = 77
 
-    Private Const PgmEdit_Version As String = "5.1.2"
     Private ReadOnly App_Folders() As String = {"Macros", "KeyWords", "LangSet", "dic", "Temp", "Sessions", "BackupSettings", "BackupFiles", "SupportFiles"}
 #End Region
 
@@ -295,7 +294,7 @@ Err_Save:
     ''' Help > About: the name and version, as in the caption.
     ''' </summary>
     Friend Sub About_SS()
-        MsgBox("ProgramEdit " & PgmEdit_Portable & PgmEdit_Version, MsgBoxStyle.Information, "About ProgramEdit")
+        MsgBox("ProgramEdit " & PgmEdit_Portable & SubCommon.PE_Version, MsgBoxStyle.Information, "About ProgramEdit")
     End Sub
 
 End Module

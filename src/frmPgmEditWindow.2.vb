@@ -68,7 +68,7 @@ Partial Friend Class frmPgmEditWindow
                     ' TextChanged_Inhibit is held True while the empty RTF body is assigned, so
                     ' the load itself is not handled as an edit.
                     TextChanged_Inhibit = True
-                    Current_rtb.Rtf = RTF_header & "\par" & vbCrLf & "}"
+                    Current_rtb.Rtf = RTF_header & RTF_end
                     TextChanged_Inhibit = False
                     ' Spec_Text_after_Load_or_Save holds the text as last loaded or saved; at
                     ' close it is compared with the box's text to decide whether the tab has

@@ -309,7 +309,7 @@ L0:
         Dim file_full_path As String = TS_MenuItem(tab_num_sel).Name
         ' Starting a file path runs its associated program. Failures are reported by message box
         ' rather than thrown.
-        System.Diagnostics.Process.Start(file_full_path)
+        SubCommon.Open_with_System(file_full_path)
         Exit Sub
 L0:
         MsgBox("Open With Error: " & Err.Description)
@@ -368,7 +368,7 @@ L0:
                 TextChanged_Inhibit = True
                 ' Assigning a bare RTF header with one empty paragraph clears any earlier
                 ' formatting before the hex text goes in.
-                Current_rtb.Rtf = RTF_header & "\par" & vbCrLf & "}"
+                Current_rtb.Rtf = RTF_header & RTF_end
                 TextChanged_Inhibit = False
 
                 TextChanged_Inhibit = True
@@ -394,7 +394,7 @@ L0:
                     'Do not use RTB_Array(tab_num_sel).Text after this point until after restore_selection_and_ScrollPosition
                     Text_to_RTF(AscText, 1)
                     TextChanged_Inhibit = True
-                    Current_rtb.Rtf = RTF_string & "\par" & vbCrLf & "}"
+                    Current_rtb.Rtf = RTF_string & RTF_end
                     TextChanged_Inhibit = False
                     frmBookmarkSet.Add_Bookmark_Line_Text_to_ToolTip()
                     Restore_Selection_and_ScrollPosition(Current_rtb, positions, True)
@@ -402,7 +402,7 @@ L0:
                     ' Encoding.Default is the system's ANSI code page.
                     AscText = My.Computer.FileSystem.ReadAllText(file_name, System.Text.Encoding.Default)
                     TextChanged_Inhibit = True
-                    Current_rtb.Rtf = RTF_header & "\par" & vbCrLf & "}"
+                    Current_rtb.Rtf = RTF_header & RTF_end
                     TextChanged_Inhibit = False
                     ' Collapses CR CR LF to CR LF. For example, "a" & vbCr & vbCr & vbLf & "b"
                     ' becomes "a" & vbCrLf & "b". Empty text skips the Replace.
@@ -477,7 +477,7 @@ L0:
     Private Sub TS_MenuItemOpenWith_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TS_MenuItemOpenWith.Click
         On Error GoTo L0
         If File.Exists(Last_TS_MenuItem_MouseUpName) Then
-            System.Diagnostics.Process.Start(Last_TS_MenuItem_MouseUpName)
+            SubCommon.Open_with_System(Last_TS_MenuItem_MouseUpName)
         End If
         Exit Sub
 L0:

@@ -436,7 +436,7 @@ FileSaveAsHandler:
         TextChanged_Inhibit = True
         ' RTF_string is left open. The final paragraph mark and closing brace complete the
         ' document before it is assigned.
-        Dim tmp_rtf As String = RTF_string & "\par" & vbCrLf & "}"
+        Dim tmp_rtf As String = RTF_string & RTF_end
         Current_rtb.Rtf = tmp_rtf
         TextChanged_Inhibit = False
 
@@ -445,7 +445,7 @@ FileSaveAsHandler:
             Text_to_RTF(rtb_text, 1) 'for all
 
             TextChanged_Inhibit = True
-            tmp_rtf = RTF_string & "\par" & vbCrLf & "}"
+            tmp_rtf = RTF_string & RTF_end
             Current_rtb.Rtf = tmp_rtf
             TextChanged_Inhibit = False
         End If
@@ -561,7 +561,7 @@ NotepadError:
     End Sub
 
     Private Sub mnuW3schools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuW3schools.Click
-        Process.Start("https://www.w3schools.com/")
+        SubCommon.Open_with_System("https://www.w3schools.com/")
 
     End Sub
 

@@ -366,10 +366,10 @@ Ping_Err:
         On Error GoTo Err_Hyperlink
 
         ' The caret is moved to the character under the mouse before the link is opened with
-        ' Process.Start. A failure to start it is shown in a message box.
+        ' the system's opener. A failure to start it is shown in a message box.
         Dim charpoint As Point = Current_rtb.PointToClient(MousePosition)
         Current_rtb.SelectionStart = Current_rtb.GetCharIndexFromPosition(New Point(charpoint.X, charpoint.Y))
-        System.Diagnostics.Process.Start(e.LinkText)
+        SubCommon.Open_with_System(e.LinkText)
         Exit Sub
 
 Err_Hyperlink:

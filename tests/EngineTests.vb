@@ -51,7 +51,13 @@ Public Class EngineTests
         rtb.Undo()
         Assert.False(rtb.CanUndo)
         Assert.True(rtb.CanRedo)
-        If OnMono Then Exit Sub
+        If OnMono Then
+            ' Mono's undo leaves its text store in a state it may fail to paint: empty the box.
+            TalneRix.My.MyProject.Forms.frmPgmEditWindow.TextChanged_Inhibit = True
+            rtb.Text = ""
+            TalneRix.My.MyProject.Forms.frmPgmEditWindow.TextChanged_Inhibit = False
+            Exit Sub
+        End If
         Assert.Equal(before, rtb.Text)
         rtb.Redo()
         Assert.Equal(after, rtb.Text)
@@ -410,6 +416,28 @@ Public Class EngineTests
                    Assert.Equal("FIND ME" & vbLf & "x", rtb.Text)
                    Assert.Equal(7, rtb.SelectionLength)
                    Assert.True(rtb.CanUndo)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Coloured_lines_keep_their_line_feeds_and_typing_colours_a_keyword()
+        RunSta(Sub()
+                   Dim rtb = Box("x" & vbLf & "y" & vbLf & "z", 0, 3)
+                   Set_Language_and_Color("a.vb")
+                   Assert.True(Add_Color_to_Rtf)
+                   Run(Action.TabRight)
+                   Assert.Equal("    x" & vbLf & "    y" & vbLf & "z", rtb.Text)
+                   ' What KeyDown and the box do for typed text at the end of the last line.
+                   rtb.Select(rtb.TextLength, 0)
+                   ActionName = Action.Typing
+                   SubActionName = SubAction.None
+                   Selected_Text_KeyDown = ""
+                   rtb.SelectedText = " Dim"
+                   Assert.Equal("    x" & vbLf & "    y" & vbLf & "z Dim", rtb.Text)
+                   Assert.Equal(rtb.TextLength, rtb.SelectionStart)
+                   rtb.Select(rtb.TextLength - 2, 1)
+                   Assert.Equal(CInt(Str_Config(35)), rtb.SelectionColor.ToArgb())
+                   Add_Color_to_Rtf = False
                End Sub)
     End Sub
 

@@ -21,6 +21,9 @@ Public Class FormsTests
 
     ' Shows the main window of this (STA) thread, which runs its Load (and SS_Main in App_root).
     Private Shared Function Main() As frmPgmEditWindow
+        ' The tabs of an earlier test's window are not this window's.
+        tab_num_sel = 0
+        tab_num_UB = 0
         Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
         f.Show()
         Return f

@@ -11,10 +11,20 @@ Public Class SearchTests
     ' "one Two" 0-6, LF 7, "two three" 8-16, LF 17, "TWO four two" 18-29.
     Private Const Sample As String = "one Two" & vbLf & "two three" & vbLf & "TWO four two"
 
-    ' Shows the main window of this thread with text in a new tab, all search options off.
+    ' Shows the main window of this thread, waits for its timer to load the session (the second
+    ' tick), then puts text in a new tab with all search options off.
     Private Shared Function Main(ByVal text As String) As frmPgmEditWindow
+        ' The tabs of an earlier test's window are not this window's.
+        tab_num_sel = 0
+        tab_num_UB = 0
         Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
         f.Show()
+        Dim loaded As FieldInfo = GetType(frmPgmEditWindow).GetField("form_loaded", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim wait As Stopwatch = Stopwatch.StartNew()
+        Do Until CBool(loaded.GetValue(f)) OrElse wait.ElapsedMilliseconds > 10000
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
         For i As Integer = 14 To 18
             Str_Config(i) = "False"
         Next
@@ -22,9 +32,6 @@ Public Class SearchTests
         Option_RegEx = False
         Option_AllWords = False
         Text_DropDownArray = {""}
-        ' The tabs of an earlier test's window are not this window's.
-        tab_num_sel = 0
-        tab_num_UB = 0
         f.Create_New()
         f.TextChanged_Inhibit = True
         f.Current_rtb.Text = text

@@ -9,6 +9,11 @@ Friend Module TestHelpers
                                     body()
                                 Catch ex As Exception
                                     failure = ex
+                                Finally
+                                    ' The windows (and their timers) of one test must not act in the next.
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                        f.Dispose()
+                                    Next
                                 End Try
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
