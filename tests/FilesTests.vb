@@ -23,8 +23,6 @@ Public Class FilesTests
             Threading.Thread.Sleep(20)
         Loop
         Str_Config(75) = "1"
-        ' The empty New? tab holds a line end (Mono) that its baseline lacks; Save All would ask.
-        Spec_Text_after_Load_or_Save(tab_num_sel) = f.Current_rtb.Text
         Return f
     End Function
 

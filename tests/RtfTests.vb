@@ -228,8 +228,9 @@ Public Class RtfTests
                    Assert.Equal(text, rtb.Text)
                    Assert.Equal(-16776961, ColourAt(rtb, 0))
                    Text_to_RTF(rtb.Text, 1)
-                   rtb.Rtf = RTF_string & "\par" & vbCrLf & "}"
+                   rtb.Rtf = RTF_string & RTF_end
                    Dim loaded As String = rtb.Text
+                   Assert.Equal(text, loaded)
                    Dim check = Sub(expected As String)
                                    Assert.Equal(expected, rtb.Text)
                                    Assert.Equal(-16776961, ColourAt(rtb, 0))             ' Dim
