@@ -1,0 +1,37 @@
+' The start from the command line (issue 2): `TalneRix.exe file 3 2` opens file with the caret on
+' line 3, column 2. Load leaves the Command_Line_* values as Parse_Command_Line set them and
+' Session_Initial_Load (Timer1's second tick) opens the file.
+Public Class StartTests
+
+    <Fact>
+    Public Sub Command_line_file_opens_at_its_line_and_column()
+        Dim root As String = Path.Combine(Path.GetTempPath(), "StartTests_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(root)
+        Dim file_path As String = Path.Combine(root, "file.txt")
+        File.WriteAllText(file_path, "one" & vbLf & "two" & vbLf & "three" & vbLf)
+        Try
+            RunSta(Sub()
+                       App_root = root
+                       tab_num_sel = 0
+                       tab_num_UB = 0
+                       Command_Line_App = True
+                       Command_Line_FilePath = file_path
+                       Command_Line_LineNumber = "3"
+                       Command_Line_ColNumber = "2"
+                       Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+                       f.Show()
+                       Dim until As Date = Now.AddSeconds(20)
+                       Do Until f.Current_rtb IsNot Nothing AndAlso f.Current_rtb.TextLength > 0 OrElse Now > until
+                           Application.DoEvents()
+                           Threading.Thread.Sleep(20)
+                       Loop
+                       Assert.Equal(file_path, TS_MenuItem(tab_num_sel).Name)
+                       Assert.Equal(9, f.Current_rtb.SelectionStart) ' "one\ntwo\n" then one column in
+                   End Sub)
+        Finally
+            Command_Line_App = False
+            tab_num_UB = 0 : tab_num_sel = 0 : Initial_Load_Tab_Count = 0
+        End Try
+    End Sub
+
+End Class
