@@ -36,6 +36,9 @@ Module BackupRestore
             ' ShowDialog returns a DialogResult; this comparison works because DialogResult.Cancel
             ' and MsgBoxResult.Cancel both have the value 2.
             If lResult = MsgBoxResult.Cancel Then
+                ' Cancel gives the open dialog back its folder and multiple choice too.
+                .CommonDialog1Open.InitialDirectory = CommonDialog_InitialDirectory_stored
+                .CommonDialog1Open.Multiselect = True
                 Exit Sub
             End If
 

@@ -282,6 +282,7 @@ L0:
         Spec_Text_after_Load_or_Save(tab_num_sel) = RTB_Array(tab_num_sel).Text
         SaveToolStripButton.Enabled = False
         mnuSave.Enabled = False
+        Save_ena_Refresh = True
     End Sub
     Private Sub mnuOpenBackupFiles_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenBackupFiles.Click
         Dim current_in As String = CommonDialog1Open.InitialDirectory
@@ -443,7 +444,8 @@ L0:
 
     Private Sub MenuStrip2_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles MenuStrip2.MouseUp
         'Provides to hide if the mouse is clicked on one of the tabs.
-        MenuStrip2.ContextMenuStrip.Hide()
+        ' Mono shows the context menu before this MouseUp (Windows after it), so a right click keeps it.
+        If eventArgs.Button <> MouseButtons.Right Then MenuStrip2.ContextMenuStrip.Hide()
     End Sub
     Friend Sub TSn_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
         Dim my_TSi As ToolStripMenuItem = CType(eventSender, ToolStripMenuItem)

@@ -185,6 +185,8 @@ Partial Friend Class frmPgmEditWindow
 
             SaveToolStripButton.Enabled = False
             mnuSave.Enabled = False
+            ' The timer then shows the tab unchanged and clears its change bars.
+            Save_ena_Refresh = True
         End If
         Exit Sub
 

@@ -679,6 +679,8 @@ Partial Friend Class frmPgmEditWindow
 			Dim delim_id, tab_num_exists As Integer
 			selected_file_path = FileListBox.SelectedItem
 			delim_id = InStr(selected_file_path, ":")
+			' A folder with no drive letter (Mono) starts at its first separator.
+			If delim_id = 0 Then delim_id = InStr(selected_file_path, Path.DirectorySeparatorChar) + 1
 			' The first colon is taken to be the drive letter's, so the name ends two characters
 			' before it. For "a.txt" plus four spaces and "C:\src", the colon is at 11, the name
 			' is the trimmed first 9 characters, and the folder starts at 10. "New?" rows have no
@@ -689,10 +691,10 @@ Partial Friend Class frmPgmEditWindow
 				selected_file_dir = selected_file_name
 			Else
 				selected_file_dir = Trim(Mid(selected_file_path, delim_id - 1))
-				If Microsoft.VisualBasic.Right(selected_file_dir, 1) = "\" Then
+				If Microsoft.VisualBasic.Right(selected_file_dir, 1) = Path.DirectorySeparatorChar Then
 					selected_file_dir = selected_file_dir & selected_file_name
 				Else
-					selected_file_dir = selected_file_dir & "\" & selected_file_name
+					selected_file_dir = selected_file_dir & Path.DirectorySeparatorChar & selected_file_name
 				End If
 			End If
 			tab_num_exists = -1
