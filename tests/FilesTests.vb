@@ -17,11 +17,7 @@ Public Class FilesTests
         f.Show()
         Command_Line_App = False
         Dim loaded As Reflection.FieldInfo = f.GetType().GetField("form_loaded", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim until As Date = Now.AddSeconds(20)
-        Do Until CBool(loaded.GetValue(f)) OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
+        Wait(Function() CBool(loaded.GetValue(f)))
         Str_Config(75) = "1"
         Return f
     End Function
@@ -303,6 +299,77 @@ Public Class FilesTests
                    File.SetAttributes(h, FileAttributes.ReadOnly)
                    Assert.True(Rd_only(h))
                    File.SetAttributes(h, FileAttributes.Normal)
+               End Sub)
+    End Sub
+
+    ' Waits, handling the window's events, until done or 20 s have passed.
+    Private Shared Sub Wait(ByVal done As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(20)
+        Do Until done() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub Right_click_on_a_tab_keeps_its_menu_open()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Open(f, NewFile("menu.txt", "a" & vbLf, Nothing))
+                   ' Mono shows the menu before the strip's MouseUp; Windows after it.
+                   f.ContextMenuStrip2.Show(f.MenuStrip2, New Point(10, 10))
+                   Run(f, "MenuStrip2_MouseUp", f.MenuStrip2, New MouseEventArgs(MouseButtons.Right, 1, 10, 10, 0))
+                   Assert.True(f.ContextMenuStrip2.Visible)
+                   Run(f, "MenuStrip2_MouseUp", f.MenuStrip2, New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
+                   Assert.False(f.ContextMenuStrip2.Visible)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub File_list_row_without_a_drive_letter_selects_its_tab()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim t1 As Integer = Open(f, NewFile("first.txt", "1" & vbLf, Nothing))
+                   Dim t2 As Integer = Open(f, NewFile("second.txt", "2" & vbLf, Nothing))
+                   Assert.Equal(t2, tab_num_sel)
+                   f.FileListBox.SelectedItem = f.FileListBox.Items.Cast(Of String).First(Function(r) r.StartsWith("first.txt"))
+                   Assert.Equal(t1, tab_num_sel)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Save_and_Convert_show_the_tab_unchanged()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim t As Integer = Open(f, NewFile("saved.txt", "a" & vbLf, Nothing))
+                   For Each save As String In {"mnuSave_Click", "convertWin_Click"}
+                       RTB_Array(t).Text = "changed by " & save & vbLf
+                       Wait(Function() TS_MenuItem(t).ForeColor = Color.Red)
+                       Assert.Equal(Color.Red, TS_MenuItem(t).ForeColor)
+                       Run(f, save, Nothing, EventArgs.Empty)
+                       Wait(Function() TS_MenuItem(t).ForeColor = Color.Black)
+                       Assert.Equal(Color.Black, TS_MenuItem(t).ForeColor)
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Cancelled_Restore_Settings_gives_File_Open_back_its_folder()
+        RunSta(Sub()
+                   Dim f = Main()
+                   f.CommonDialog1Open.InitialDirectory = Dir
+                   ' Cancels the file dialog from inside its modal loop.
+                   Dim closer As New Timer With {.Interval = 300}
+                   AddHandler closer.Tick, Sub()
+                                               For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                   If d IsNot f Then d.Close()
+                                               Next
+                                           End Sub
+                   closer.Start()
+                   Restore_Settings()
+                   closer.Stop()
+                   Assert.Equal(Dir, f.CommonDialog1Open.InitialDirectory)
+                   Assert.True(f.CommonDialog1Open.Multiselect)
                End Sub)
     End Sub
 
