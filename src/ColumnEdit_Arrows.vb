@@ -337,7 +337,9 @@ Module ColumnEdit_Arrows
             End If
 
             'Shift the char_start_end_anchor to new posn by adding new_char_num_add char
-            .Current_rtb.SelectionStart = first_rline_oStart + new_char_num_add
+            ' (Select with length 0: Mono's SelectionStart setter would select again the length
+            ' set for the replacement.)
+            .Current_rtb.Select(first_rline_oStart + new_char_num_add, 0)
 
             MM_SelectionLength_Enable = False
 

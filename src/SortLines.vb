@@ -21,9 +21,9 @@ Module SortLines
             Beg_line_begin_index = line_start_index
 
             ' The minus one stops a selection that ends just after an LF from pulling in the next
-            ' line.
+            ' line. (The length is that of SelectedText: Mono's SelectionLength counts each LF twice.)
             line_end_index = .Current_rtb.GetLineFromCharIndex(.Current_rtb.SelectionStart + _
-                                                                            .Current_rtb.SelectionLength - 1)
+                                                                            Len(.Current_rtb.SelectedText) - 1)
             line_end_begin_index = .Current_rtb.GetFirstCharIndexFromLine(line_end_index)
 
             Beg_next_line_index = InStr(line_end_begin_index + 1, _

@@ -234,9 +234,11 @@ RegExError:
         For file_filter_ptn = 0 To UBound(file_filter_array)
 
             'get filenames subject to: dir_path, dir_subs, file_filter
-            If InStr(file_filter_array(file_filter_ptn), "\") >= 1 Then
-                Dim Only_dir_path As String = System.IO.Path.GetDirectoryName(file_filter_array(file_filter_ptn))
-                Dim Only_file_name As String = System.IO.Path.GetFileName(file_filter_array(file_filter_ptn))
+            ' Full paths written by the file dialog use "/" under Mono, and keep the spaces of " | ".
+            Dim filter_item As String = Trim(file_filter_array(file_filter_ptn))
+            If InStr(filter_item, "\") >= 1 OrElse InStr(filter_item, "/") >= 1 Then
+                Dim Only_dir_path As String = System.IO.Path.GetDirectoryName(filter_item)
+                Dim Only_file_name As String = System.IO.Path.GetFileName(filter_item)
                 MyFiles = My.Computer.FileSystem.GetFiles(Only_dir_path, subdir_boolean, Only_file_name)
             Else
                 ' Trim strips the spaces around " | " separators, such as those written by the

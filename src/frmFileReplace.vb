@@ -195,9 +195,11 @@ On Error GoTo GetFilesError
             For inx_str_ary = 0 To UBound(file_filter_ary)
                 ' An entry containing a folder path is searched in its own folder, ignoring
                 ' txtPath. btnFileDialog writes full paths for files outside txtPath.
-                If InStr(file_filter_ary(inx_str_ary), "\") >= 1 Then
-                    Dim search_dir_path As String = System.IO.Path.GetDirectoryName(file_filter_ary(inx_str_ary))
-                    Dim search_filename As String = System.IO.Path.GetFileName(file_filter_ary(inx_str_ary))
+                ' Full paths written by the file dialog use "/" under Mono, and keep the spaces of " | ".
+                Dim filter_item As String = Trim(file_filter_ary(inx_str_ary))
+                If InStr(filter_item, "\") >= 1 OrElse InStr(filter_item, "/") >= 1 Then
+                    Dim search_dir_path As String = System.IO.Path.GetDirectoryName(filter_item)
+                    Dim search_filename As String = System.IO.Path.GetFileName(filter_item)
                     dir_collection = My.Computer.FileSystem.GetFiles(search_dir_path, search_option, search_filename)
                 Else
                     dir_collection = My.Computer.FileSystem.GetFiles(file_path, search_option, Trim(file_filter_ary(inx_str_ary)))

@@ -540,7 +540,9 @@ Partial Friend Class frmPgmEditWindow
 	End Sub
 	Private Sub mnuEdit_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuView.DropDownClosed, mnuFile.DropDownClosed, mnuEdit.DropDownClosed, mnuHelp.DropDownClosed
 		If form_loaded Then
-			Current_rtb.SelectionStart = Current_rtb.SelectionStart
+			' Mono closes the menu before the item's Click, and its SelectionStart setter drops the
+			' selection: select the same span again instead.
+			Current_rtb.Select(Current_rtb.SelectionStart, Len(Current_rtb.SelectedText))
 		End If
 	End Sub
     Private Sub Enable_Shortcuts()

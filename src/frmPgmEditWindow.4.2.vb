@@ -388,7 +388,8 @@ L0:
                     '   After the blocks are set, they are read out of the RTF format so the blocks are not lost.
                     ' When loading and reloading (tab movement), the text formatting takes a substantial amount of time that is avoided using this implementation.
                     TextChanged_Inhibit = True
-                    Current_rtb.LoadFile(file_name, RichTextBoxStreamType.PlainText)
+                    ' Read as the plain branch does: Mono's LoadFile drops the last line end.
+                    Current_rtb.Text = My.Computer.FileSystem.ReadAllText(file_name, System.Text.Encoding.Default)
                     TextChanged_Inhibit = False
                     Update_Visible_Text_Color()
                     AscText = Current_rtb.Text

@@ -187,6 +187,11 @@ Partial Friend Class frmPgmEditWindow
             mnuSave.Enabled = False
             ' The timer then shows the tab unchanged and clears its change bars.
             Save_ena_Refresh = True
+            ' A tab saved from the tab strip's menu in the background loses its bold pink title.
+            If rtb_number <> tab_num_sel Then
+                TS_MenuItem(rtb_number).Font = New Font("Segoe UI", 9.75!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                TS_MenuItem(rtb_number).ForeColor = Color.White
+            End If
         End If
         Exit Sub
 
@@ -255,6 +260,11 @@ FileSaveHandler:
             FileDateTime_Ticks(i) = FileDateTime(TS_MenuItem(i).Name).Ticks
 
             Spec_Text_after_Load_or_Save(i) = RTB_Array(i).Text
+            ' A saved tab in the background loses the bold pink title DeSelect_Current_RTB gave it.
+            If i <> tab_num_sel Then
+                TS_MenuItem(i).Font = New Font("Segoe UI", 9.75!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                TS_MenuItem(i).ForeColor = Color.White
+            End If
         Next i
 
         ' Re-selects the tab that was current before the loop.
@@ -281,6 +291,13 @@ FileSaveAllHandler:
         On Error GoTo FileSaveAsHandler
 
         Dim ret As Integer
+
+        ' The name suggested, the hex view check and the colours below are those of the selected
+        ' tab, so a tab saved from the background (tab menu, Close All) is selected first.
+        If rtb_number <> tab_num_sel Then
+            DeSelect_Current_RTB()
+            Select_Next_RTB(rtb_number, True, "0 0 0 0")
+        End If
 
         CommonDialog1Save.Filter = "All files (*.*)|*.*"
 
@@ -362,6 +379,8 @@ FileSaveAllHandler:
 
             SaveToolStripButton.Enabled = False
             mnuSave.Enabled = False
+            ' The timer then shows the tab unchanged and clears its change bars.
+            Save_ena_Refresh = True
             Update_Form_Caption(file_name, rtb_number)
             TS_MenuItem(rtb_number).Text = IO.Path.GetFileName(file_name)
             TS_MenuItem(rtb_number).Name = file_name

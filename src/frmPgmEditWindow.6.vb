@@ -414,6 +414,10 @@ Err_Hyperlink:
                 Call ColumnEdit_Arrows.Edit_Columns(StrKeyChar)
             End If
 
+        ElseIf Overwrite_Mode(tab_num_sel) AndAlso AscW(e.KeyChar) >= 32 AndAlso Current_rtb.SelectionLength = 0 Then
+            ' Mono's box has no overwrite mode: the character under the caret, unless it is a line
+            ' feed, is selected so the typed one replaces it.
+            If Mid$(Current_rtb.Text, Current_rtb.SelectionStart + 1, 1) <> vbLf Then Current_rtb.SelectionLength = 1
         End If
 
         ' KeyDown sets KeyDown_Recorded when it has already recorded this key, so here only

@@ -484,4 +484,48 @@ Public Class EngineTests
                End Sub)
     End Sub
 
+    ' Mono closes the Edit menu before the item's Click: the selection must stay for it.
+    <Fact>
+    Public Sub Closing_the_Edit_menu_keeps_the_selection()
+        RunSta(Sub()
+                   Dim rtb = Box("ab" & vbLf & "cd", 0, 0)
+                   rtb.SelectAll()
+                   Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+                   f.GetType().GetMethod("mnuEdit_DropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+                   Assert.Equal("ab" & vbLf & "cd", rtb.SelectedText)
+               End Sub)
+    End Sub
+
+    ' Overwrite mode: a typed character takes the one under the caret, never a line feed.
+    <Fact>
+    Public Sub Overwrite_mode_selects_the_character_a_key_replaces()
+        RunSta(Sub()
+                   Dim rtb = Box("ab" & vbLf & "c", 1, 0)
+                   Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+                   Overwrite_Mode(tab_num_sel) = True
+                   f.Current_rtb_KeyPress(rtb, New KeyPressEventArgs("X"c))
+                   Assert.Equal("b", rtb.SelectedText)
+                   rtb.Select(2, 0)
+                   f.Current_rtb_KeyPress(rtb, New KeyPressEventArgs("X"c))
+                   Overwrite_Mode(tab_num_sel) = False
+                   Assert.Equal("", rtb.SelectedText)
+               End Sub)
+    End Sub
+
+    ' A key typed in a column block goes on each line and leaves only a caret behind it.
+    <Fact>
+    Public Sub Typing_in_a_column_block_leaves_no_selection()
+        RunSta(Sub()
+                   Dim rtb = Box("ab" & vbLf & "cd" & vbLf & "e", 0, 0)
+                   MM_Mode(tab_num_sel) = True
+                   MM_start_posn(tab_num_sel) = New Point(0, 0)
+                   MM_curr_posn(tab_num_sel) = New Point(0, Font_Height_SessionFixed)
+                   Edit_Columns("#")
+                   MM_Mode(tab_num_sel) = False
+                   Assert.Equal("#ab" & vbLf & "#cd" & vbLf & "e", rtb.Text)
+                   Assert.Equal("", rtb.SelectedText)
+                   Assert.Equal(1, rtb.SelectionStart)
+               End Sub)
+    End Sub
+
 End Class

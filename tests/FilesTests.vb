@@ -373,4 +373,83 @@ Public Class FilesTests
                End Sub)
     End Sub
 
+    ' Clicks the button of that text in the first dialog (any window but f) that shows it.
+    Private Shared Function Answer(ByVal f As Form, ByVal button As String) As Timer
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If d Is f Then Continue For
+                                   Dim b = Find(d, button)
+                                   If b IsNot Nothing Then t.Stop() : b.PerformClick() : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function Find(ByVal c As Control, ByVal text As String) As Button
+        For Each k As Control In c.Controls
+            If TypeOf k Is Button AndAlso k.Text.Replace("&", "") = text Then Return CType(k, Button)
+            Dim b = Find(k, text)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub Save_As_and_saves_in_the_background_show_the_tabs_unchanged()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Run(f, "mnuNew_Click", Nothing, EventArgs.Empty)
+                   Dim t As Integer = tab_num_sel
+                   Dim name As String = "saveas_" & Guid.NewGuid().ToString("N")
+                   RTB_Array(t).Text = name & vbLf
+                   Wait(Function() TS_MenuItem(t).ForeColor = Color.Red)
+                   f.CommonDialog1Save.InitialDirectory = Dir
+                   Answer(f, "Save")
+                   Run(f, "mnuSaveAs_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal(name & vbCrLf, Raw(Path.Combine(Dir, name)))
+                   Wait(Function() TS_MenuItem(t).ForeColor = Color.Black)
+                   Assert.Equal(Color.Black, TS_MenuItem(t).ForeColor)
+
+                   ' An untitled tab saved from the background (tab menu Save) is shown first, so
+                   ' its own first line is the name offered and the other tab is left as it was.
+                   Run(f, "mnuNew_Click", Nothing, EventArgs.Empty)
+                   Dim tb As Integer = tab_num_sel
+                   Dim name_b As String = "back_" & Guid.NewGuid().ToString("N")
+                   RTB_Array(tb).Text = name_b & vbLf
+                   Dim other As Integer = Open(f, NewFile("other.txt", "line one" & vbLf, Nothing))
+                   Answer(f, "Save")
+                   Run(f, "FileSave", tb)
+                   Assert.Equal(name_b & vbCrLf, Raw(Path.Combine(Dir, name_b)))
+                   Assert.Equal(RTB_Array(other).Text, Spec_Text_after_Load_or_Save(other))
+
+                   ' A changed tab left for another is bold pink; Save All and the tab menu's Save
+                   ' (FileSave of that tab) turn it white.
+                   For Each save In {"mnuSaveAll_Click", "FileSave"}
+                       Dim p1 As String = NewFile(save & "1.txt", "a" & vbLf, Nothing)
+                       Dim t1 As Integer = Open(f, p1)
+                       Edit(t1, save & vbLf)
+                       Open(f, NewFile(save & "2.txt", "b" & vbLf, Nothing))
+                       Assert.Equal(Color.LightPink, TS_MenuItem(t1).ForeColor)
+                       If save = "FileSave" Then Run(f, save, t1) Else Run(f, save, Nothing, EventArgs.Empty)
+                       Assert.Equal(save & vbLf, Raw(p1))
+                       Assert.Equal(Color.White, TS_MenuItem(t1).ForeColor)
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Coloured_file_keeps_its_last_line_end_through_Open_and_Save()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim p As String = NewFile("last.vb", "Module M" & vbCrLf & "End Module" & vbCrLf, Nothing)
+                   Dim t As Integer = Open(f, p)
+                   Assert.True(Add_Color_to_Rtf)
+                   Assert.EndsWith("End Module" & vbLf, RTB_Array(t).Text)
+                   Run(f, "mnuSave_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal("Module M" & vbCrLf & "End Module" & vbCrLf, Raw(p))
+               End Sub)
+    End Sub
+
 End Class

@@ -217,4 +217,23 @@ Public Class FormsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Sort_Lines_sorts_only_the_whole_lines_selected()
+        InTempRoot(Sub(root)
+                       Dim f = Main()
+                       Add_Color_to_Rtf = False
+                       f.Create_New()
+                       Highlight_Active(tab_num_sel) = False
+                       f.Current_rtb.Text = "banana" & vbLf & "apple" & vbLf & "cherry" & vbLf & "date" & vbLf
+                       ' "apple" and "cherry" with their line feeds: the line after them stays out.
+                       f.Current_rtb.Select(7, 13)
+                       Dim dlg As frmSortLines = TalneRix.My.MyProject.Forms.frmSortLines
+                       dlg.Show()
+                       Assert.True(dlg.cbSelectedText.Checked)
+                       dlg.rbZ_A.Checked = True
+                       dlg.ButtonApply.PerformClick()
+                       Assert.Equal("banana" & vbLf & "cherry" & vbLf & "apple" & vbLf & "date" & vbLf, f.Current_rtb.Text)
+                   End Sub)
+    End Sub
+
 End Class

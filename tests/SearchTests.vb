@@ -241,6 +241,44 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub File_Find_and_File_Replace_take_a_full_path_from_the_file_button_after_a_bar()
+        RunSta(Sub()
+                   Dim folder As String = NewFolder("fullpath", "a.txt", "foo")
+                   Dim other As String = Path.Combine(NewFolder("fullpath_other", "d.txt", "x foo"), "d.txt")
+                   Dim f = Main("")
+                   ' A failing search shows a message box: close it so the test goes on.
+                   Dim closer As New Timer With {.Interval = 300}
+                   AddHandler closer.Tick, Sub()
+                                               For Each m As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                   If m.GetType().Name = "MessageBoxForm" Then m.Close()
+                                               Next
+                                           End Sub
+                   closer.Start()
+                   ' What btnFileDialog writes for a file outside the folder: its full path after " | ".
+                   Dim d = Open(TalneRix.My.MyProject.Forms.frmFileFind)
+                   d.txtSearch.Text = "foo"
+                   d.txtFileFilter.Text = "a.txt | " & other
+                   d.txtPath.Text = folder
+                   d.cbListLines.Checked = False
+                   Click(d, "ButtonFindAll_Click")
+                   d.Close()
+                   Assert.Equal({"Found ""foo"" in 2 lines in 2 files.  Scanned 2 files.", "",
+                                 "1 line - " & Path.Combine(folder, "a.txt"), "", "1 line - " & other}, Search_Result_array)
+
+                   Dim r = Open(TalneRix.My.MyProject.Forms.frmFileReplace)
+                   r.txtSearch.Text = "foo"
+                   r.txtReplace.Text = "bar"
+                   r.txtFileFilter.Text = " " & other
+                   r.txtPath.Text = folder
+                   Click(r, "ButtonFind_Click")
+                   r.Close()
+                   closer.Stop()
+                   Assert.Equal(other, TS_MenuItem(tab_num_sel).Name)
+                   Sel(f, 2, 3)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub File_Replace_changes_the_hits_file_by_file_and_no_other_file()
         RunSta(Sub()
                    Dim folder As String = NewFolder("filereplace", "a.txt", "x foo y foo", "b.txt", "none", "c.txt", "foo end")

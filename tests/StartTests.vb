@@ -9,6 +9,7 @@ Public Class StartTests
         Directory.CreateDirectory(root)
         Dim file_path As String = Path.Combine(root, "file.txt")
         File.WriteAllText(file_path, "one" & vbLf & "two" & vbLf & "three" & vbLf)
+        Dim old_root As String = App_root
         Try
             RunSta(Sub()
                        App_root = root
@@ -29,6 +30,7 @@ Public Class StartTests
                        Assert.Equal(9, f.Current_rtb.SelectionStart) ' "one\ntwo\n" then one column in
                    End Sub)
         Finally
+            App_root = old_root
             Command_Line_App = False
             tab_num_UB = 0 : tab_num_sel = 0 : Initial_Load_Tab_Count = 0
         End Try
