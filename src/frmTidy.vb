@@ -102,9 +102,11 @@ Friend Class frmTidy
         For i = 0 To UBound(strArray) 'multiple file filters
             ' Entries with a backslash are full paths, as the file picker writes for files outside
             ' the folder. They are searched in their own directory, not in mypath.
-            If InStr(strArray(i), "\") >= 1 Then 'file path
-                Dim dir_path As String = System.IO.Path.GetDirectoryName(strArray(i))
-                Dim file_name As String = System.IO.Path.GetFileName(strArray(i))
+            ' Full paths written by the file dialog use "/" under Mono, and keep the spaces of " | ".
+            Dim filter_item As String = Trim(strArray(i))
+            If InStr(filter_item, "\") >= 1 OrElse InStr(filter_item, "/") >= 1 Then 'file path
+                Dim dir_path As String = System.IO.Path.GetDirectoryName(filter_item)
+                Dim file_name As String = System.IO.Path.GetFileName(filter_item)
                 objfiles = My.Computer.FileSystem.GetFiles(dir_path, option1, file_name)
             Else
                 objfiles = My.Computer.FileSystem.GetFiles(mypath, option1, Trim(strArray(i)))

@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ' Search (issue 7): Find, Find Next, Replace, Find All, File Find, File Replace, Highlight and
-' GoTo through the dialogs' own handlers, then the result lines of Find_All_Matches and the
-' edges of Get_Next_Line_New. No path taken here shows a message box.
+' GoTo and Tidy through the dialogs' own handlers, then the result lines of Find_All_Matches and
+' the edges of Get_Next_Line_New.
 Public Class SearchTests
 
     Private Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
@@ -68,6 +68,18 @@ Public Class SearchTests
             File.WriteAllText(Path.Combine(folder, files(i)), files(i + 1))
         Next
         Return folder
+    End Function
+
+    ' A failing search shows a message box: this timer closes it so the test goes on.
+    Private Shared Function Message_Box_Closer() As Timer
+        Dim closer As New Timer With {.Interval = 300}
+        AddHandler closer.Tick, Sub()
+                                    For Each m As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                        If m.GetType().Name = "MessageBoxForm" Then m.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Return closer
     End Function
 
     <Fact>
@@ -246,14 +258,7 @@ Public Class SearchTests
                    Dim folder As String = NewFolder("fullpath", "a.txt", "foo")
                    Dim other As String = Path.Combine(NewFolder("fullpath_other", "d.txt", "x foo"), "d.txt")
                    Dim f = Main("")
-                   ' A failing search shows a message box: close it so the test goes on.
-                   Dim closer As New Timer With {.Interval = 300}
-                   AddHandler closer.Tick, Sub()
-                                               For Each m As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                                   If m.GetType().Name = "MessageBoxForm" Then m.Close()
-                                               Next
-                                           End Sub
-                   closer.Start()
+                   Dim closer As Timer = Message_Box_Closer()
                    ' What btnFileDialog writes for a file outside the folder: its full path after " | ".
                    Dim d = Open(TalneRix.My.MyProject.Forms.frmFileFind)
                    d.txtSearch.Text = "foo"
@@ -410,6 +415,30 @@ Public Class SearchTests
             lines &= "[" & PE_Get_word.Get_Next_Line_New("x" & vbLf & "yz", pos, pos) & "]"
         Next
         Assert.Equal("[x" & vbLf & "][yz][]", lines)
+    End Sub
+
+    ' Tidy checks the files of the filter, a full path after " | " too, and lists tidy's report.
+    <Fact>
+    Public Sub Tidy_lists_the_report_of_each_file_of_the_filter()
+        RunSta(Sub()
+                   Dim broken As String = "<html><head><title>t</title></head><body><p>x</body></html>"
+                   Dim folder As String = NewFolder("tidy", "a.html", broken)
+                   Dim other As String = Path.Combine(NewFolder("tidy_other", "b.html", broken), "b.html")
+                   Main("")
+                   Dim closer As Timer = Message_Box_Closer()
+                   Dim d = Open(TalneRix.My.MyProject.Forms.frmTidy)
+                   d.txtFileFilter.Text = "a.html | " & other
+                   d.txtPath.Text = folder
+                   Click(d, "ButtonOK_Click")
+                   closer.Stop()
+                   Dim report() As String = TalneRix.My.MyProject.Forms.frmTidyResults.TidyListBox.Items.Cast(Of String)().ToArray()
+                   Assert.Equal(" 2 files checked", report.Last())
+                   Dim a As Integer = Array.IndexOf(report, Path.Combine(folder, "a.html"))
+                   Dim b As Integer = Array.IndexOf(report, other)
+                   Assert.True(a > 0 AndAlso b > a, String.Join("|", report))
+                   Assert.Contains(report.Skip(a).Take(b - a), Function(l) l.StartsWith("Tidy found 1 warning"))
+                   Assert.Contains(report.Skip(b), Function(l) l.StartsWith("Tidy found 1 warning"))
+               End Sub)
     End Sub
 
 End Class
