@@ -638,6 +638,8 @@ Module RTBox_TextChanged
                 End If
             Next
             rtb.Select(caret, 0)
+            ' Mono raises no SelectionChanged for this Select: the status bar counts are cleared here.
+            .Current_rtb_SelectionChanged(rtb, EventArgs.Empty)
             Text_Changing = False
             .TextChanged_Inhibit = False
         End With
