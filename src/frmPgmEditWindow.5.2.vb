@@ -187,17 +187,22 @@ Partial Friend Class frmPgmEditWindow
             mnuSave.Enabled = False
             ' The timer then shows the tab unchanged and clears its change bars.
             Save_ena_Refresh = True
-            ' A tab saved from the tab strip's menu in the background loses its bold pink title.
-            If rtb_number <> tab_num_sel Then
-                TS_MenuItem(rtb_number).Font = New Font("Segoe UI", 9.75!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-                TS_MenuItem(rtb_number).ForeColor = Color.White
-            End If
+            Show_Background_Tab_Saved(rtb_number)
         End If
         Exit Sub
 
 FileSaveHandler:
         MsgBox("Save Error: " & Err.Description)
 
+    End Sub
+
+    ' A tab saved in the background (tab strip menu, Save All) loses the bold pink title
+    ' DeSelect_Current_RTB gave it; the selected tab is shown by the timer.
+    Private Sub Show_Background_Tab_Saved(ByVal rtb_number As Integer)
+        If rtb_number <> tab_num_sel Then
+            TS_MenuItem(rtb_number).Font = New Font("Segoe UI", 9.75!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+            TS_MenuItem(rtb_number).ForeColor = Color.White
+        End If
     End Sub
 
     '===================================================================
@@ -260,11 +265,7 @@ FileSaveHandler:
             FileDateTime_Ticks(i) = FileDateTime(TS_MenuItem(i).Name).Ticks
 
             Spec_Text_after_Load_or_Save(i) = RTB_Array(i).Text
-            ' A saved tab in the background loses the bold pink title DeSelect_Current_RTB gave it.
-            If i <> tab_num_sel Then
-                TS_MenuItem(i).Font = New Font("Segoe UI", 9.75!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-                TS_MenuItem(i).ForeColor = Color.White
-            End If
+            Show_Background_Tab_Saved(i)
         Next i
 
         ' Re-selects the tab that was current before the loop.
