@@ -58,7 +58,7 @@ Module SpellCk
             Else
                 Directory.CreateDirectory(dic_folder)
                 File.Copy(source_folder & "\" & dic_name, dic_folder & "\" & dic_name)
-                MsgBox(dic_name & " is installed. It can be chosen in Options (Spell Check Dictionary) when ProgramEdit is restarted")
+                MsgBox(dic_name & " is installed. It can be chosen in Options (Spell Check Dictionary) when TalneRix is restarted")
             End If
         Catch ex As Exception
             MsgBox("Dictionary install error: " & ex.Message)

@@ -294,7 +294,7 @@ Err_Save:
     ''' Help > About: the name and version, as in the caption.
     ''' </summary>
     Friend Sub About_SS()
-        MsgBox("ProgramEdit " & PgmEdit_Portable & SubCommon.PE_Version, MsgBoxStyle.Information, "About ProgramEdit")
+        MsgBox("TalneRix " & PgmEdit_Portable & SubCommon.PE_Version, MsgBoxStyle.Information, "About TalneRix")
     End Sub
 
 End Module

@@ -82,7 +82,7 @@ Friend Class frmColor
         ' The caller gives the restart notice when 30-34 or 39 changed; a change of 35-37 alone is
         ' announced here.
         If Config_Values(35, 36, 37) <> kinds_before And Config_Values(30, 31, 32, 33, 34, 39) = others_before Then
-            MsgBox("Keyword/Comment/String Color changes will take effect when ProgramEdit is restarted")
+            MsgBox("Keyword/Comment/String Color changes will take effect when TalneRix is restarted")
         End If
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
