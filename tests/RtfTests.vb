@@ -130,13 +130,18 @@ Public Class RtfTests
     <Fact>
     Public Sub Shipped_keyword_files_and_Lua_settings_are_found()
         Setup()
-        For Each ext As String In {".c", ".cpp", ".cs", ".vb", ".py", ".js", ".html", ".lua"}
-            Set_Language_and_Color("a" & ext)
-            Assert.True(Add_Color_to_Rtf, ext)
+        ' Each built-in language and Lua.settings has a keyword file named after its first extension.
+        For i As Integer = 1 To UBound(Lang_Info_Array)
+            Set_Language_and_Color("a." & Split(Trim(Lang_Info_Array(i).Extensions))(0))
+            Assert.True(Add_Color_to_Rtf, Lang_Info_Array(i).Lname)
+            Assert.Equal(Lang_Info_Array(i).Lname, Current_Language_Name)
         Next
+        Set_Language_and_Color("a.cpp")
+        Assert.True(Add_Color_to_Rtf)
+        Assert.Equal(K & "select" & P & " x " & K & "FROM" & P & " t " & C & "-- c" & P, Body("a.sql", "select x FROM t -- c"))
         ' Lua.settings is read only with CrLf between its seven lines.
-        Assert.Equal("Lua", Current_Language_Name)
         Assert.Equal(K & "local" & P & " x " & C & "--[[ a ]]" & P & " " & C & "-- b" & P, Body("a.lua", "local x --[[ a ]] -- b"))
+        Assert.Equal("Lua", Current_Language_Name)
     End Sub
 
     <Fact>
