@@ -46,12 +46,15 @@ Module RTBox_TextChanged
                 Case Action.Typing, Action.Enter, Action.DeleteToWordStart, Action.Cut, Action.Move
                     ' The box already changed the text.
                     Follow_Text_Change()
-                Case Action.None, Action.UnDo, Action.ReDo, Action.Replace_text_All
-                    ' Undo and Redo shift bookmarks themselves; any edit here would empty the redo
-                    ' list. Replace All has written its block already.
+                Case Action.UnDo, Action.ReDo
+                    ' Undo and Redo shift bookmarks themselves.
+                    Undo_Redo(ActionName = Action.UnDo)
+                Case Action.None, Action.Replace_text_All
+                    ' Replace All has written its block already.
                 Case Else
                     Make_Edit()
             End Select
+            Record_Edit()
         Finally
             ' A click leaves Move and an arrow key Typing with no text change: reset, so a later
             ' programmatic edit does not replay them.
@@ -615,6 +618,77 @@ Module RTBox_TextChanged
                 pos += line.Length + 1
             Next
         End With
+    End Sub
+
+    ''' <summary>
+    ''' Undo and Redo replay the engine's own record of each box's changes, since Mono's
+    ''' RichTextBox.Undo is wrong for text changed from code: the box's text at its last step, and
+    ''' its steps, each the start of one change with the text before and after it.
+    ''' </summary>
+    Private Class Edit_Step
+        Friend Start As Integer
+        Friend Old_Text, New_Text As String
+    End Class
+    Private Class Edit_History
+        Friend Text As String = ""
+        Friend Undo_Steps As New Stack(Of Edit_Step)
+        Friend Redo_Steps As New Stack(Of Edit_Step)
+    End Class
+    Private ReadOnly Histories As New System.Runtime.CompilerServices.ConditionalWeakTable(Of RichTextBox, Edit_History)
+
+    ' A loaded file starts with nothing to undo.
+    Friend Sub Clear_Edit_History(ByVal rtb As RichTextBox)
+        Histories.Remove(rtb)
+        Histories.GetOrCreateValue(rtb).Text = rtb.Text
+    End Sub
+
+    Friend Function Can_Undo() As Boolean
+        Return Histories.GetOrCreateValue(frmPgmEditWindow.Current_rtb).Undo_Steps.Count > 0
+    End Function
+
+    Friend Function Can_Redo() As Boolean
+        Return Histories.GetOrCreateValue(frmPgmEditWindow.Current_rtb).Redo_Steps.Count > 0
+    End Function
+
+    ''' <summary>
+    ''' The change since the last step, the span between the text both versions begin and end
+    ''' with, becomes a new step; the redo list is emptied.
+    ''' </summary>
+    Friend Sub Record_Edit()
+        Dim h As Edit_History = Histories.GetOrCreateValue(frmPgmEditWindow.Current_rtb)
+        Dim text As String = frmPgmEditWindow.Current_rtb.Text
+        If text = h.Text Then Exit Sub
+        Dim same_len As Integer = Math.Min(text.Length, h.Text.Length)
+        Dim start As Integer = 0
+        Do While start < same_len AndAlso text(start) = h.Text(start)
+            start += 1
+        Loop
+        Dim tail As Integer = 0
+        Do While tail < same_len - start AndAlso text(text.Length - 1 - tail) = h.Text(h.Text.Length - 1 - tail)
+            tail += 1
+        Loop
+        h.Undo_Steps.Push(New Edit_Step With {.Start = start, .Old_Text = h.Text.Substring(start, h.Text.Length - start - tail), .New_Text = text.Substring(start, text.Length - start - tail)})
+        h.Redo_Steps.Clear()
+        h.Text = text
+    End Sub
+
+    ' Puts back the text before (undo) or after the last undone step, caret after it.
+    Private Sub Undo_Redo(ByVal undo As Boolean)
+        Dim rtb As RichTextBox = frmPgmEditWindow.Current_rtb
+        If rtb.ReadOnly Then Exit Sub
+        Record_Edit()
+        Dim h As Edit_History = Histories.GetOrCreateValue(rtb)
+        Dim steps As Stack(Of Edit_Step) = If(undo, h.Undo_Steps, h.Redo_Steps)
+        Dim other As Stack(Of Edit_Step) = If(undo, h.Redo_Steps, h.Undo_Steps)
+        If steps.Count = 0 Then Exit Sub
+        Dim s As Edit_Step = steps.Pop()
+        Dim put_back As String = If(undo, s.Old_Text, s.New_Text)
+        Text_Changing = True
+        Replace_Span(s.Start, Len(If(undo, s.New_Text, s.Old_Text)), put_back)
+        rtb.Select(s.Start + Len(put_back), 0)
+        If Add_Color_to_Rtf Then Color_Caret_Line(0)
+        h.Text = rtb.Text
+        other.Push(s)
     End Sub
 
     ''' <summary>

@@ -577,9 +577,9 @@ Partial Friend Class frmPgmEditWindow
         mnuTranspose.Enabled = Not readonly_ And Not m_mode
         mnuWordWrap.Enabled = Not readonly_ And Not m_mode
         mnuInsertChar.Enabled = Not readonly_
-        ' Undo and Redo follow the box's own undo state.
-        mnuUndo.Enabled = Current_rtb.CanUndo
-        mnuRedo.Enabled = Current_rtb.CanRedo
+        ' Undo and Redo follow the engine's record of the box's edits.
+        mnuUndo.Enabled = Can_Undo()
+        mnuRedo.Enabled = Can_Redo()
     End Sub
 	Private Sub Disable_Shortcuts()
 		

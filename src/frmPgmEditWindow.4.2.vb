@@ -141,7 +141,7 @@ Partial Friend Class frmPgmEditWindow
         Dim text_before As String = Current_rtb.Text
         ' Line-feed counts before and after the undo give the line shift for bookmarks and change
         ' bars. Undoing a two-line paste takes 10 line feeds to 8, giving -2.
-        Current_rtb.Undo()
+        Process_ActionName()
         Dim text_after As String = Current_rtb.Text
 
         Dim adjust_lines As Integer
@@ -158,7 +158,7 @@ Partial Friend Class frmPgmEditWindow
         SelectionStart_init_Bmk = Current_rtb.SelectionStart
         Dim text_before As String = Current_rtb.Text
         ' Same line-count comparison as undo, applied after the redo.
-        Current_rtb.Redo()
+        Process_ActionName()
         Dim text_after As String = Current_rtb.Text
 
         Dim adjust_lines As Integer
@@ -421,6 +421,7 @@ L0:
             'Copy the current text for comparison to detect a change - the Text_Change handler will be called while loading the file
             'and reset the text change variable - so now it's reset so the file doesn't try to save itself.
             Spec_Text_after_Load_or_Save(tab_num_sel) = Current_rtb.Text
+            Clear_Edit_History(Current_rtb)
             SaveToolStripButton.Enabled = False
             mnuSave.Enabled = False
             Current_rtb.Focus()

@@ -171,8 +171,8 @@ Partial Friend Class frmPgmEditWindow
 			TransposeToolStripMenuItem.Enabled = Not ro And Not mm_mode_local
 			WordWrapToolStripMenuItem.Enabled = Not ro And Not mm_mode_local
 			InsertCharToolStripMenuItem.Enabled = Not ro
-			UnDoToolStripMenuItem.Enabled = Current_rtb.CanUndo
-			ReDoToolStripMenuItem.Enabled = Current_rtb.CanRedo
+			UnDoToolStripMenuItem.Enabled = Can_Undo()
+			ReDoToolStripMenuItem.Enabled = Can_Redo()
 		End If
 	End Sub
 
@@ -661,7 +661,8 @@ Partial Friend Class frmPgmEditWindow
 			If Not Process_ActionName_in_Process Then
 				If ActionName <> Action.None Then
 					RTBox_TextChanged.Process_ActionName()
-
+				Else
+					Record_Edit()
 				End If
 			End If
 		End If

@@ -66,8 +66,8 @@ Partial Friend Class frmPgmEditWindow
             ' last set.
             If Current_rtb_InFocus Then PasteToolStripButton.Enabled = Not Current_rtb.ReadOnly
 
-            UnDoToolStripButton.Enabled = Current_rtb.CanUndo
-            ReDoToolStripButton.Enabled = Current_rtb.CanRedo
+            UnDoToolStripButton.Enabled = Can_Undo()
+            ReDoToolStripButton.Enabled = Can_Redo()
 
             If Save_ena_Refresh And Timer1_count Mod 4 = 0 Then
                 ' Save is enabled only while the text differs from the text kept at the last load

@@ -1,12 +1,9 @@
 ' Edit engine (issue 4): every action through RTBox_TextChanged.Process_ActionName on the main
-' window's own tab box, each edit one step of the box's Undo history, the change bars and
+' window's own tab box, each edit one step of the engine's Undo record, the change bars and
 ' bookmarks that follow the lines, and the position helpers.
 Public Class EngineTests
 
-    ' Mono's RichTextBox undo (6.8) does not restore the text of a replaced span: the tests check
-    ' there that an edit is one Undo step, and the restored text only on .NET Framework. Mono's
-    ' SelectionLength also counts a line feed twice, so selections are checked by SelectedText.
-    Private Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+    ' Mono's SelectionLength counts a line feed twice, so selections are checked by SelectedText.
 
     ' Shows the main window of this (STA) thread as FilesTests does (its timer restores the
     ' session; the runner's arguments, taken for a command-line file, are dropped), opens a new
@@ -33,7 +30,7 @@ Public Class EngineTests
         f.TextChanged_Inhibit = True
         f.Current_rtb.Text = text
         f.TextChanged_Inhibit = False
-        f.Current_rtb.ClearUndo()
+        Clear_Edit_History(f.Current_rtb)
         f.Current_rtb.Select(sel_start, sel_len)
         Return f.Current_rtb
     End Function
@@ -44,22 +41,16 @@ Public Class EngineTests
         Process_ActionName()
     End Sub
 
-    ' The edit is one Undo step back to before, and Redo gives after again.
+    ' The edit is one step that the UnDo item takes back to before, and ReDo gives after again.
     Private Shared Sub UndoRedo(ByVal rtb As RichTextBox, ByVal before As String, ByVal after As String)
+        Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
         Assert.Equal(after, rtb.Text)
-        Assert.True(rtb.CanUndo)
-        rtb.Undo()
-        Assert.False(rtb.CanUndo)
-        Assert.True(rtb.CanRedo)
-        If OnMono Then
-            ' Mono's undo leaves its text store in a state it may fail to paint: empty the box.
-            TalneRix.My.MyProject.Forms.frmPgmEditWindow.TextChanged_Inhibit = True
-            rtb.Text = ""
-            TalneRix.My.MyProject.Forms.frmPgmEditWindow.TextChanged_Inhibit = False
-            Exit Sub
-        End If
+        Assert.True(Can_Undo())
+        f.UnDoToolStripMenuItem.PerformClick()
         Assert.Equal(before, rtb.Text)
-        rtb.Redo()
+        Assert.False(Can_Undo())
+        Assert.True(Can_Redo())
+        f.ReDoToolStripMenuItem.PerformClick()
         Assert.Equal(after, rtb.Text)
     End Sub
 
@@ -93,7 +84,7 @@ Public Class EngineTests
                    Dim r2 = Box("abc", 1, 0)
                    Run(Action.UpperCase)
                    Assert.Equal("abc", r2.Text)
-                   Assert.False(r2.CanUndo)
+                   Assert.False(Can_Undo())
                End Sub)
     End Sub
 
@@ -228,7 +219,7 @@ Public Class EngineTests
                    ' No indent: no edit.
                    rtb = Box("x", 0, 0)
                    Run(Action.TabLeft)
-                   Assert.False(rtb.CanUndo)
+                   Assert.False(Can_Undo())
                End Sub)
     End Sub
 
@@ -415,7 +406,7 @@ Public Class EngineTests
                    Highlight_Active(tab_num_sel) = False
                    Assert.Equal("FIND ME" & vbLf & "x", rtb.Text)
                    Assert.Equal(7, rtb.SelectionLength)
-                   Assert.True(rtb.CanUndo)
+                   Assert.True(Can_Undo())
                End Sub)
     End Sub
 

@@ -452,4 +452,38 @@ Public Class FilesTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Undo_and_Redo_give_back_the_exact_texts_of_a_menu_edit_and_typing_in_a_coloured_file()
+        RunSta(Sub()
+                   Dim f = Main()
+                   Dim t As Integer = Open(f, NewFile("undo.vb", "Dim a = 1" & vbCrLf & "x" & vbCrLf, Nothing))
+                   Dim rtb As RichTextBox = RTB_Array(t)
+                   Dim texts As New List(Of String) From {rtb.Text}
+                   ' Nothing to undo after the open.
+                   Run(f, "mnuUndo_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal(texts(0), rtb.Text)
+                   rtb.Select(4, 1)
+                   Run(f, "mnuUpperCase_Click", Nothing, EventArgs.Empty)
+                   texts.Add(rtb.Text)
+                   ' What KeyDown and the box do for a key typed at the end of line 2.
+                   rtb.Select(11, 0)
+                   ActionName = Action.Typing
+                   Selected_Text_KeyDown = ""
+                   rtb.SelectedText = "y"
+                   texts.Add(rtb.Text)
+                   Assert.Equal("Dim A = 1" & vbLf & "xy" & vbLf, texts(2))
+                   For i As Integer = 1 To 0 Step -1
+                       Run(f, "mnuUndo_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal(texts(i), rtb.Text)
+                   Next
+                   Assert.False(Can_Undo())
+                   For i As Integer = 1 To 2
+                       Run(f, "mnuRedo_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal(texts(i), rtb.Text)
+                   Next
+                   ' The caret stands after the redone "y".
+                   Assert.Equal(12, rtb.SelectionStart)
+               End Sub)
+    End Sub
+
 End Class

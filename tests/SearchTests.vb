@@ -5,7 +5,6 @@ Imports System.Reflection
 ' the edges of Get_Next_Line_New.
 Public Class SearchTests
 
-    Private Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
     Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "SearchTests_" & Guid.NewGuid().ToString("N"))
 
     ' "one Two" 0-6, LF 7, "two three" 8-16, LF 17, "TWO four two" 18-29.
@@ -36,7 +35,7 @@ Public Class SearchTests
         f.TextChanged_Inhibit = True
         f.Current_rtb.Text = text
         f.TextChanged_Inhibit = False
-        f.Current_rtb.ClearUndo()
+        Clear_Edit_History(f.Current_rtb)
         f.Current_rtb.Select(0, 0)
         Return f
     End Function
@@ -168,16 +167,13 @@ Public Class SearchTests
                    d.Close()
                    Assert.Equal("dog", Replace_DropDownArray(0))
 
-                   ' Each replacement is one Undo step. Mono's box (6.8) cannot undo two
-                   ' replaced spans in a row, so Undo itself runs on .NET Framework only.
-                   Assert.True(f.Current_rtb.CanUndo)
-                   If Not OnMono Then
-                       Click(f, "mnuUndo_Click")
-                       Assert.Equal("a dog, a cat" & vbLf & "cat" & vbLf & "dog", f.Current_rtb.Text)
-                       Click(f, "mnuUndo_Click")
-                       Assert.False(f.Current_rtb.CanUndo)
-                       Assert.Equal("a cat, a cat" & vbLf & "cat" & vbLf & "dog", f.Current_rtb.Text)
-                   End If
+                   ' Each replacement is one Undo step.
+                   Assert.True(Can_Undo())
+                   Click(f, "mnuUndo_Click")
+                   Assert.Equal("a dog, a cat" & vbLf & "cat" & vbLf & "dog", f.Current_rtb.Text)
+                   Click(f, "mnuUndo_Click")
+                   Assert.False(Can_Undo())
+                   Assert.Equal("a cat, a cat" & vbLf & "cat" & vbLf & "dog", f.Current_rtb.Text)
                    f.TextChanged_Inhibit = True
                    f.Current_rtb.Text = "a cat, a cat" & vbLf & "cat" & vbLf & "dog"
                    f.TextChanged_Inhibit = False

@@ -35,15 +35,12 @@ Public Class SpellTests
         Return w
     End Function
 
-    ' Mono's RichTextBox undo (6.8) does not restore the text of a replaced span (as EngineTests).
-    Private Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
-
     ' The text of the tab as a load puts it (no edit, empty undo history), caret at caret.
     Private Shared Function Load_Text(ByVal w As frmPgmEditWindow, ByVal text As String, ByVal caret As Integer) As RichTextBox
         w.TextChanged_Inhibit = True
         w.Current_rtb.Text = text
         w.TextChanged_Inhibit = False
-        w.Current_rtb.ClearUndo()
+        Clear_Edit_History(w.Current_rtb)
         w.Current_rtb.Select(caret, 0)
         Return w.Current_rtb
     End Function
@@ -95,15 +92,12 @@ Public Class SpellTests
                     Assert.Equal("This is a simple text.", rtb.Text)
                     ' The end of the text closed the form.
                     Assert.False(w.SpellChecker.SuggestionForm.Visible)
-                    ' Each Replace is an edit in the editor's Undo history (one step each on .NET;
-                    ' Mono 6.8 joins them into one and does not restore the text).
-                    Assert.True(rtb.CanUndo)
+                    ' Each Replace is one step of the editor's Undo record.
+                    Assert.True(Can_Undo())
                     w.UnDoToolStripMenuItem.PerformClick()
-                    If Not OnMono Then
-                        Assert.Equal("This is a smple text.", rtb.Text)
-                        w.UnDoToolStripMenuItem.PerformClick()
-                        Assert.Equal("Thiss is a smple text.", rtb.Text)
-                    End If
+                    Assert.Equal("This is a smple text.", rtb.Text)
+                    w.UnDoToolStripMenuItem.PerformClick()
+                    Assert.Equal("Thiss is a smple text.", rtb.Text)
 
                     ' From the caret on (after "This"); Ignore passes "Thiss", Delete takes "smple" alone out.
                     rtb = Load_Text(w, "This Thiss is a smple text.", 4)
