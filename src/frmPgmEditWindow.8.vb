@@ -38,7 +38,7 @@ Partial Friend Class frmPgmEditWindow
         End If
 
         ' Periodic work is spread over tick counts by modulo. For example, tick 40 runs the zoom
-        ' check (mod 8), the save-state check (mod 4), the 5-tick steps, the registry read (mod
+        ' check (mod 8), the save-state check (mod 4), the 5-tick steps, the cmdArg read (mod
         ' 10) and the line-number update on large texts (mod 20).
         If Timer1_count > 2 Then
             If Timer1_count Mod 8 = 0 Then LineNumbers.ZoomFactorChange()
@@ -193,11 +193,12 @@ Partial Friend Class frmPgmEditWindow
             End If
 
             If Timer1_count Mod 10 = 0 Then
-                ' Every 10th tick, read the cmdArg value as fields split on "|": the file path, a
-                ' 1-based line and a column. It is reset to "0" before it is used, so each value
-                ' is handled at most once, even if loading fails.
-                Dim cmd_line_arg_str As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\LanteTro\ProgramEditor", "cmdArg", "new?")
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\LanteTro\ProgramEditor", "cmdArg", "0")
+                ' Every 10th tick, read the cmdArg value that a second start wrote to
+                ' App_root\Temp\cmdArg.txt as fields split on "|": the file path, a 1-based line and
+                ' a column; "0" when there is none. The file is deleted before the value is used, so
+                ' each value is handled at most once, even if loading fails.
+                Dim cmd_line_arg_str As String = If(File.Exists(App_root & "\Temp\cmdArg.txt"), File.ReadAllText(App_root & "\Temp\cmdArg.txt"), "0")
+                File.Delete(App_root & "\Temp\cmdArg.txt")
 
                 If cmd_line_arg_str <> "0" Then
                     Dim Char_string_arr() As String = Split(cmd_line_arg_str, "|")

@@ -78,7 +78,7 @@ Partial Friend Class frmPgmEditWindow
     ''' <summary>
     ''' Decides between restoring the previous session and opening one file from the command
     ''' line. When another instance is already running, it passes the file on through the
-    ''' registry and closes this new window instead.
+    ''' file Temp\cmdArg.txt beside the exe and closes this new window instead.
     ''' </summary>
     Private Sub frmPgmEditWindow_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' Any runtime error in the rest of the load, such as a failed CInt or CBool on a
@@ -156,6 +156,9 @@ Partial Friend Class frmPgmEditWindow
                     ' The returned list includes this newly started process, so its length is
                     ' the number of running editors counting this one.
                     Dim procs() As Process = Process.GetProcessesByName("TalneRix")
+                    ' Under Mono every other editor's ProcessName is "mono-sgen" (or "mono"), so that list
+                    ' holds this process alone: count instead the processes whose command line runs this exe.
+                    If Type.GetType("Mono.Runtime") IsNot Nothing Then procs = Array.FindAll(Process.GetProcesses(), Function(p) File.Exists("/proc/" & p.Id & "/cmdline") AndAlso File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(vbNullChar & Application.ExecutablePath & vbNullChar))
 
                     ' A count above 2 means at least two other instances were already running
                     ' before this one started.
@@ -172,8 +175,9 @@ Partial Friend Class frmPgmEditWindow
                         start_from_previous_state = True
                     Else
                         ' The value is the path, line and column joined by "|", for example
-                        ' C:\a.vb|12|5.
-                        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\LanteTro\ProgramEditor", "cmdArg", Command_Line_FilePath & "|" & Command_Line_LineNumber & "|" & Command_Line_ColNumber)
+                        ' C:\a.vb|12|5, written to Temp\cmdArg.txt in the exe folder, the App_root of
+                        ' the running editor, whose timer reads it.
+                        File.WriteAllText(Application.StartupPath & "\Temp\cmdArg.txt", Command_Line_FilePath & "|" & Command_Line_LineNumber & "|" & Command_Line_ColNumber)
                         frmPgmEditWindow_Close_in_Process = True
                         Me.Close()
                     End If
