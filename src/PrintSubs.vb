@@ -74,6 +74,9 @@ Print_Err:
         Print_Text = rtb.Text
         Print_Font = rtb.Font
         Print_Position = 0
+        ' Under Mono the preview leaves its own controller on the shared document (and Print's dialog
+        ' wraps whatever controller it finds), so each run starts from the printer's.
+        doc.PrintController = New StandardPrintController()
         If doc IsNot Handlers_Document Then
             AddHandler doc.BeginPrint, AddressOf Print_BeginPrint
             AddHandler doc.PrintPage, AddressOf Print_PrintPage

@@ -218,6 +218,17 @@ Public Class FormsTests
     End Sub
 
     <Fact>
+    Public Sub Print_after_a_preview_sends_the_pages_to_the_printer()
+        RunSta(Sub()
+                   Dim doc As New Drawing.Printing.PrintDocument
+                   ' What Mono's preview dialog leaves on the document it shares with File > Print.
+                   doc.PrintController = New PrintControllerWithStatusDialog(New Drawing.Printing.PreviewPrintController())
+                   Print_Setup(New RichTextBox, doc)
+                   Assert.IsType(Of Drawing.Printing.StandardPrintController)(doc.PrintController)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Sort_Lines_sorts_only_the_whole_lines_selected()
         InTempRoot(Sub(root)
                        Dim f = Main()
