@@ -62,8 +62,8 @@ Module ColumnEdit
                 selection_char_posn = .Current_rtb.GetCharIndexFromPosition(mouse_posn)
 
                 ' The pointer over the current ordinary selection, including its end, starts no
-                ' block.
-                If selection_char_posn >= .Current_rtb.SelectionStart AndAlso selection_char_posn <= .Current_rtb.SelectionStart + .Current_rtb.SelectionLength Then
+                ' block. A bare caret is no selection.
+                If .Current_rtb.SelectionLength > 0 AndAlso selection_char_posn >= .Current_rtb.SelectionStart AndAlso selection_char_posn <= .Current_rtb.SelectionStart + .Current_rtb.SelectionLength Then
                     Exit Sub
                 End If
             End If

@@ -19,6 +19,9 @@ Partial Friend Class frmPgmEditWindow
         ' column selection. In all other cases the normal menu is restored.
         If My.Computer.Keyboard.AltKeyDown = True AndAlso FixedWidthFont = True Then
             Current_rtb.ContextMenuStrip = Nothing
+            ' Under Mono the box, while it holds the mouse, extends its own selection to the
+            ' pointer on every move; released, it leaves the drag to the column block.
+            Current_rtb.Capture = False
         Else
             Current_rtb.ContextMenuStrip = ContextMenuStrip1
         End If
@@ -144,6 +147,10 @@ Partial Friend Class frmPgmEditWindow
     End Sub
 
 	Friend Sub Current_rtb_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+
+		' Under Mono the box reports the caret of the press only on release, and a new line
+		' redraws the box over a column block just dragged.
+		If MM_Mode(tab_num_sel) Then Paint_Column_Block("Mouse")
 
 		If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then
 			Dim sellen As Integer

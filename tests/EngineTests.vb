@@ -528,4 +528,48 @@ Public Class EngineTests
                End Sub)
     End Sub
 
+    ' Real input on the test display (the X test extension): Alt held and a left drag down three
+    ' lines, which Mono gives the box's own handlers first and the program's after them. The drag
+    ' makes a column block, and a typed key goes on each line.
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal name As IntPtr) As IntPtr
+    Private Declare Function XKeysymToKeycode Lib "libX11.so.6" (ByVal d As IntPtr, ByVal keysym As IntPtr) As Byte
+    Private Declare Function XFlush Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
+    Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal keycode As UInteger, ByVal down As Boolean, ByVal delay As IntPtr) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal button As UInteger, ByVal down As Boolean, ByVal delay As IntPtr) As Integer
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal screen As Integer, ByVal x As Integer, ByVal y As Integer, ByVal delay As IntPtr) As Integer
+
+    <Fact>
+    Public Sub An_Alt_drag_over_three_lines_makes_a_column_block()
+        RunSta(Sub()
+                   Dim rtb = Box("abcd" & vbLf & "efgh" & vbLf & "ijkl" & vbLf & "mnop", 0, 0)
+                   Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+                   Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+                   Dim alt As Byte = XKeysymToKeycode(d, New IntPtr(&HFFE9)) ' Alt_L
+                   Dim send = Sub()
+                                  XFlush(d)
+                                  For i As Integer = 1 To 10
+                                      Application.DoEvents()
+                                      Threading.Thread.Sleep(10)
+                                  Next
+                              End Sub
+                   ' From the middle of "c" on line 1 down to line 3, in small steps.
+                   Dim p As Point = rtb.PointToScreen(rtb.GetPositionFromCharIndex(2))
+                   p.Offset(Font_Width_SessionFixed \ 2, Font_Height_SessionFixed \ 2)
+                   XTestFakeMotionEvent(d, -1, p.X, p.Y, IntPtr.Zero) : send()
+                   XTestFakeKeyEvent(d, alt, True, IntPtr.Zero) : send()
+                   XTestFakeButtonEvent(d, 1, True, IntPtr.Zero) : send()
+                   For y As Integer = 3 To 2 * Font_Height_SessionFixed Step 3
+                       XTestFakeMotionEvent(d, -1, p.X, p.Y + y, IntPtr.Zero) : send()
+                   Next
+                   XTestFakeButtonEvent(d, 1, False, IntPtr.Zero) : send()
+                   XTestFakeKeyEvent(d, alt, False, IntPtr.Zero) : send()
+                   XCloseDisplay(d)
+                   Assert.True(MM_Mode(tab_num_sel))
+                   f.Current_rtb_KeyPress(rtb, New KeyPressEventArgs("W"c))
+                   Clear_MM_Mode(False)
+                   Assert.Equal("abWcd" & vbLf & "efWgh" & vbLf & "ijWkl" & vbLf & "mnop", rtb.Text)
+               End Sub)
+    End Sub
+
 End Class
