@@ -50,7 +50,7 @@ Module RTF_Build
 
     ''' <summary>
     ''' Reads the colour settings (Str_Config 35-37 keyword, comment and string colour as ARGB
-    ''' text, "0" = not coloured; 39 the search highlight background), fills RTF_color and rebuilds
+    ''' text, "0" = not coloured; 39 the search highlight colour), fills RTF_color and rebuilds
     ''' RTF_header. Runs once at Load, after SS_Main: colour changes apply at restart.
     ''' </summary>
     Friend Sub Initialize_RTF_colors()
@@ -68,7 +68,9 @@ Module RTF_Build
         Next
         table.Append(RTF_Color_Entry(Color.FromArgb(CInt(Str_Config(39))))).Append("}")
         RTF_color_table = table.ToString
-        set_str(5) = "\cf0\highlight4 "
+        ' Mono's RichTextBox draws no back colour (it drops \highlight): there a hit takes the
+        ' highlight colour as its text colour.
+        set_str(5) = If(Type.GetType("Mono.Runtime") Is Nothing, "\cf0", "\cf4") & "\highlight4 "
         For prev As Integer = 0 To 9
             For curr As Integer = 0 To 9
                 If prev = curr Then RTF_color(prev * 10 + curr) = "" Else RTF_color(prev * 10 + curr) = set_str(curr)

@@ -2,8 +2,10 @@
 ' Color / Language Settings dialogs.
 Public Class RtfTests
 
-    ' Codes 0 plain, 1 keyword, 2 comment, 3 string, 5 search highlight (default config).
-    Private Const P As String = "\cf0\highlight0 ", K As String = "\cf1\highlight0 ", C As String = "\cf2\highlight0 ", S As String = "\cf3\highlight0 ", H As String = "\cf0\highlight4 "
+    ' Codes 0 plain, 1 keyword, 2 comment, 3 string, 5 search highlight (default config); under
+    ' Mono a hit takes the highlight colour as its text colour.
+    Private Const P As String = "\cf0\highlight0 ", K As String = "\cf1\highlight0 ", C As String = "\cf2\highlight0 ", S As String = "\cf3\highlight0 "
+    Private Shared ReadOnly H As String = If(Type.GetType("Mono.Runtime") Is Nothing, "\cf0", "\cf4") & "\highlight4 "
     Private Shared ReadOnly Shipped As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c)
 
     ' Points the program at root (the KeyWords and LangSet shipped beside the test dll by default)
@@ -213,6 +215,39 @@ Public Class RtfTests
         rtb.Select(i, 1)
         Return rtb.SelectionColor.ToArgb()
     End Function
+
+    <Fact>
+    Public Sub Highlight_shows_on_Mono_in_the_set_colour_and_Reset_takes_it_away()
+        RunSta(Sub()
+                   Setup()
+                   Str_Config(39) = CStr(Color.Magenta.ToArgb())
+                   Initialize_RTF_colors()
+                   Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
+                   f.Current_rtb = New RichTextBox With {.Size = New Size(300, 100)}
+                   Dim host As New Form
+                   host.Controls.Add(f.Current_rtb)
+                   host.Show()
+                   ReDim First_Paste_Full_SelectedRtf(9)
+                   Set_Language_and_Color("notes.txt")
+                   f.TextChanged_Inhibit = True
+                   f.Current_rtb.Text = "alpha beta" & vbLf & "beta"
+                   Text_DropDownArray_HL(tab_num_sel) = "beta"
+                   Option_MatchCase = False : Option_RegEx = False : Option_AllWords = False : Selected_text_Mode = False
+                   Highlight_InProcess = True
+                   Highlight_Current_rtb()
+                   Highlight_InProcess = False
+                   Assert.Equal(Color.Magenta.ToArgb(), ColourAt(f.Current_rtb, 6))
+                   Assert.Equal(Color.Magenta.ToArgb(), ColourAt(f.Current_rtb, 11))
+                   Dim plain As Integer = ColourAt(f.Current_rtb, 0)
+                   Assert.NotEqual(Color.Magenta.ToArgb(), plain)
+                   Highlight_Reset_InProcess = True
+                   Highlight_Current_rtb()
+                   Highlight_Reset_InProcess = False
+                   f.TextChanged_Inhibit = False
+                   Assert.Equal(plain, ColourAt(f.Current_rtb, 6))
+                   host.Close()
+               End Sub)
+    End Sub
 
     <Fact>
     Public Sub Highlight_reset_and_trim_keep_the_text_and_its_colours()
