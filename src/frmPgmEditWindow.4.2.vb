@@ -388,8 +388,9 @@ L0:
                     '   After the blocks are set, they are read out of the RTF format so the blocks are not lost.
                     ' When loading and reloading (tab movement), the text formatting takes a substantial amount of time that is avoided using this implementation.
                     TextChanged_Inhibit = True
-                    ' Read as the plain branch does: Mono's LoadFile drops the last line end.
-                    Current_rtb.Text = My.Computer.FileSystem.ReadAllText(file_name, System.Text.Encoding.Default)
+                    ' Read as the plain branch does: Mono's LoadFile drops the last line end, and a
+                    ' Mac CR goes in as LF.
+                    Current_rtb.Text = Regex.Replace(My.Computer.FileSystem.ReadAllText(file_name, System.Text.Encoding.Default), "\r(?!\r*\n)", vbLf)
                     TextChanged_Inhibit = False
                     Update_Visible_Text_Color()
                     AscText = Current_rtb.Text
@@ -409,6 +410,9 @@ L0:
                     ' Collapses CR CR LF to CR LF. For example, "a" & vbCr & vbCr & vbLf & "b"
                     ' becomes "a" & vbCrLf & "b". Empty text skips the Replace.
                     If AscText <> "" Then AscText = Replace(AscText, vbCr & vbCr & vbLf, vbCr & vbLf)
+                    ' Mono's RichTextBox breaks lines only at LF: a CR that no LF follows (Mac) goes in
+                    ' as LF. Save writes the line ends of File_Format again.
+                    AscText = Regex.Replace(AscText, "\r(?!\r*\n)", vbLf)
                     TextChanged_Inhibit = True
                     Current_rtb.Text = AscText
                     TextChanged_Inhibit = False

@@ -158,6 +158,21 @@ Public Class FilesTests
     End Sub
 
     <Fact>
+    Public Sub Mac_file_opens_in_lines_and_saves_with_CR()
+        RunSta(Sub()
+                   Dim f = Main()
+                   For Each name As String In {"mac_lines.txt", "mac_lines.c"}
+                       Dim p As String = NewFile(name, "mac1" & vbCr & "mac2" & vbCr & "mac3" & vbCr, Nothing)
+                       Dim t As Integer = Open(f, p)
+                       Assert.Equal("Mac", f.StatusBar_Win.Text)
+                       Assert.Equal(2, RTB_Array(t).GetLineFromCharIndex(RTB_Array(t).Text.IndexOf("mac3")))
+                       Run(f, "mnuSave_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal("mac1" & vbCr & "mac2" & vbCr & "mac3" & vbCr, Raw(p))
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Save_writes_a_backup_of_the_old_file()
         RunSta(Sub()
                    Dim f = Main()
