@@ -125,9 +125,19 @@ Print_Err:
         Dim format As New StringFormat()
         format.FormatFlags = StringFormatFlags.LineLimit
         Dim area As New RectangleF(e.MarginBounds.Left, e.MarginBounds.Top, e.MarginBounds.Width, e.MarginBounds.Height)
+        ' Under Mono the printer's Graphics (a cairo PostScript surface, the only one without bounds)
+        ' measures and draws text in points whatever its PageUnit, while the margins are in hundredths of
+        ' an inch: there the unit is made the point and the hundredths are scaled to points, so a page
+        ' holds what the preview's page image (a pixel to the hundredth) holds. The transform is set, not
+        ' added to, as all pages share the Graphics.
+        If e.Graphics.VisibleClipBounds.IsEmpty Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+        End If
 
-        ' Only the lines that could fit are measured, not the rest of a long text.
-        Dim max_lines As Integer = CInt(area.Height / Print_Font.GetHeight(e.Graphics)) + 1
+        ' Only the lines that could fit are measured, not the rest of a long text. Mono sizes the text as
+        ' on the screen on the printer and the preview alike, so the line height is the screen's.
+        Dim max_lines As Integer = CInt(area.Height / Print_Font.GetHeight()) + 1
         Dim page_end As Integer = Print_Position
         For i As Integer = 1 To max_lines
             page_end = Print_Text.IndexOf(vbLf, page_end, StringComparison.Ordinal) + 1

@@ -217,6 +217,53 @@ Public Class FormsTests
                End Sub)
     End Sub
 
+    ' What Mono prints a job on: libgdiplus's PostScript Graphics, one for all the pages.
+    <Runtime.InteropServices.DllImport("libgdiplus")>
+    Private Shared Function GdipGetPostScriptGraphicsContext(ByVal file As String, ByVal width As Integer, ByVal height As Integer, ByVal dpi_x As Double, ByVal dpi_y As Double, ByRef graphics As IntPtr) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libgdiplus")>
+    Private Shared Function GdipGetPostScriptSavePage(ByVal graphics As IntPtr) As Integer
+    End Function
+
+    ' Runs the document's pages as Mono's Print does on a printer, on Letter paper with half-inch
+    ' margins, into the PostScript file given.
+    Private Class PostScriptDocument
+        Inherits Drawing.Printing.PrintDocument
+        Friend Sub Print_To(ByVal file As String)
+            Dim ps As IntPtr
+            Using New Bitmap(1, 1) ' starts GDI+
+            End Using
+            GdipGetPostScriptGraphicsContext(file, 612, 792, 300, 300, ps)
+            Using g As Graphics = Graphics.FromHdc(ps)
+                OnBeginPrint(New Drawing.Printing.PrintEventArgs())
+                Dim e As Drawing.Printing.PrintPageEventArgs
+                Do
+                    e = New Drawing.Printing.PrintPageEventArgs(g, New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), Nothing)
+                    OnPrintPage(e)
+                    GdipGetPostScriptSavePage(ps)
+                Loop While e.HasMorePages
+            End Using
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub Print_on_the_printer_keeps_every_line_within_the_margins()
+        RunSta(Sub()
+                   Dim rtb As New RichTextBox
+                   rtb.Font = New Font("Courier New", 10)
+                   rtb.Text = String.Join(vbLf, Enumerable.Range(1, 120).Select(Function(i) "line " & i))
+                   Dim doc As New PostScriptDocument
+                   Print_Setup(rtb, doc)
+                   Dim file As String = Path.GetTempFileName()
+                   doc.Print_To(file)
+                   ' cairo leaves out of the PostScript the lines the margins clip off; each line left
+                   ' is shown by one Tj or TJ.
+                   Dim ps As String = IO.File.ReadAllText(file)
+                   IO.File.Delete(file)
+                   Assert.Equal(120, RegularExpressions.Regex.Matches(ps, "T[jJ]$", RegularExpressions.RegexOptions.Multiline).Count)
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub Print_after_a_preview_sends_the_pages_to_the_printer()
         RunSta(Sub()
