@@ -216,6 +216,16 @@ Public Class RtfTests
         Return rtb.SelectionColor.ToArgb()
     End Function
 
+    ' Gives the main window a new current box, shown in a form of its own, which is returned.
+    Private Shared Function Hosted_Box(ByVal f As frmPgmEditWindow) As Form
+        f.Current_rtb = New RichTextBox With {.Size = New Size(300, 100)}
+        Dim host As New Form
+        host.Controls.Add(f.Current_rtb)
+        host.Show()
+        ReDim First_Paste_Full_SelectedRtf(9)
+        Return host
+    End Function
+
     <Fact>
     Public Sub Highlight_shows_on_Mono_in_the_set_colour_and_Reset_takes_it_away()
         RunSta(Sub()
@@ -223,11 +233,7 @@ Public Class RtfTests
                    Str_Config(39) = CStr(Color.Magenta.ToArgb())
                    Initialize_RTF_colors()
                    Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
-                   f.Current_rtb = New RichTextBox With {.Size = New Size(300, 100)}
-                   Dim host As New Form
-                   host.Controls.Add(f.Current_rtb)
-                   host.Show()
-                   ReDim First_Paste_Full_SelectedRtf(9)
+                   Dim host As Form = Hosted_Box(f)
                    Set_Language_and_Color("notes.txt")
                    f.TextChanged_Inhibit = True
                    f.Current_rtb.Text = "alpha beta" & vbLf & "beta"
@@ -254,11 +260,7 @@ Public Class RtfTests
         RunSta(Sub()
                    Setup()
                    Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
-                   f.Current_rtb = New RichTextBox With {.Size = New Size(300, 100)}
-                   Dim host As New Form
-                   host.Controls.Add(f.Current_rtb)
-                   host.Show()
-                   ReDim First_Paste_Full_SelectedRtf(9)
+                   Dim host As Form = Hosted_Box(f)
                    Dim rtb As RichTextBox = f.Current_rtb
                    ' Loaded as load_file does for a coloured file: the lines shown first, then all.
                    Set_Language_and_Color("a.vb")
