@@ -90,7 +90,6 @@
         'ButtonReset
         '
         Me.ButtonReset.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ButtonReset.DialogResult = System.Windows.Forms.DialogResult.Abort
         Me.ButtonReset.Location = New System.Drawing.Point(153, 208)
         Me.ButtonReset.Name = "ButtonReset"
         Me.ButtonReset.Size = New System.Drawing.Size(86, 23)

@@ -336,6 +336,31 @@ Public Class SearchTests
                End Sub)
     End Sub
 
+    ' Highlight and Reset as the menu opens them: the dialog is modal, and its button is pressed
+    ' from inside its message loop. After Reset the editor gets its loop back, so it can end.
+    <Fact>
+    Public Sub Highlight_Reset_clears_the_hits_and_hands_the_editor_back()
+        RunSta(Sub()
+                   Dim f = Main("ab ab")
+                   Dim button As String = "ButtonOK"
+                   Dim press As New Timer With {.Interval = 200}
+                   AddHandler press.Tick, Sub()
+                                              For Each d As frmHighlight In Application.OpenForms.OfType(Of frmHighlight)().ToList()
+                                                  d.txtSearch.Text = "ab"
+                                                  CType(d.Controls(button), Button).PerformClick()
+                                              Next
+                                          End Sub
+                   press.Start()
+                   f.mnuHighlight.PerformClick()
+                   Assert.Equal("Highlighted ""ab"" 2 times", f.StatusBar_Count.Text)
+                   button = "ButtonReset"
+                   f.mnuHighlight.PerformClick()
+                   press.Stop()
+                   Assert.False(Highlight_Active(tab_num_sel))
+                   Assert.Equal("", f.StatusBar_Count.Text)
+               End Sub, 30000)
+    End Sub
+
     <Fact>
     Public Sub Find_All_Matches_writes_header_and_numbered_lines_and_stops_at_the_limit()
         RunSta(Sub()

@@ -2,7 +2,8 @@ Imports System.Threading
 
 Friend Module TestHelpers
     ' Windows Forms wants a single-threaded apartment; the console runner's threads are MTA.
-    Friend Sub RunSta(ByVal body As System.Action)
+    ' A window that hangs its thread fails the test after the timeout; the thread is left behind.
+    Friend Sub RunSta(ByVal body As System.Action, Optional ByVal timeout As Integer = Timeout.Infinite)
         Dim failure As Exception = Nothing
         Dim t As New Thread(Sub()
                                 Try
@@ -17,8 +18,9 @@ Friend Module TestHelpers
                                 End Try
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
         t.Start()
-        t.Join()
+        If Not t.Join(timeout) Then Throw New TimeoutException("The test's windows still ran after " & timeout & " ms.")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 End Module
