@@ -317,15 +317,6 @@ Public Class FilesTests
                End Sub)
     End Sub
 
-    ' Waits, handling the window's events, until done or 20 s have passed.
-    Private Shared Sub Wait(ByVal done As Func(Of Boolean))
-        Dim until As Date = Now.AddSeconds(20)
-        Do Until done() OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
-
     <Fact>
     Public Sub Right_click_on_a_tab_keeps_its_menu_open()
         RunSta(Sub()

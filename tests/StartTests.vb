@@ -25,15 +25,6 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' Lets the window's timer run until done, 20 seconds at most.
-    Private Shared Sub Wait(ByVal done As Func(Of Boolean))
-        Dim until As Date = Now.AddSeconds(20)
-        Do Until done() OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
-
     <Fact>
     Public Sub Command_line_file_opens_at_its_line_and_column()
         With_File(Sub(root, file_path)

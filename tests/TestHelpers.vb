@@ -23,4 +23,13 @@ Friend Module TestHelpers
         If Not t.Join(timeout) Then Throw New TimeoutException("The test's windows still ran after " & timeout & " ms.")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
+
+    ' Waits, handling the window's events, until done or 20 s have passed.
+    Friend Sub Wait(ByVal done As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(20)
+        Do Until done() OrElse Now > until
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+    End Sub
 End Module
