@@ -193,8 +193,9 @@ Module BookMarks
             Dim line_delta As Integer = 0
             Dim num_of_changelines As Integer = CInt(Str_Config(78))
             Dim n As Integer
-            For n = 1 To num_of_changelines - 1
+            For n = 0 To num_of_changelines - 1
                 line_num = LineChange_LnNum(tab_num_sel, n)
+                line_delta = 0
                 If line_num <> 0 Then
                     ' A line below both ends is left alone. A block taken from above the line and
                     ' dropped at or below it pulls the line up by the block size; one taken from
@@ -241,6 +242,7 @@ Module BookMarks
                     Dim b As Integer = CInt(Mid(c.Name, 3))
                     If frmPgmEdit_RTB.TS_MenuItem(tab_num_sel).Name = Get_Bookmark_File_Name(b) Then
                         line_num = Get_Bookmark_Line_number(b)
+                        line_delta = 0
                         If Line_Num_init_Bmk_From < line_num And _
                            Line_Num_init_Bmk_To < line_num Then
                             Continue For
@@ -362,6 +364,7 @@ Module BookMarks
                 ' Refresh first to erase the previous rectangle; drawing through CreateGraphics is
                 ' not kept when the control repaints.
                 .Current_rtb.Refresh()
+                If gx IsNot Nothing Then gx.Dispose()
                 gx = .Current_rtb.CreateGraphics()
                 gx.DrawRectangle(Rectangle_Pen, 0, line_dly - 2, .Current_rtb.Width - 18, Font_Height_SessionFixed + 2)
             Else
