@@ -50,12 +50,14 @@ Module Brackets
             End If
 
             Dim posn_1, posn_2 As Integer
+            ' The text is read once: reading it from the box on each step makes a long search slow.
+            Dim rtb_text As String = .Current_rtb.Text
 
             Do
 
                 If find_dirn_forward Then
-                    posn_1 = InStr(char_posn, .Current_rtb.Text, string_to_match)
-                    posn_2 = InStr(char_posn, .Current_rtb.Text, string_to_find)
+                    posn_1 = InStr(char_posn, rtb_text, string_to_match)
+                    posn_2 = InStr(char_posn, rtb_text, string_to_find)
                     If posn_1 >= 1 And posn_2 >= 1 Then
                         If posn_1 < posn_2 Then
                             num_begin = num_begin + 1
@@ -77,7 +79,7 @@ Module Brackets
                     If num_begin = num_end Then
                         return_posn = char_posn - 1
                         Exit Do
-                    ElseIf num_begin > Max_Num_Chars OrElse num_end > Max_Num_Chars Then
+                    ElseIf num_begin - num_end > Max_Num_Chars Then
                         return_posn = first_char_posn
                         Exit Do
                     End If
@@ -85,8 +87,8 @@ Module Brackets
                     return_posn = first_char_posn
                     Exit Do
                 Else
-                    posn_1 = InStrRev(.Current_rtb.Text, string_to_match, char_posn)
-                    posn_2 = InStrRev(.Current_rtb.Text, string_to_find, char_posn)
+                    posn_1 = InStrRev(rtb_text, string_to_match, char_posn)
+                    posn_2 = InStrRev(rtb_text, string_to_find, char_posn)
                     If posn_1 >= 1 And posn_2 >= 1 Then
                         If posn_1 > posn_2 Then
                             num_begin = num_begin + 1
@@ -108,7 +110,7 @@ Module Brackets
                     If num_begin = num_end Then
                         return_posn = char_posn + 1
                         Exit Do
-                    ElseIf num_begin > Max_Num_Chars OrElse num_end > Max_Num_Chars Then
+                    ElseIf num_begin - num_end > Max_Num_Chars Then
                         return_posn = first_char_posn
                         Exit Do
                     End If
