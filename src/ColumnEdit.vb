@@ -107,10 +107,10 @@ Module ColumnEdit
                 If ColumnMode = "MouseMove" Then
                     MM_curr_posn(tab_num_sel) = mouse_posn
 
-                    ' The pointer is snapped to the character grid. With width 8, X 29 gives x_adj
-                    ' 5, so the cell edge is 24, before the offset is removed.
-                    Dim x_adj As Integer = mouse_posn.X Mod Font_Width_SessionFixed
-                    Dim y_adj As Integer = mouse_posn.Y Mod Font_Height_SessionFixed
+                    ' The pointer is snapped to the character grid measured from character 0. With
+                    ' width 8 and offset 0, X 29 gives x_adj 5, so the cell edge is 24.
+                    Dim x_adj As Integer = (mouse_posn.X - left_position_int) Mod Font_Width_SessionFixed
+                    Dim y_adj As Integer = (mouse_posn.Y - top_position_int) Mod Font_Height_SessionFixed
 
                     MM_curr_posn(tab_num_sel).X -= x_adj + left_position_int
                     MM_curr_posn(tab_num_sel).Y -= y_adj + top_position_int
@@ -143,8 +143,8 @@ Module ColumnEdit
                 If ColumnMode = "MouseMove" Then
                     ' Only the current corner moves, and the start anchor stays fixed.
                     MM_curr_posn(tab_num_sel) = mouse_posn
-                    Dim x_offset As Integer = mouse_posn.X Mod Font_Width_SessionFixed
-                    Dim y_offset As Integer = mouse_posn.Y Mod Font_Height_SessionFixed
+                    Dim x_offset As Integer = (mouse_posn.X - left_position_int) Mod Font_Width_SessionFixed
+                    Dim y_offset As Integer = (mouse_posn.Y - top_position_int) Mod Font_Height_SessionFixed
                     MM_curr_posn(tab_num_sel).X -= x_offset + left_position_int
                     MM_curr_posn(tab_num_sel).Y -= y_offset + top_position_int
 
@@ -204,6 +204,7 @@ MsgBox:
 
             Dim x As Integer = Math.Min(MM_start_posn(tab_num_sel).X, MM_curr_posn(tab_num_sel).X)
             Dim y As Integer = Math.Min(MM_start_posn(tab_num_sel).Y, MM_curr_posn(tab_num_sel).Y)
+            If gx IsNot Nothing Then gx.Dispose()
             gx = .Current_rtb.CreateGraphics
             gx.FillRectangle(semiTransBrush, x + left_position_int, y + top_position_int, rectW, h)
 
