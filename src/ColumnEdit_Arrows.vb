@@ -124,7 +124,7 @@ Module ColumnEdit_Arrows
                 If i = 0 Then
                     ' The first line fixes where the caret lands afterwards. Padding spaces are
                     ' added so it reaches the block column.
-                    char_num = Get_Actual_char_number(remaining_line, CE_col_start)
+                    char_num = Get_Actual_char_number(clean_remLine_for_len, CE_col_start)
                     first_rline_oStart = rline_oStart + char_num - 1
                     If new_col_num > 0 Then
                         first_rline_oStart = first_rline_oStart + new_col_num 'This will put new pasted lines at the starting col.
@@ -348,6 +348,8 @@ Module ColumnEdit_Arrows
 
             Exit Sub
 MsgBox:
+            MM_SelectionLength_Enable = False
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         End With
 
     End Sub
@@ -452,6 +454,10 @@ MsgBox:
         Dim size2 As Integer = p2.X - p1.X
 
         FixedWidthFont = (size1 = size2)
+
+        Dim rtb_font As Font = rtb.Font
+        rtb.Dispose()
+        rtb_font.Dispose()
     End Sub
 
     Friend Sub Process_Current_rtb_Shift_Alt_ArrowKey(ByVal key_code As String)
