@@ -73,7 +73,7 @@ Module HighLight
                     ' In selected-text mode, a match counts only if it starts between
                     ' Selected_text_First_pos and Selected_text_Last_pos; its end may run past the
                     ' selection.
-                    If Not Selected_text_Mode OrElse ((start_pos >= Selected_text_First_pos) And (start_pos <= Selected_text_Last_pos)) Then
+                    If len_find > 0 AndAlso (Not Selected_text_Mode OrElse ((start_pos >= Selected_text_First_pos) And (start_pos <= Selected_text_Last_pos))) Then
                         For j = start_pos To start_pos + len_find - 1 ' highlight matched text in HL_array()
                             HL_array(j) = 5   ' line/search
                         Next
@@ -82,6 +82,10 @@ Module HighLight
                     ' The next search starts right after the match, so matches never overlap: "aa"
                     ' in "aaaa" marks positions 1-2 and 3-4 as two matches.
                     from_match_pos = start_pos + len_find
+                    If len_find = 0 Then
+                        If start_pos > Len(string_to_search) Then Exit For
+                        from_match_pos += 1
+                    End If
                 Else
                     Exit For  ' quit (finished) => no patterns found on line
                 End If
