@@ -47,23 +47,23 @@ Module LineChange_Bars
                     ' the partial-line offset applied to every bar.
                     mod_Y1 = Y0 Mod Font_Height_SessionFixed
                 End If
-                Dim panel2_graphics As Graphics = .Panel2.CreateGraphics()
-                Dim curfrontColor As New SolidBrush(Color.FromArgb(CInt(Str_Config(91))))
-                Dim y1 As Integer
-                For i As Integer = 0 To NumberOfBars - 1 ' number of lines with line and bar changes
-                    row = LineChange_LnNum(tab_num_sel, i)
-                    If row Then
-                        ' Stored lines are 1-based and firstLine is 0-based. With row 12,
-                        ' firstLine 9, line height 16 and offset 0, the bar starts at (12-1-9)*16
-                        ' = 32 pixels. It is 4 pixels wide at x 11 and two pixels taller than a
-                        ' line.
-                        Dim rowFirstLn As Integer = row - 1 - firstLine
-                        y1 = rowFirstLn * Font_Height_SessionFixed + mod_Y1
-                        panel2_graphics.FillRectangle(curfrontColor, 11, y1, 4, Font_Height_SessionFixed + 2)
-                    Else
-                        Exit Sub ' vertical bars added from most recent to oldest so quit if row is 0
-                    End If
-                Next i
+                Using panel2_graphics As Graphics = .Panel2.CreateGraphics(), curfrontColor As New SolidBrush(Color.FromArgb(CInt(Str_Config(91))))
+                    Dim y1 As Integer
+                    For i As Integer = 0 To NumberOfBars - 1 ' number of lines with line and bar changes
+                        row = LineChange_LnNum(tab_num_sel, i)
+                        If row Then
+                            ' Stored lines are 1-based and firstLine is 0-based. With row 12,
+                            ' firstLine 9, line height 16 and offset 0, the bar starts at (12-1-9)*16
+                            ' = 32 pixels. It is 4 pixels wide at x 11 and two pixels taller than a
+                            ' line.
+                            Dim rowFirstLn As Integer = row - 1 - firstLine
+                            y1 = rowFirstLn * Font_Height_SessionFixed + mod_Y1
+                            panel2_graphics.FillRectangle(curfrontColor, 11, y1, 4, Font_Height_SessionFixed + 2)
+                        Else
+                            Exit Sub ' vertical bars added from most recent to oldest so quit if row is 0
+                        End If
+                    Next i
+                End Using
             End If
         End With
     End Sub
