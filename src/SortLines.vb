@@ -251,9 +251,10 @@ Module SortLines
         End If
 
         If frmSortLines.cbSelectedText.Checked Then
-            ' restore selected text
-            frmPgmEditWindow.Current_rtb.SelectionStart = start_in
-            frmPgmEditWindow.Current_rtb.SelectionLength = length_in
+            ' restore selected text (Select with length 0 first: after the replacement Mono keeps
+            ' a selection state that a new selection ending at the caret collapses into.)
+            frmPgmEditWindow.Current_rtb.Select(start_in, 0)
+            frmPgmEditWindow.Current_rtb.SelectionLength = Len(new_string)
         End If
 
         Exit Sub
