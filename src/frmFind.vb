@@ -503,7 +503,7 @@ L0:
 
 
                     ' With a single word, finding it is enough and the line test is skipped.
-                    If UBound(All_Words_Array) = 0 OrElse AllWords_found(abs_pos, text_to_search, compare_method) Then
+                    If UBound(All_Words_Array) = 0 OrElse AllWords_found(abs_pos, If(cbSelectedText.Checked AndAlso add_text_pos_offset, .Current_rtb.Text, text_to_search), compare_method) Then
 
                         Find_Next_AllWords_posn = found_pos
 
