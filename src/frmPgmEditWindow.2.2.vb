@@ -14,8 +14,8 @@ Partial Friend Class frmPgmEditWindow
 
     Private Sub frmPgmEditWindow_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
-        ' Any runtime error jumps to the end, so the rest of the setup is skipped without a
-        ' message.
+        ' Any runtime error jumps to the end, so the rest of the setup is skipped and the error
+        ' is reported, unless this copy is closing.
         On Error GoTo L0
 
         Dim Execute = False
@@ -207,6 +207,7 @@ Partial Friend Class frmPgmEditWindow
 
         Exit Sub
 L0:
+        If Not frmPgmEditWindow_Close_in_Process Then Call MsgBox("Startup error: " + Err.Description, MsgBoxStyle.Critical)
     End Sub
 
     ''' <summary>
@@ -399,6 +400,9 @@ L0:
                 ' Line numbers from the command line start at 1, while RichTextBox lines start at
                 ' 0.
                 Dim arg_first_line = Current_rtb.GetFirstCharIndexFromLine(CInt(Command_Line_LineNumber) - 1)
+                If arg_first_line < 0 Then
+                    arg_first_line = Current_rtb.GetFirstCharIndexFromLine(Current_rtb.GetLineFromCharIndex(Current_rtb.TextLength))
+                End If
 
                 Dim start_rtb_line = arg_first_line
                 Dim next_line_start As Integer
