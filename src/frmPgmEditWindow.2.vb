@@ -195,8 +195,8 @@ Partial Friend Class frmPgmEditWindow
             Line_Num_init_Bmk_To = Current_rtb.GetLineFromCharIndex(Current_rtb.SelectionStart) + 1
         ElseIf isFile Then
             ' Holding Alt while dropping turns off link dereferencing, so the dialog returns the
-            ' .lnk file itself rather than its target. Both the normal path and the
-            ' shortcut-cancel path set it back to True.
+            ' .lnk file itself rather than its target. The normal path and both the
+            ' folder-cancel and shortcut-cancel paths set it back to True.
             CommonDialog1Open.DereferenceLinks = Not My.Computer.Keyboard.AltKeyDown
             Dim files() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
             ' The list is sorted ascending and then walked from the end, so tabs are created in
@@ -221,6 +221,7 @@ Partial Friend Class frmPgmEditWindow
                     If result = System.Windows.Forms.DialogResult.Cancel Then
                         e.Effect = DragDropEffects.None
                         Restore_DragDrop_Selection()
+                        CommonDialog1Open.DereferenceLinks = True
                         Exit Sub
                     End If
                     Dim dir_files() As String = CommonDialog1Open.FileNames
