@@ -218,6 +218,7 @@ Partial Friend Class frmPgmEditWindow
 						' not handled.
 						e.Effect = DragDropEffects.None
 						Restore_DragDrop_Selection()
+						CommonDialog1Open.DereferenceLinks = True
 						Exit Sub
 					End If
 					
