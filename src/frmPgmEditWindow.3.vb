@@ -101,7 +101,7 @@ Partial Friend Class frmPgmEditWindow
             If Not is_single_line Then
                 ' For a partial selection, the start is moved back to the first line's start and
                 ' the end is moved to the end of the last line.
-                Current_rtb.SelectionStart = Math.Min(selstart, Current_rtb.SelectionStart)
+                Current_rtb.SelectionStart = Current_rtb.GetFirstCharIndexFromLine(Current_rtb.GetLineFromCharIndex(Current_rtb.SelectionStart))
                 Current_rtb.SelectionLength = nextstart - 1 - Current_rtb.SelectionStart
             Else
                 Dim next_linefeed As Integer
@@ -352,9 +352,10 @@ ErrorHandler:
                     File_Locked(tab_num_sel) = True
                     Current_rtb.ReadOnly = True
                 Else
-                    ' Unlocking clears only File_Locked; this method does not change
-                    ' Current_rtb.ReadOnly.
+                    ' Unlocking clears File_Locked; the box stays read-only only for a hex view,
+                    ' word-wrapped text or a file that is read-only or hidden on disk.
                     File_Locked(tab_num_sel) = False
+                    Current_rtb.ReadOnly = Hex_View_rtb(tab_num_sel) OrElse Word_Wrap_rtb(tab_num_sel) OrElse Rd_only(file_name) OrElse File_Hidden(file_name)
                 End If
                 mnuLock.Checked = lock_checked
             End If
