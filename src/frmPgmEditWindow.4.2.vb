@@ -333,7 +333,7 @@ L0:
                 Current_rtb.ReadOnly = True
             Else
                 File_Locked(tab_num_sel) = False
-
+                Current_rtb.ReadOnly = Rd_only(file_full_path) OrElse File_Hidden(file_full_path) OrElse Hex_View_rtb(tab_num_sel) OrElse Word_Wrap_rtb(tab_num_sel)
             End If
             mnuLock.Checked = set_lock
         End If
