@@ -655,14 +655,11 @@ ErrHand:
                     If Selected_Text_KeyDown <> "" Then
                         Line_delta_Keydown = frmFindAll.Count_Items(Selected_Text_KeyDown, vbLf)
                     Else
-                        If Current_rtb.SelectionStart > 0 Then
-                            ' With no selection, Mid(text, SelectionStart + 1, 1) is the character
-                            ' at the caret. For "ab" & vbLf & "cd" with the caret at 2 it is the
-                            ' line feed, so the change is 1. The check runs only when
-                            ' SelectionStart is above zero.
-                            If Mid(Current_rtb.Text, Current_rtb.SelectionStart + 1, 1) = vbLf Then
-                                Line_delta_Keydown = 1
-                            End If
+                        ' With no selection, Mid(text, SelectionStart + 1, 1) is the character
+                        ' at the caret. For "ab" & vbLf & "cd" with the caret at 2 it is the
+                        ' line feed, so the change is 1.
+                        If Mid(Current_rtb.Text, Current_rtb.SelectionStart + 1, 1) = vbLf Then
+                            Line_delta_Keydown = 1
                         End If
                     End If
 
