@@ -75,7 +75,7 @@ Partial Friend Class frmPgmEditWindow
 
                 bmk_num = CInt(str_item_chk)
 
-                If TS_MenuItem(rtb_number).Name = Get_Bookmark_File_Name(bmk_num) Then
+                If LCase(TS_MenuItem(rtb_number).Name) = LCase(Get_Bookmark_File_Name(bmk_num)) Then
                     frmBookmarkClr.Clear_MainBookmark(bmk_num)
                 End If
             Next
