@@ -628,6 +628,7 @@ Partial Friend Class frmPgmEditWindow
             If FileListBox.SelectedItem Is Nothing Then Exit Sub
             Dim selected_path As String = FileListBox.SelectedItem
             Dim cln_pos As Integer = InStr(selected_path, ":")
+            If cln_pos = 0 Then cln_pos = InStr(selected_path, "\\") + 1
             Dim file_name As String = Trim(Strings.Left(selected_path, cln_pos - 2))
             Dim file_path As String = ""
             ' Unsaved rows end in " : " instead of a folder, so the trimmed name is used as the
