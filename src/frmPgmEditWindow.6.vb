@@ -661,12 +661,10 @@ Err_Hyperlink:
                 If Selected_Text_KeyDown <> "" Then
                     Line_delta_Keydown = Count_Items(Selected_Text_KeyDown, vbLf)
                 Else
-                    If Current_rtb.SelectionStart > 0 Then
-                        ' Mid$ at SelectionStart + 1 is the character under the caret. At position
-                        ' 0 this check is skipped.
-                        If Mid$(Current_rtb.Text, Current_rtb.SelectionStart + 1, 1) = vbLf Then
-                            Line_delta_Keydown = 1
-                        End If
+                    ' Mid$ at SelectionStart + 1 is the character under the caret. At position
+                    ' 0 this is the first character of the text.
+                    If Mid$(Current_rtb.Text, Current_rtb.SelectionStart + 1, 1) = vbLf Then
+                        Line_delta_Keydown = 1
                     End If
                 End If
             ElseIf Shift_KeyDown And e.KeyCode = Keys.Tab Then
