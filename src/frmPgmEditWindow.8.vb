@@ -21,6 +21,7 @@ Partial Friend Class frmPgmEditWindow
     Private VScroll_in_process As Boolean
     Private file_check_in_process As Boolean
     Private Timer1_count As Integer
+    Private ReadOnly TS_MenuItem_Font As New Font("Segoe UI", 9.75!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 
     '============================================================================================================================================================================
     '============================================================================================================================================================================
@@ -76,7 +77,7 @@ Partial Friend Class frmPgmEditWindow
                 SaveToolStripButton.Enabled = temp_bool
                 mnuSave.Enabled = temp_bool
 
-                TS_MenuItem(tab_num_sel).Font = New Font("Segoe UI", 9.75!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                TS_MenuItem(tab_num_sel).Font = TS_MenuItem_Font
                 If temp_bool Then
                     TS_MenuItem(tab_num_sel).ForeColor = Color.Red
                 Else
