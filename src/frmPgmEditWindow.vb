@@ -350,6 +350,9 @@ Partial Friend Class frmPgmEditWindow
 Frm_Load_Err:
 
         'if has_closed then exit load (further error is "can not active disposed form")
+        If Not frmPgmEditWindow_Close_in_Process Then
+            MsgBox("Error during startup: " & Err.Description, MsgBoxStyle.Exclamation, "TalneRix - ERROR")
+        End If
         Exit Sub
 
     End Sub
@@ -573,6 +576,9 @@ Frm_Load_Err:
                 ' The 1-based line argument is turned into the 0-based line index that
                 ' GetFirstCharIndexFromLine expects.
                 SelStart_CommandLine = Current_rtb.GetFirstCharIndexFromLine(CInt(Command_Line_LineNumber) - 1)
+                If SelStart_CommandLine < 0 Then
+                    SelStart_CommandLine = Current_rtb.GetFirstCharIndexFromLine(Current_rtb.GetLineFromCharIndex(Current_rtb.TextLength))
+                End If
                 CurrStartOfLine_CL = SelStart_CommandLine
                 Next_LineStart_CL = CurrStartOfLine_CL + 1
                 Curr_Line_CL = Get_Next_Line_New(Current_rtb.Text, CurrStartOfLine_CL + 1, Next_LineStart_CL)
