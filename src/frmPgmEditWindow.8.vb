@@ -206,8 +206,11 @@ Partial Friend Class frmPgmEditWindow
                     If File.Exists(Char_string_arr(0)) Then FileLoad(Char_string_arr(0), False)
 
                     ' The line field is 1-based and GetFirstCharIndexFromLine is 0-based, hence
-                    ' the minus 1.
+                    ' the minus 1. A line past the end goes to the last line.
                     Dim Line_1st_char_index As Integer = Current_rtb.GetFirstCharIndexFromLine(CInt(Char_string_arr(1)) - 1)
+                    If Line_1st_char_index < 0 Then
+                        Line_1st_char_index = Current_rtb.GetFirstCharIndexFromLine(Current_rtb.GetLineFromCharIndex(Current_rtb.TextLength))
+                    End If
                     Dim CursorPosition = Line_1st_char_index
                     Dim index As Integer = CursorPosition + 1
 
