@@ -93,8 +93,8 @@ Partial Friend Class frmPgmEditWindow
             ' line at a time.
             If Current_rtb.SelectionStart <= begin_line And Current_rtb.SelectionLength = end_line - 1 - Current_rtb.SelectionStart Then position_at_start = True
             If Not position_at_start Then
-                ' Math.Min keeps the start of a selection that began on an earlier line.
-                Current_rtb.SelectionStart = Math.Min(begin_line, Current_rtb.SelectionStart)
+                ' The start goes back to the start of the first selected line.
+                Current_rtb.SelectionStart = Current_rtb.GetFirstCharIndexFromLine(Current_rtb.GetLineFromCharIndex(Current_rtb.SelectionStart))
                 Current_rtb.SelectionLength = end_line - 1 - Current_rtb.SelectionStart
             Else
                 ' InStr is 1-based, so begin_line + 1 turns the 0-based index into a start
