@@ -291,6 +291,11 @@ Public Class FormsTests
                        dlg.rbZ_A.Checked = True
                        dlg.ButtonApply.PerformClick()
                        Assert.Equal("banana" & vbLf & "cherry" & vbLf & "apple" & vbLf & "date" & vbLf, f.Current_rtb.Text)
+                       ' A blank line in the selection is dropped, and the selection ends with the sorted lines.
+                       f.Current_rtb.Text = "banana" & vbLf & "apple" & vbLf & vbLf & "cherry" & vbLf & "date" & vbLf
+                       f.Current_rtb.Select(7, 14)
+                       dlg.ButtonApply.PerformClick()
+                       Assert.Equal("cherry" & vbLf & "apple" & vbLf, f.Current_rtb.SelectedText)
                    End Sub)
     End Sub
 

@@ -318,6 +318,14 @@ Public Class SearchTests
                    Assert.Equal(3, Highlight_cnt)
                    Assert.Equal("ab ab" & vbLf & "xAB" & vbLf & "c" & vbTab & "d", f.Current_rtb.Text)
                    d.Close()
+                   ' A pattern that also matches the empty text between the hits counts each hit once.
+                   d = Open(TalneRix.My.MyProject.Forms.frmHighlight)
+                   d.cbRegEx.Checked = True
+                   d.txtSearch.Text = "(ab)*"
+                   Click(d, "ButtonOK_Click")
+                   Assert.Equal(3, Highlight_cnt)
+                   d.cbRegEx.Checked = False
+                   d.Close()
 
                    Dim g = Open(TalneRix.My.MyProject.Forms.frmGoTo)
                    g.txtLine.Text = "2"

@@ -25,18 +25,19 @@ Public Class StartTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub Command_line_file_opens_at_its_line_and_column()
+    ' A line past the end of the file goes to the start of the last line.
+    <Theory, InlineData("3", 9), InlineData("99", 14)>
+    Public Sub Command_line_file_opens_at_its_line_and_column(ByVal line As String, ByVal caret As Integer)
         With_File(Sub(root, file_path)
                       Command_Line_App = True
                       Command_Line_FilePath = file_path
-                      Command_Line_LineNumber = "3"
+                      Command_Line_LineNumber = line
                       Command_Line_ColNumber = "2"
                       Dim f As frmPgmEditWindow = TalneRix.My.MyProject.Forms.frmPgmEditWindow
                       f.Show()
                       Wait(Function() f.Current_rtb IsNot Nothing AndAlso f.Current_rtb.TextLength > 0)
                       Assert.Equal(file_path, TS_MenuItem(tab_num_sel).Name)
-                      Assert.Equal(9, f.Current_rtb.SelectionStart) ' "one\ntwo\n" then one column in
+                      Assert.Equal(caret, f.Current_rtb.SelectionStart) ' "one\ntwo\n" then one column in
                   End Sub)
     End Sub
 
@@ -55,6 +56,12 @@ Public Class StartTests
                       Assert.Equal(file_path, TS_MenuItem(tab_num_sel).Name)
                       Assert.Equal(9, f.Current_rtb.SelectionStart) ' "one\ntwo\n" then one column in
                       Assert.False(File.Exists(Path.Combine(root, "Temp", "cmdArg.txt")))
+                      ' A line past the end of the file goes to the start of the last line.
+                      Dim second As String = Path.Combine(root, "second.txt")
+                      File.WriteAllText(second, "ab" & vbLf & "cd")
+                      File.WriteAllText(Path.Combine(root, "Temp", "cmdArg.txt"), second & "|99|1")
+                      Wait(Function() TS_MenuItem(tab_num_sel).Name = second AndAlso Not File.Exists(Path.Combine(root, "Temp", "cmdArg.txt")))
+                      Assert.Equal(3, f.Current_rtb.SelectionStart)
                   End Sub)
     End Sub
 
