@@ -370,6 +370,28 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub Select_Line_widens_a_selection_to_its_whole_lines()
+        RunSta(Sub()
+                   ' The selection starts inside its first line.
+                   Dim rtb = Box("ab" & vbLf & "cd" & vbLf & "ef", 1, 3)
+                   TalneRix.My.MyProject.Forms.frmPgmEditWindow.mnuSelectLine.PerformClick()
+                   Assert.Equal(0, rtb.SelectionStart)
+                   Assert.Equal("ab" & vbLf & "cd" & vbLf, rtb.SelectedText)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Match_Brackets_selects_through_the_partner_past_many_pairs()
+        RunSta(Sub()
+                   Dim text As String = "(" & String.Concat(Enumerable.Repeat("f()", 60)) & ")"
+                   Dim rtb = Box(text, 0, 0)
+                   TalneRix.My.MyProject.Forms.frmPgmEditWindow.mnuMatchBrackets.PerformClick()
+                   Assert.Equal(0, rtb.SelectionStart)
+                   Assert.Equal(text, rtb.SelectedText)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Read_only_and_column_mode_refuse_and_the_state_is_reset()
         RunSta(Sub()
                    Dim rtb = Box("abc", 0, 3)
