@@ -146,7 +146,19 @@ Public Class SearchTests
                    Click(d, "ButtonFind_Click")
                    Sel(f, 16, 1)
                    d.Close()
-               End Sub)
+
+                   ' Selected text and All words: the hit's line is looked up in the whole text.
+                   f.Current_rtb.Text = "0123456789" & vbLf & "four two" & vbLf & "xxxxxxxxxxxx"
+                   f.Current_rtb.Select(11, 21)
+                   d = Open(TalneRix.My.MyProject.Forms.frmFind)
+                   d.cbSelectedText.Checked = True
+                   d.cbAllWords.Checked = True
+                   d.txtSearch.Text = "two  four"
+                   Click(d, "ButtonFind_Click")
+                   Sel(f, 11, 4)
+                   d.cbAllWords.Checked = False
+                   d.Close()
+               End Sub, 60000)
     End Sub
 
     <Fact>
