@@ -102,6 +102,13 @@ Public Class FilesTests
                    Assert.True(RTB_Array(t).ReadOnly)
                    Assert.Contains("Read-only", f.Text)
                    File.SetAttributes(ro, FileAttributes.Normal)
+
+                   ' Lock makes the text read-only, and unlocking gives it back at once.
+                   t = Open(f, NewFile("lock.txt", "text" & vbCrLf, Nothing))
+                   f.mnuLock.PerformClick()
+                   Assert.True(RTB_Array(t).ReadOnly)
+                   f.mnuLock.PerformClick()
+                   Assert.False(RTB_Array(t).ReadOnly)
                End Sub)
     End Sub
 
