@@ -349,6 +349,12 @@ Public Class EngineTests
                    Assert.Equal({1, 2}, Bars().Take(2).ToArray())
                    ' An arrow key leaves Typing with no change: the next change is no edit of it.
                    Assert.Equal(Action.None, ActionName)
+                   ' Delete at the very start of a text whose first line is empty, through KeyDown.
+                   rtb = Box(vbLf & "b" & vbLf & "c", 0, 0)
+                   SetBars(3)
+                   TalneRix.My.MyProject.Forms.frmPgmEditWindow.Current_rtb_KeyDown(rtb, New KeyEventArgs(Keys.Delete))
+                   rtb.Select(0, 1) : rtb.SelectedText = ""
+                   Assert.Equal({1, 2}, Bars().Take(2).ToArray())
                End Sub)
     End Sub
 
