@@ -1,6 +1,6 @@
 Imports System.Text
 
-' Start-up and settings (issue 5): SS_Main, the config file, the tab lists and the config backups.
+' Start-up and settings: SS_Main, the config file, the tab lists and the config backups.
 Public Class ConfigTests
 
     ' Runs body on an STA thread with App_root pointing at a new empty folder, given to body; the

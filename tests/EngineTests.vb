@@ -1,4 +1,4 @@
-' Edit engine (issue 4): every action through RTBox_TextChanged.Process_ActionName on the main
+' Edit engine: every action through RTBox_TextChanged.Process_ActionName on the main
 ' window's own tab box, each edit one step of the engine's Undo record, the change bars and
 ' bookmarks that follow the lines, and the position helpers.
 Public Class EngineTests

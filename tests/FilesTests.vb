@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Text
 
-' Files and tabs (issue 10): open, save, Save All, Convert, backups, binary files and the recent
+' Files and tabs: open, save, Save All, Convert, backups, binary files and the recent
 ' list, through the main window's own handlers.
 Public Class FilesTests
 

@@ -1,6 +1,6 @@
 Imports System.Text
 
-' Customize Shortcuts, keystroke macros, Sessions, the Debug Window and printing (issue 8),
+' Customize Shortcuts, keystroke macros, Sessions, the Debug Window and printing,
 ' through the dialogs' own buttons and the main window's own menu items.
 Public Class FormsTests
 

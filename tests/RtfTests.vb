@@ -1,4 +1,4 @@
-' Syntax colouring (issue 6): the RTF built per language, the keyword and settings files, and the
+' Syntax colouring: the RTF built per language, the keyword and settings files, and the
 ' Color / Language Settings dialogs.
 Public Class RtfTests
 

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Search (issue 7): Find, Find Next, Replace, Find All, File Find, File Replace, Highlight and
+' Search: Find, Find Next, Replace, Find All, File Find, File Replace, Highlight and
 ' GoTo and Tidy through the dialogs' own handlers, then the result lines of Find_All_Matches and
 ' the edges of Get_Next_Line_New.
 Public Class SearchTests

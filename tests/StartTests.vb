@@ -1,4 +1,4 @@
-' The start from the command line (issue 2): `TalneRix.exe file 3 2` opens file with the caret on
+' The start from the command line: `TalneRix.exe file 3 2` opens file with the caret on
 ' line 3, column 2. Load leaves the Command_Line_* values as Parse_Command_Line set them and
 ' Session_Initial_Load (Timer1's second tick) opens the file.
 Public Class StartTests
@@ -25,7 +25,8 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' A line past the end of the file goes to the start of the last line.
+    ' Line 3, column 2 is "one\ntwo\n" then one column in; a line past the end of the file goes to
+    ' the start of the last line.
     <Theory, InlineData("3", 9), InlineData("99", 14)>
     Public Sub Command_line_file_opens_at_its_line_and_column(ByVal line As String, ByVal caret As Integer)
         With_File(Sub(root, file_path)
@@ -37,11 +38,11 @@ Public Class StartTests
                       f.Show()
                       Wait(Function() f.Current_rtb IsNot Nothing AndAlso f.Current_rtb.TextLength > 0)
                       Assert.Equal(file_path, TS_MenuItem(tab_num_sel).Name)
-                      Assert.Equal(caret, f.Current_rtb.SelectionStart) ' "one\ntwo\n" then one column in
+                      Assert.Equal(caret, f.Current_rtb.SelectionStart)
                   End Sub)
     End Sub
 
-    ' A second start while the editor runs (issue: second start with a file) writes path|line|col
+    ' A second start while the editor runs writes path|line|col
     ' to App_root\Temp\cmdArg.txt and closes; the running window's timer reads and deletes that
     ' file and opens the file at that line and column. The second start's Load needs its own
     ' command line, so here the test writes the value as it does.
