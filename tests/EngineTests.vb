@@ -1,4 +1,4 @@
-' Edit engine (issue 4): every action through RTBox_TextChanged.Process_ActionName on the main
+' Edit engine: every action through RTBox_TextChanged.Process_ActionName on the main
 ' window's own tab box, each edit one step of the engine's Undo record, the change bars and
 ' bookmarks that follow the lines, and the position helpers.
 Public Class EngineTests
@@ -349,6 +349,12 @@ Public Class EngineTests
                    Assert.Equal({1, 2}, Bars().Take(2).ToArray())
                    ' An arrow key leaves Typing with no change: the next change is no edit of it.
                    Assert.Equal(Action.None, ActionName)
+                   ' Delete at the very start of a text whose first line is empty, through KeyDown.
+                   rtb = Box(vbLf & "b" & vbLf & "c", 0, 0)
+                   SetBars(3)
+                   TalneRix.My.MyProject.Forms.frmPgmEditWindow.Current_rtb_KeyDown(rtb, New KeyEventArgs(Keys.Delete))
+                   rtb.Select(0, 1) : rtb.SelectedText = ""
+                   Assert.Equal({1, 2}, Bars().Take(2).ToArray())
                End Sub)
     End Sub
 
@@ -366,6 +372,28 @@ Public Class EngineTests
                    rtb.Select(4, 0)
                    rtb.SelectedText = "a" & vbLf
                    Assert.Equal({1, 2}, Bars().Take(2).ToArray())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Select_Line_widens_a_selection_to_its_whole_lines()
+        RunSta(Sub()
+                   ' The selection starts inside its first line.
+                   Dim rtb = Box("ab" & vbLf & "cd" & vbLf & "ef", 1, 3)
+                   TalneRix.My.MyProject.Forms.frmPgmEditWindow.mnuSelectLine.PerformClick()
+                   Assert.Equal(0, rtb.SelectionStart)
+                   Assert.Equal("ab" & vbLf & "cd" & vbLf, rtb.SelectedText)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Match_Brackets_selects_through_the_partner_past_many_pairs()
+        RunSta(Sub()
+                   Dim text As String = "(" & String.Concat(Enumerable.Repeat("f()", 60)) & ")"
+                   Dim rtb = Box(text, 0, 0)
+                   TalneRix.My.MyProject.Forms.frmPgmEditWindow.mnuMatchBrackets.PerformClick()
+                   Assert.Equal(0, rtb.SelectionStart)
+                   Assert.Equal(text, rtb.SelectedText)
                End Sub)
     End Sub
 

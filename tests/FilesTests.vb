@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Text
 
-' Files and tabs (issue 10): open, save, Save All, Convert, backups, binary files and the recent
+' Files and tabs: open, save, Save All, Convert, backups, binary files and the recent
 ' list, through the main window's own handlers.
 Public Class FilesTests
 
@@ -102,6 +102,13 @@ Public Class FilesTests
                    Assert.True(RTB_Array(t).ReadOnly)
                    Assert.Contains("Read-only", f.Text)
                    File.SetAttributes(ro, FileAttributes.Normal)
+
+                   ' Lock makes the text read-only, and unlocking gives it back at once.
+                   t = Open(f, NewFile("lock.txt", "text" & vbCrLf, Nothing))
+                   f.mnuLock.PerformClick()
+                   Assert.True(RTB_Array(t).ReadOnly)
+                   f.mnuLock.PerformClick()
+                   Assert.False(RTB_Array(t).ReadOnly)
                End Sub)
     End Sub
 

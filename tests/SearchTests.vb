@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Search (issue 7): Find, Find Next, Replace, Find All, File Find, File Replace, Highlight and
+' Search: Find, Find Next, Replace, Find All, File Find, File Replace, Highlight and
 ' GoTo and Tidy through the dialogs' own handlers, then the result lines of Find_All_Matches and
 ' the edges of Get_Next_Line_New.
 Public Class SearchTests
@@ -146,7 +146,19 @@ Public Class SearchTests
                    Click(d, "ButtonFind_Click")
                    Sel(f, 16, 1)
                    d.Close()
-               End Sub)
+
+                   ' Selected text and All words: the hit's line is looked up in the whole text.
+                   f.Current_rtb.Text = "0123456789" & vbLf & "four two" & vbLf & "xxxxxxxxxxxx"
+                   f.Current_rtb.Select(11, 21)
+                   d = Open(TalneRix.My.MyProject.Forms.frmFind)
+                   d.cbSelectedText.Checked = True
+                   d.cbAllWords.Checked = True
+                   d.txtSearch.Text = "two  four"
+                   Click(d, "ButtonFind_Click")
+                   Sel(f, 11, 4)
+                   d.cbAllWords.Checked = False
+                   d.Close()
+               End Sub, 60000)
     End Sub
 
     <Fact>
@@ -317,6 +329,14 @@ Public Class SearchTests
                    Assert.True(Highlight_Active(tab_num_sel))
                    Assert.Equal(3, Highlight_cnt)
                    Assert.Equal("ab ab" & vbLf & "xAB" & vbLf & "c" & vbTab & "d", f.Current_rtb.Text)
+                   d.Close()
+                   ' A pattern that also matches the empty text between the hits counts each hit once.
+                   d = Open(TalneRix.My.MyProject.Forms.frmHighlight)
+                   d.cbRegEx.Checked = True
+                   d.txtSearch.Text = "(ab)*"
+                   Click(d, "ButtonOK_Click")
+                   Assert.Equal(3, Highlight_cnt)
+                   d.cbRegEx.Checked = False
                    d.Close()
 
                    Dim g = Open(TalneRix.My.MyProject.Forms.frmGoTo)
