@@ -490,6 +490,9 @@ L0:
 
             Find_Next_AllWords_posn = 0
 
+            ' With the offset added, the hit's line is looked up in the whole text, read once here.
+            Dim lines_text As String = If(cbSelectedText.Checked AndAlso add_text_pos_offset, .Current_rtb.Text, text_to_search)
+
             Do
                 found_pos = InStr(text_pos, text_to_search, search_item, compare_method)
 
@@ -503,7 +506,7 @@ L0:
 
 
                     ' With a single word, finding it is enough and the line test is skipped.
-                    If UBound(All_Words_Array) = 0 OrElse AllWords_found(abs_pos, If(cbSelectedText.Checked AndAlso add_text_pos_offset, .Current_rtb.Text, text_to_search), compare_method) Then
+                    If UBound(All_Words_Array) = 0 OrElse AllWords_found(abs_pos, lines_text, compare_method) Then
 
                         Find_Next_AllWords_posn = found_pos
 
