@@ -163,7 +163,8 @@ RegExError:
 
         'Exclude-text items in the file_filter, something like "*.htm : TO_EXCLUDE"
 
-        If InStr(file_filter, ":") >= 1 Then
+        ' A drive colon, as in the full paths the file dialog writes, is not an exclude separator.
+        If InStr(Replace(Replace(file_filter, ":\", ""), ":/", ""), ":") >= 1 Then
             If InStr(file_filter, " : ") < 1 Then
                 MsgBox("File filter "":"" characters must be surrounded by spaces and followed by exclude-text items")
                 Exit Sub
@@ -218,8 +219,8 @@ RegExError:
             subdir_boolean = FileIO.SearchOption.SearchTopLevelOnly
         End If
 
-        ' From here any failure, including GetFiles on an unreadable folder, ends at the message
-        ' below. The dialog is still closed with OK.
+        ' From here any failure but an unreadable file, including GetFiles on an unreadable
+        ' folder, ends at the message below. The dialog is still closed with OK.
         On Error GoTo ErrorOccurred
 
         'FileFundAll macro starts here
@@ -349,7 +350,12 @@ RegExError:
             If frmPgmEditWindow.Tag_Loaded(frmPgmEditWindow.Get_RtbTab_Number(fullfilename)) = "loaded" Then
                 One_File_Contents = frmPgmEdit_RTB.RTB_Array(frmPgmEditWindow.Get_RtbTab_Number(fullfilename)).Text
             Else
+                ' A file that cannot be read is reported and skipped, and the search goes on.
+                On Error Resume Next
+                One_File_Contents = ""
                 One_File_Contents = My.Computer.FileSystem.ReadAllText(fullfilename, System.Text.Encoding.Default)
+                If Err.Number <> 0 Then MsgBox("FileFind read error: " & Err.Description)
+                On Error GoTo ErrorOccurred
                 If One_File_Contents <> "" Then
                     One_File_Contents = Replace(One_File_Contents, vbCr, "")
                 End If

@@ -133,7 +133,8 @@ Friend Class frmFileReplace
             Dim option_substr_text As Boolean = False
 
             'Scan file_filter for exclude-text items [if any]
-            If InStr(file_filter, ":") >= 1 AndAlso InStr(file_filter, " : ") < 1 Then
+            ' A drive colon, as in the full paths the file dialog writes, is not an exclude separator.
+            If InStr(Replace(Replace(file_filter, ":\", ""), ":/", ""), ":") >= 1 AndAlso InStr(file_filter, " : ") < 1 Then
                 exclude_msg = "File filter "":"" characters must be surrounded by spaces and followed by exclude-text items"
                 MsgBox(exclude_msg)
                 Exit Sub
@@ -381,6 +382,10 @@ On Error GoTo FindError
                     MsgBox("No more occurrences of """ & search_item & """")
                     Me.DialogResult = System.Windows.Forms.DialogResult.OK
                     Exit Sub
+                ElseIf ld_next_result = "empty_string" Then
+                    MsgBox(HighLight.RE_empty_String_msg)
+                    Me.DialogResult = System.Windows.Forms.DialogResult.OK
+                    Exit Sub
                 End If
                 'Look for m.index and m.length of match for later use
                 r = New System.Text.RegularExpressions.Regex(search_item, REoptions)
@@ -473,7 +478,12 @@ On Error GoTo LoadFileError
             If frmPgmEditWindow.Tag_Loaded(frmPgmEditWindow.Get_RtbTab_Number(SearchPath)) = "loaded" Then
                 sbtext = frmPgmEdit_RTB.RTB_Array(frmPgmEditWindow.Get_RtbTab_Number(SearchPath)).Text
             Else
+                ' A file that cannot be read is reported and skipped, and the search goes on.
+                On Error Resume Next
+                sbtext = ""
                 sbtext = My.Computer.FileSystem.ReadAllText(SearchPath, System.Text.Encoding.Default)
+                If Err.Number <> 0 Then MsgBox("LoadFile error: " & Err.Description)
+                On Error GoTo LoadFileError
                 'strip CR characters from file text string
                 If sbtext <> "" Then
                     sbtext = Replace(sbtext, vbCr, "")

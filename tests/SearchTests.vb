@@ -69,6 +69,11 @@ Public Class SearchTests
         Return folder
     End Function
 
+    ' A file that the listing finds and that cannot be read: a link to nothing.
+    Private Shared Sub Unreadable(ByVal folder As String, ByVal name As String)
+        Process.Start("ln", "-s " & Path.Combine(folder, "missing") & " " & Path.Combine(folder, name)).WaitForExit()
+    End Sub
+
     ' A failing search shows a message box: this timer closes it so the test goes on.
     Private Shared Function Message_Box_Closer() As Timer
         Dim closer As New Timer With {.Interval = 300}
@@ -257,6 +262,17 @@ Public Class SearchTests
                    TalneRix.My.MyProject.Forms.frmSearchResults.Find_All_GoTo_Line("      2  bar foo", 4)
                    Assert.Equal(a, TS_MenuItem(tab_num_sel).Name)
                    Sel(f, 8, 3)
+
+                   ' A file that cannot be read is skipped, and the hits of the others stay.
+                   Unreadable(folder, "b2.txt")
+                   Dim closer As Timer = Message_Box_Closer()
+                   d = Open(TalneRix.My.MyProject.Forms.frmFileFind)
+                   d.cbListLines.Checked = False
+                   Click(d, "ButtonFindAll_Click")
+                   d.Close()
+                   closer.Stop()
+                   Assert.Equal({"Found ""foo"" in 3 lines in 2 files.  Scanned 4 files.", "",
+                                 "2 lines - " & a, "", "1 line - " & c}, Search_Result_array)
                End Sub)
     End Sub
 
@@ -264,7 +280,8 @@ Public Class SearchTests
     Public Sub File_Find_and_File_Replace_take_a_full_path_from_the_file_button_after_a_bar()
         RunSta(Sub()
                    Dim folder As String = NewFolder("fullpath", "a.txt", "foo")
-                   Dim other As String = Path.Combine(NewFolder("fullpath_other", "d.txt", "x foo"), "d.txt")
+                   ' Its folder's name holds a colon, as a drive does ("C:\") on Windows.
+                   Dim other As String = Path.Combine(NewFolder("D:", "d.txt", "x foo"), "d.txt")
                    Dim f = Main("")
                    Dim closer As Timer = Message_Box_Closer()
                    ' What btnFileDialog writes for a file outside the folder: its full path after " | ".
@@ -316,6 +333,40 @@ Public Class SearchTests
                    Assert.False(f.TabFileName_Exists(Path.Combine(folder, "b.txt")))
                    Assert.Equal("Replaced ""foo"" 2 times", f.StatusBar_Count.Text)
                    d.Close()
+
+                   ' Files that cannot be read, first and later in the list, are skipped: no hit is
+                   ' taken from the tab that is open.
+                   folder = NewFolder("filereplace_unreadable", "b.txt", "x foo", "d.txt", "foo")
+                   Unreadable(folder, "a.txt")
+                   Unreadable(folder, "c.txt")
+                   Dim closer As Timer = Message_Box_Closer()
+                   d = Open(TalneRix.My.MyProject.Forms.frmFileReplace)
+                   d.txtFileFilter.Text = "a.txt|b.txt|c.txt|d.txt"
+                   d.txtPath.Text = folder
+                   Click(d, "ButtonFind_Click")
+                   Assert.Equal(Path.Combine(folder, "b.txt"), TS_MenuItem(tab_num_sel).Name)
+                   Sel(f, 2, 3)
+                   Click(d, "ButtonFind_Click")
+                   Assert.Equal(Path.Combine(folder, "d.txt"), TS_MenuItem(tab_num_sel).Name)
+                   Sel(f, 0, 3)
+                   d.Close()
+
+                   ' A regex whose first hit in the next file is empty ends the run in this file.
+                   folder = NewFolder("filereplace_regex", "a.txt", "aa", "b.txt", "b a")
+                   d = Open(TalneRix.My.MyProject.Forms.frmFileReplace)
+                   d.cbRegEx.Checked = True
+                   d.txtSearch.Text = "a+|z*"
+                   d.txtFileFilter.Text = "a.txt|b.txt"
+                   d.txtPath.Text = folder
+                   Click(d, "ButtonFind_Click")
+                   Click(d, "ButtonFind_Click")
+                   Sel(f, 1, 1)
+                   Click(d, "ButtonFind_Click")
+                   Assert.Equal(Path.Combine(folder, "a.txt"), TS_MenuItem(tab_num_sel).Name)
+                   Sel(f, 1, 1)
+                   Assert.Equal(DialogResult.OK, d.DialogResult)
+                   d.Close()
+                   closer.Stop()
                End Sub)
     End Sub
 
